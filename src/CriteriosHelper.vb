@@ -1,0 +1,5 @@
+''' <summary>
+''' Declares no members, so this file adds no behaviour.
+''' </summary>
+Public Class CriteriosHelper
+End Class

@@ -1,0 +1,67 @@
+Partial Class MenuPlanificacaoCursoProfissional
+    Inherits InovarMais.Core.Web.UserControlBase
+
+    Friend WithEvents TableLayoutPanel1 As Gizmox.WebGUI.Forms.TableLayoutPanel
+    Friend WithEvents PnlCronograma As Gizmox.WebGUI.Forms.Panel
+
+    Friend WithEvents Panel1 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents Panel3 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents DGSeleccaoCursoCurriculo As Gizmox.WebGUI.Forms.DataGridView
+    Friend WithEvents dgtCurso As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Panel4 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents flpListaDisciplinas As Gizmox.WebGUI.Forms.FlowLayoutPanel
+    Friend WithEvents cmbPlanificacao As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents btDisciplinas As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents Panel5 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents Panel6 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents lblLog As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents DGDisciplinas As Gizmox.WebGUI.Forms.DataGridView
+    Friend WithEvents dgtDisciplina As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt1PAno1 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt2PAno1 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt3PAno1 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt1PAno2 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt2PAno2 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt3PAno2 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt1PAno3 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt2PAno3 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgt3PAno3 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblAno3 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents lblAno1 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents lblAno2 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents txt3PAno1 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno1 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno1 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno2 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno2 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno2 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno3 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno3 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno3 As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents Label1 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents Label2 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents txt3PAno3Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno3Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno3Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno2Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno2Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno2Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno1Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno1Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno1Prev As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents Label3 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents txt3PAno3Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno3Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno3Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno2Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno2Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno2Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt1PAno1Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt2PAno1Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents txt3PAno1Falta As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents BtGravarCenario As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btAplicarCargaHoraria As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btApagarCenario As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents dgtInicioFim As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btRegistoCompleto As Gizmox.WebGUI.Forms.Button
+End Class
