@@ -1,4 +1,4 @@
-Imports GalmelioServices.AcessoMenusAlunos
+Imports InovarServices.AcessoMenusAlunos
 
 Public Interface IMenuCursos
 

@@ -1,0 +1,132 @@
+' Stand-in for Visual WebGUI (Gizmox.WebGUI.Forms): ListView over System.Windows.Forms, whose sub-items can hold controls.
+Imports SWF = System.Windows.Forms
+
+Namespace Gizmox.WebGUI.Forms
+    Public Class ListView
+        Inherits SWF.ListView
+        Implements Control
+        Public Sub New()
+            View = SWF.View.Details
+            FullRowSelect = True
+        End Sub
+        Public Property CustomTemplate As String
+        Public Property CustomStyle As String
+        Public Property BorderColor As BorderColor
+        Public Property BorderWidth As BorderWidth
+        Public Property ItemsPerPage As Integer
+        Public Property DataMember As String
+        Public Property AutoGenerateColumns As Boolean
+        Public Shadows Property BorderStyle As BorderStyle
+            Get
+                Return MyBase.BorderStyle
+            End Get
+            Set(value As BorderStyle)
+                MyBase.BorderStyle = Border(value)
+            End Set
+        End Property
+
+        Public Sub MoveItem(fromIndex As Integer, toIndex As Integer)
+            Dim it = Items(fromIndex)
+            Items.RemoveAt(fromIndex)
+            Items.Insert(toIndex, it)
+            PlaceControls()
+        End Sub
+
+        Public Shadows Sub Update()
+            PlaceControls()
+            MyBase.Update()
+        End Sub
+        Protected Overrides Sub OnLayout(e As SWF.LayoutEventArgs)
+            MyBase.OnLayout(e)
+            PlaceControls()
+        End Sub
+        Protected Overrides Sub OnColumnWidthChanged(e As SWF.ColumnWidthChangedEventArgs)
+            MyBase.OnColumnWidthChanged(e)
+            PlaceControls()
+        End Sub
+
+        ' Lays the controls of ListViewSubControlItem sub-items over their cells; drops those of removed items.
+        Private Sub PlaceControls()
+            Dim shown As New HashSet(Of SWF.Control)
+            For Each it As SWF.ListViewItem In Items
+                For i = 0 To Math.Min(it.SubItems.Count, Columns.Count) - 1
+                    Dim s = TryCast(it.SubItems(i), ListViewItem.ListViewSubControlItem)
+                    If s Is Nothing Then Continue For
+                    If s.Control.Parent IsNot Me Then Controls.Add(s.Control)
+                    Dim r = it.SubItems(i).Bounds
+                    If i = 0 Then r.Width = Columns(0).Width
+                    s.Control.Bounds = Drawing.Rectangle.Inflate(r, -1, -1)
+                    shown.Add(s.Control)
+                Next
+            Next
+            For Each c In Controls.Cast(Of SWF.Control).Where(Function(x) Not shown.Contains(x)).ToList()
+                Controls.Remove(c)
+            Next
+        End Sub
+
+        Private Property IText As String Implements Control.Text
+            Get
+                Return Text
+            End Get
+            Set(value As String)
+                Text = value
+            End Set
+        End Property
+        Private Property IVisible As Boolean Implements Control.Visible
+            Get
+                Return Visible
+            End Get
+            Set(value As Boolean)
+                Visible = value
+            End Set
+        End Property
+    End Class
+
+    Public Class ColumnHeader
+        Inherits SWF.ColumnHeader
+        Public Property Type As ListViewColumnType
+        Public Property Image As Drawing.Image
+    End Class
+
+    Public Class ListViewItem
+        Inherits SWF.ListViewItem
+        Public Sub New()
+        End Sub
+        Public Sub New(text As String)
+            MyBase.New(text)
+        End Sub
+
+        Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
+            Get
+                Return New ListViewSubItemCollection(Me)
+            End Get
+        End Property
+
+        Public Shadows Class ListViewSubItemCollection
+            Inherits SWF.ListViewItem.ListViewSubItemCollection
+            Private ReadOnly _owner As ListViewItem
+            Public Sub New(owner As ListViewItem)
+                MyBase.New(owner)
+                _owner = owner
+            End Sub
+            ' The first control of an item without text takes the item's own (first) cell.
+            Public Overloads Function Add(control As SWF.Control) As ListViewSubControlItem
+                Dim s As New ListViewSubControlItem(control)
+                If Count = 1 AndAlso String.IsNullOrEmpty(_owner.Text) AndAlso Not TypeOf Item(0) Is ListViewSubControlItem Then
+                    Item(0) = s
+                Else
+                    Add(DirectCast(s, SWF.ListViewItem.ListViewSubItem))
+                End If
+                Return s
+            End Function
+        End Class
+
+        Public Class ListViewSubControlItem
+            Inherits SWF.ListViewItem.ListViewSubItem
+            Public ReadOnly Property Control As SWF.Control
+            Public Sub New(control As SWF.Control)
+                Me.Control = control
+            End Sub
+        End Class
+    End Class
+End Namespace

@@ -1,0 +1,11 @@
+#!/bin/sh
+# Builds everything and runs the tests (xunit under Mono, in a virtual X display).
+set -e
+cd "$(dirname "$0")"
+dotnet build EnsinoBasico.sln -nologo -v q
+export MONO_IOMAP=all
+rc=0
+xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll > /tmp/xunit.out 2>&1 || rc=$?
+cat /tmp/xunit.out
+awk '/Total:/ { gsub(",", ""); print ($3 - $5 - $7 - $9) " passed, " ($5 + $7) " failed" }' /tmp/xunit.out
+exit $rc
