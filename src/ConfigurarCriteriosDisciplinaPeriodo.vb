@@ -1,12 +1,12 @@
 Imports System.Linq
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioServices
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioServices.CriteriosDeAvaliacao.Models
+Imports InovarServices
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarServices.CriteriosDeAvaliacao.Models
 
 Public Class ConfigurarCriteriosDisciplinaPeriodo
-    Implements GalmelioServices.IConfigureAccess
+    Implements InovarServices.IConfigureAccess
 
     ''' <summary>
     ''' Passed to Service.Get. The completeness check in the save handler uses periods 1 to 3
@@ -35,9 +35,9 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     ''' <summary>
     ''' Holds the same value that is written out literally in several service calls below.
     ''' </summary>
-    Private Const AplicacaoOrigem = GalmelioMais.Core.Shared.AppItem.Galmelio_Mais_Secundario
+    Private Const AplicacaoOrigem = InovarMais.Core.Shared.AppItem.Inovar_Mais_Secundario
 
-    Private sCurriculo As New GalmelioServices.EnsinoBasico.CurriculosService
+    Private sCurriculo As New InovarServices.EnsinoBasico.CurriculosService
 
     Private listaAnosDisciplinas As List(Of AnosDisciplinaHelper)
     Private criterios As New List(Of AnosCriteriosAvaliacao)
@@ -45,20 +45,20 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     Private idCursoSelecionado As Integer
     Private dirtyWarning As New WarningOnDirty
     Private anoLetivo As Integer
-    Private visibilidadeDisciplinas As List(Of GalmelioServices.CriteriosDeAvaliacao.DisciplinasPauta)
+    Private visibilidadeDisciplinas As List(Of InovarServices.CriteriosDeAvaliacao.DisciplinasPauta)
     Private populated As Boolean = False
-    Private mapasDominios As New List(Of GalmelioServices.CriteriosDeAvaliacao.MapeadorDeDominio)
-    Private mapasInstrumentos As New List(Of GalmelioServices.CriteriosDeAvaliacao.MapeadorDeInstrumentos)
+    Private mapasDominios As New List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeDominio)
+    Private mapasInstrumentos As New List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeInstrumentos)
 
-    Private dLogDisciplina As Dictionary(Of AnosDisciplinaHelper, List(Of GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
+    Private dLogDisciplina As Dictionary(Of AnosDisciplinaHelper, List(Of InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
 
-    Public ReadOnly Property Grupo As String Implements GalmelioServices.IConfigureAccess.Grupo
+    Public ReadOnly Property Grupo As String Implements InovarServices.IConfigureAccess.Grupo
         Get
             Return MenuCursos.MENU_NAME
         End Get
     End Property
 
-    Public ReadOnly Property NomeDescritivo As String Implements GalmelioServices.IConfigureAccess.NomeDescritivo
+    Public ReadOnly Property NomeDescritivo As String Implements InovarServices.IConfigureAccess.NomeDescritivo
         Get
             Return "Critérios de avaliação"
         End Get
@@ -106,7 +106,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     ''' together for the whole application, not per discipline.
     ''' </summary>
     Private Sub ValorComboAlterado(ByVal sender As Object, e As EventArgs)
-        GalmelioServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Save(CInt(Me.cbxTipoPercentagem.SelectedValue), cbxApenasInstrumentos.Checked, GalmelioMais.Core.Shared.AppItem.Galmelio_Mais_Secundario)
+        InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Save(CInt(Me.cbxTipoPercentagem.SelectedValue), cbxApenasInstrumentos.Checked, InovarMais.Core.Shared.AppItem.Inovar_Mais_Secundario)
         MyMsg.W("Esta alteração é aplicada globalmente e não apenas à disciplina visível na janela.")
     End Sub
 
@@ -115,16 +115,16 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         Dim uu = SessionHelper.GetFromSession().User
 
         ' Only these roles can change the global percentage and instrument settings.
-        Me.cbxTipoPercentagem.Enabled = (uu.E_GALMELIO OrElse uu.E_Executivo OrElse uu.E_Administrador)
-        Me.cbxApenasInstrumentos.Enabled = (uu.E_GALMELIO OrElse uu.E_Executivo OrElse uu.E_Administrador)
-        Me.btnDeleteAll.Visible = (uu.Username.ToLower() = "admin_suporte" AndAlso uu.E_GALMELIO)
+        Me.cbxTipoPercentagem.Enabled = (uu.E_INOVAR OrElse uu.E_Executivo OrElse uu.E_Administrador)
+        Me.cbxApenasInstrumentos.Enabled = (uu.E_INOVAR OrElse uu.E_Executivo OrElse uu.E_Administrador)
+        Me.btnDeleteAll.Visible = (uu.Username.ToLower() = "admin_suporte" AndAlso uu.E_INOVAR)
 
-        Dim config = GalmelioServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(AplicacaoOrigem)
+        Dim config = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(AplicacaoOrigem)
 
         Me.FillCombo(config.Opcao)
         Me.SetCbxApenasInstrumentosGrelha(config.ApenasIntrumentosDaGrelha)
 
-        Dim niveisQueUsamNotas = GalmelioServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.NiveisQueUsamNotasZeroVinte.SelectMany(Function(x) x.NiveisMisicorrespondentes)
+        Dim niveisQueUsamNotas = InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.NiveisQueUsamNotasZeroVinte.SelectMany(Function(x) x.NiveisMisicorrespondentes)
 
         Dim idNivelEnsino As Integer = Me.sCurriculo.DaIDNivelEnsinoPeloCurso(idCurso)
 
@@ -137,7 +137,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         Me.idCursoSelecionado = idCurso
         Me.AplyCustomStyle()
         Me.anoLetivo = SessionHelper.GetFromSession().AnoLectivo.Inteiro
-        Dim pref As GalmelioServices.CriteriosDeAvaliacao.Models.PreferenciasMostrarDisciplinasPauta = GalmelioServices.CriteriosDeAvaliacao.Models.PreferenciasMostrarDisciplinasPauta.Get(idCurso, Me.anoLetivo, AplicacaoOrigem)
+        Dim pref As InovarServices.CriteriosDeAvaliacao.Models.PreferenciasMostrarDisciplinasPauta = InovarServices.CriteriosDeAvaliacao.Models.PreferenciasMostrarDisciplinasPauta.Get(idCurso, Me.anoLetivo, AplicacaoOrigem)
         ' populated is cleared so that setting Checked here does not run cbxShowAll_CheckedChanged
         ' and save the preference again. The Tag keeps the loaded preference object, which that
         ' handler changes and saves.
@@ -145,12 +145,12 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         Me.cbxShowOnlyVisible.Tag = pref
         Me.cbxShowOnlyVisible.Checked = pref.SoDisciplinasPauta
         Me.populated = True
-        Me.criterios = GalmelioServices.CriteriosDeAvaliacao.Service.Get(idCurso, Me.anoLetivo, NUMERO_DE_PERIODOS, GalmelioMais.Core.Shared.AppItem.Galmelio_Mais_Secundario)
-        Me.visibilidadeDisciplinas = GalmelioServices.CriteriosDeAvaliacao.Service.VisibilidaDisciplinasPauta(idCurso)
+        Me.criterios = InovarServices.CriteriosDeAvaliacao.Service.Get(idCurso, Me.anoLetivo, NUMERO_DE_PERIODOS, InovarMais.Core.Shared.AppItem.Inovar_Mais_Secundario)
+        Me.visibilidadeDisciplinas = InovarServices.CriteriosDeAvaliacao.Service.VisibilidaDisciplinasPauta(idCurso)
         'Ano de disciplina com id = 0 e um lixo. Mas ha dados no desenvolvimento
         'que estão associados a este lixo, vou deixa-lo ficar.
 
-        btnMigrar.Visible = (criterios.Where(Function(x) x.Id <> 0).Count = 0 AndAlso GalmelioServices.CriteriosDeAvaliacao.Service.ExistsConfig(idCurso, Me.anoLetivo - 1, AplicacaoOrigem))
+        btnMigrar.Visible = (criterios.Where(Function(x) x.Id <> 0).Count = 0 AndAlso InovarServices.CriteriosDeAvaliacao.Service.ExistsConfig(idCurso, Me.anoLetivo - 1, AplicacaoOrigem))
 
         Me.RefreshDominios()
         Me.DistintaAnosDisciplinas()
@@ -174,7 +174,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
         ''''''''''''''''''''LOGS'''''''''''''''''''''''''
         '' Esta lista conterá as areas de log de todas as disciplinas
-        dLogDisciplina = New Dictionary(Of AnosDisciplinaHelper, List(Of GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
+        dLogDisciplina = New Dictionary(Of AnosDisciplinaHelper, List(Of InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
         ''
         '''''''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -199,14 +199,14 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
         ''''''''''''''''''''LOGS''''''''''''''''''''''''''''''''
         '' Instanciar cada  areas de log
-        dLogDisciplina = Me.listaAnosDisciplinas.ToDictionary(Of AnosDisciplinaHelper, List(Of GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))(Function(k) k, Function(v) New List(Of GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
+        dLogDisciplina = Me.listaAnosDisciplinas.ToDictionary(Of AnosDisciplinaHelper, List(Of InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))(Function(k) k, Function(v) New List(Of InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio))
         '''
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     End Sub
 
     Private Sub FillGridAnoDisciplina()
 
-        Dim tiposDisciplinas = GalmelioServices.CriteriosDeAvaliacao.Service.HashGruposOpcao()
+        Dim tiposDisciplinas = InovarServices.CriteriosDeAvaliacao.Service.HashGruposOpcao()
 
         Me.DGAnoDisciplina.Rows.Clear()
         ' Enumerable.OrderBy is a stable sort, so the second OrderBy becomes the main key and
@@ -333,7 +333,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
         ' Runs even when qq is empty and even after the warning, so incomplete weights are still
         ' saved.
-        GalmelioServices.CriteriosDeAvaliacao.Service.Save(qq)
+        InovarServices.CriteriosDeAvaliacao.Service.Save(qq)
 
         ' The log is written only after the save, and only for the selected discipline. Entries
         ' gathered for other disciplines wait until those disciplines are saved.
@@ -343,7 +343,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnCopiar.Click
 
-        Dim ggg = GalmelioServices.CriteriosDeAvaliacao.Service.GetDisciplinasAnosParaCopia(Me.idCursoSelecionado,
+        Dim ggg = InovarServices.CriteriosDeAvaliacao.Service.GetDisciplinasAnosParaCopia(Me.idCursoSelecionado,
                                                                                                   SessionHelper.GetFromSession().AnoLectivo.Inteiro,
                                                                                                   AplicacaoOrigem,
                                                                                                   Me.cbxShowOnlyVisible.Checked)
@@ -364,7 +364,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         jCopiarPara.ShowDialog()
     End Sub
 
-    Private Sub CopiaParaOutrosAnosDisciplinas(ByVal l As IEnumerable(Of GalmelioServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
+    Private Sub CopiaParaOutrosAnosDisciplinas(ByVal l As IEnumerable(Of InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
         Dim qq = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
                     x.IDAno = anoDisciplinaSelecionada.IDAno AndAlso
                     x.IDGrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso
@@ -372,10 +372,10 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
                     x.AplicacaoOrigem = AplicacaoOrigem AndAlso
                     x.IDModulo = 0
                     )
-        GalmelioServices.CriteriosDeAvaliacao.Service.CopyTo(qq, l)
+        InovarServices.CriteriosDeAvaliacao.Service.CopyTo(qq, l)
         ' The criteria are reloaded to pick up the copied data. The grid is not rebuilt and the
         ' log dictionary is kept.
-        Me.criterios = GalmelioServices.CriteriosDeAvaliacao.Service.Get(idCursoSelecionado, anoLetivo, NUMERO_DE_PERIODOS, AplicacaoOrigem)
+        Me.criterios = InovarServices.CriteriosDeAvaliacao.Service.Get(idCursoSelecionado, anoLetivo, NUMERO_DE_PERIODOS, AplicacaoOrigem)
 
         FillListaDominios(Me.anoDisciplinaSelecionada)
     End Sub
@@ -383,12 +383,12 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Private Sub btnMigrar_Click(sender As Object, e As EventArgs) Handles btnMigrar.Click
         Dim session = SessionHelper.GetFromSession()
-        GalmelioServices.CriteriosDeAvaliacao.DominiosHelper.ExecutaMigracaoDeDominios(idCursoSelecionado, anoLetivo, session.User.Username, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+        InovarServices.CriteriosDeAvaliacao.DominiosHelper.ExecutaMigracaoDeDominios(idCursoSelecionado, anoLetivo, session.User.Username, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
         Me.CheckDominios()
     End Sub
 
     Private Sub CheckDominios()
-        mapasDominios = GalmelioServices.CriteriosDeAvaliacao.Service.CorrespondenciaDominiosUsadosNosCriteriosDeAvaliacao(idCursoSelecionado, anoLetivo - 1, anoLetivo, AplicacaoOrigem)
+        mapasDominios = InovarServices.CriteriosDeAvaliacao.Service.CorrespondenciaDominiosUsadosNosCriteriosDeAvaliacao(idCursoSelecionado, anoLetivo - 1, anoLetivo, AplicacaoOrigem)
         ' An IDDominio of 0 marks a domain from the previous year with no match yet, which sends
         ' the user to the mapping dialog.
         If mapasDominios.Where(Function(x) x.IDDominio = 0).Count > 0 Then
@@ -401,12 +401,12 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         End If
     End Sub
 
-    Private Sub RecebeDominios(ByVal l As List(Of GalmelioServices.CriteriosDeAvaliacao.MapeadorDeDominio))
+    Private Sub RecebeDominios(ByVal l As List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeDominio))
         Me.mapasDominios = l
     End Sub
 
     Private Sub CheckInstrumentos()
-        mapasInstrumentos = GalmelioServices.CriteriosDeAvaliacao.Service.CorrespondenciaInstrumentosUsadosNosCriteriosDeAvaliacao(idCursoSelecionado, anoLetivo - 1, anoLetivo, AplicacaoOrigem)
+        mapasInstrumentos = InovarServices.CriteriosDeAvaliacao.Service.CorrespondenciaInstrumentosUsadosNosCriteriosDeAvaliacao(idCursoSelecionado, anoLetivo - 1, anoLetivo, AplicacaoOrigem)
         ' An IDInstrumento of 0 marks an instrument still without a match.
         If mapasInstrumentos.Where(Function(x) x.IDInstrumento = 0).Count > 0 Then
             Dim jmd = New JMapearInstrumentos
@@ -418,7 +418,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         End If
     End Sub
 
-    Private Sub RecebeInstrumentos(ByVal l As List(Of GalmelioServices.CriteriosDeAvaliacao.MapeadorDeInstrumentos))
+    Private Sub RecebeInstrumentos(ByVal l As List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeInstrumentos))
         Me.mapasInstrumentos = l
         ' After the instruments are mapped, the migration goes on to copy the criteria.
         Me.MigraCriterios()
@@ -427,8 +427,8 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     Private Sub MigraCriterios()
         ' This local reads the year from the session and hides the field with the same name.
         Dim anoLetivo As Integer = SessionHelper.GetFromSession().AnoLectivo.Inteiro
-        GalmelioServices.CriteriosDeAvaliacao.Service.MigrarCriterios(idCursoSelecionado, anoLetivo - 1, anoLetivo, mapasDominios, GalmelioMais.Core.Shared.AppItem.Galmelio_Mais_Secundario, mapasInstrumentos)
-        Me.criterios = GalmelioServices.CriteriosDeAvaliacao.Service.Get(idCursoSelecionado, anoLetivo, NUMERO_DE_PERIODOS, GalmelioMais.Core.Shared.AppItem.Galmelio_Mais_Secundario)
+        InovarServices.CriteriosDeAvaliacao.Service.MigrarCriterios(idCursoSelecionado, anoLetivo - 1, anoLetivo, mapasDominios, InovarMais.Core.Shared.AppItem.Inovar_Mais_Secundario, mapasInstrumentos)
+        Me.criterios = InovarServices.CriteriosDeAvaliacao.Service.Get(idCursoSelecionado, anoLetivo, NUMERO_DE_PERIODOS, InovarMais.Core.Shared.AppItem.Inovar_Mais_Secundario)
         Me.DistintaAnosDisciplinas()
         Me.FillGridAnoDisciplina()
 
@@ -488,12 +488,12 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     End Sub
 
     Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnDeleteAll.Click
-        GalmelioServices.CriteriosDeAvaliacao.Service.DeleteAll(SessionHelper.GetFromSession().AnoLectivo.Inteiro)
+        InovarServices.CriteriosDeAvaliacao.Service.DeleteAll(SessionHelper.GetFromSession().AnoLectivo.Inteiro)
 
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        GalmelioServices.CriteriosDeAvaliacao.Service.LimpaLixo()
+        InovarServices.CriteriosDeAvaliacao.Service.LimpaLixo()
     End Sub
 
     Private Sub lblManual_LinkClicked(sender As Object, e As Gizmox.WebGUI.Forms.LinkLabelLinkClickedEventArgs) Handles lblManual.LinkClicked
@@ -508,7 +508,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
     ''' <summary>
     ''' Função para receber e criar a chave e colocar na lista dLogDominio
     ''' </summary>
-    Private Sub SetLog(adh As AnosDisciplinaHelper, Log As GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio)
+    Private Sub SetLog(adh As AnosDisciplinaHelper, Log As InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio)
 
         ' Logs are dropped when the dictionary is not yet built or the key is missing. A key
         ' matches only if all helper fields are equal.
@@ -543,13 +543,13 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
             Exit Sub
         End If
 
-        Dim AlteracaoCriteriosIO As GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios
-        Dim AlteracaoDomimioDTO As GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
+        Dim AlteracaoCriteriosIO As InovarServices.EnsinoBasico.Log.AlteracaoCriterios
+        Dim AlteracaoDomimioDTO As InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
 
-        AlteracaoCriteriosIO = New GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios
+        AlteracaoCriteriosIO = New InovarServices.EnsinoBasico.Log.AlteracaoCriterios
 
-        Dim tiposDisciplinas = GalmelioServices.CriteriosDeAvaliacao.Service.HashGruposOpcao()
-        AlteracaoDomimioDTO = New GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
+        Dim tiposDisciplinas = InovarServices.CriteriosDeAvaliacao.Service.HashGruposOpcao()
+        AlteracaoDomimioDTO = New InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
 
         With AlteracaoDomimioDTO
             .AnoLectivo = anoLetivo
@@ -566,10 +566,10 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
         ' Once written, the discipline's list is replaced with an empty one so the same entries
         ' are not logged twice.
-        AlteracaoCriteriosIO.SetLog(AlteracaoDomimioDTO, SessionHelper.GetFromSession().User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+        AlteracaoCriteriosIO.SetLog(AlteracaoDomimioDTO, SessionHelper.GetFromSession().User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
 
         ' limpar a Lista
-        dLogDisciplina(adh) = New List(Of GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio)
+        dLogDisciplina(adh) = New List(Of InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.LogDominio)
 
     End Sub
 

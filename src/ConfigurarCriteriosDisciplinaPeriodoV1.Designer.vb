@@ -1,9 +1,9 @@
-Imports BriteRix.CriteriosServices
+Imports InovarProfissionalDAL.CriteriosServices
 Imports Gizmox.WebGUI.Forms
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ConfigurarCriteriosDisciplinaPeriodoV1
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
-Imports BriteRix
-Imports BriteRix.CriteriosServices
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web
+Imports InovarProfissionalDAL
+Imports InovarProfissionalDAL.CriteriosServices
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
 
 Public Class ConfigurarCriteriosDisciplinaPeriodoV1
     Dim sCriterios As New CriteriosServices

@@ -1,14 +1,14 @@
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioServices.CriteriosDeAvaliacao
-Imports GalmelioServices.CriteriosDeAvaliacao.Models
-Imports GalmelioServices.ModelosDeInstrumentosDeAvaliacao
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Style
-Imports LandaRia.EmbeddedResources
-Imports GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
+Imports InovarServices.CriteriosDeAvaliacao
+Imports InovarServices.CriteriosDeAvaliacao.Models
+Imports InovarServices.ModelosDeInstrumentosDeAvaliacao
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Style
+Imports InovarAlunos.EmbeddedResources
+Imports InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
 Imports System.Linq
 Imports System.Collections.Generic
 
@@ -166,7 +166,7 @@ Public Class ConfigurarCriteriosDominio
                       Dim text As String = ""
                       If x.DataFim.HasValue Then
                           If x.DataInico.HasValue Then
-                              text = GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataInico, "") & " - " & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataFim, "")
+                              text = InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataInico, "") & " - " & InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataFim, "")
                           End If
                       End If
                       DGInstrumentosDeAvaliacao.Rows.Add(x.Instrumento, text)
@@ -283,8 +283,8 @@ Public Class ConfigurarCriteriosDominio
         Dim row As DataGridViewRow = DGInstrumentosDeAvaliacao.CurrentRow
         Dim instrumento As InstrumentosCriterios = TryCast(row.Tag, InstrumentosCriterios)
         Dim pp As New JSelecionarDatas()
-        pp.PopulateForm(If(instrumento.DataInico Is Nothing, "", GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataInico, "")),
-                        If(instrumento.DataFim Is Nothing, "", GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataFim, "")))
+        pp.PopulateForm(If(instrumento.DataInico Is Nothing, "", InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataInico, "")),
+                        If(instrumento.DataFim Is Nothing, "", InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataFim, "")))
         AddHandler pp.EscolheuDatas, AddressOf AtualizaData
         pp.ShowDialog()
     End Sub
@@ -299,8 +299,8 @@ Public Class ConfigurarCriteriosDominio
         instrumento.DataInico = d1
         instrumento.DataFim = d2
         Dim beforeValue As String = Utils.CString(row.Cells(dgtIntervaloDeDatas.Index).Value)
-        row.Cells(dgtIntervaloDeDatas.Index).Value = If(d1 Is Nothing, "", GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataInico, "") &
-                                                        " - " & GalmelioMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataFim, ""))
+        row.Cells(dgtIntervaloDeDatas.Index).Value = If(d1 Is Nothing, "", InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataInico, "") &
+                                                        " - " & InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(instrumento.DataFim, ""))
         SetLog(AccaoDominio.AlterarDatasInstrumento, Utils.CInteger(instrumento.CodigoIntrumento), instrumento.Instrumento,
                "de '" & beforeValue & "' para '" & Utils.CString(row.Cells(dgtIntervaloDeDatas.Index).Value) & "'")
         RaiseEvent UpdatePesos()

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
-Imports MilaLia.Core.Extensions
+Imports InovarMais.Core.Extensions
 
 Partial Public Class ConfigurarCriteriosDominioPro
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
 #Region "Constante"
 
@@ -82,7 +82,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
     ''' preenche o form
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub PopulateForm(ByVal p As LorroTix.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres, ByVal idAno As Integer, modulo As BriteRix.DAL.ModuloCurricular)
+    Public Sub PopulateForm(ByVal p As InovarDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres, ByVal idAno As Integer, modulo As InovarProfissionalDAL.DAL.ModuloCurricular)
 
         ' Holds the clicked cell between opening the weights popup and its callbacks.
         cenasDoPopUp = New Cenas
@@ -134,8 +134,8 @@ Partial Public Class ConfigurarCriteriosDominioPro
         jSelInstrumento.ShowDialog()
 
     End Sub
-    Private Sub FillDataGrid(ByVal l As List(Of LorroTix.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre))
-        dgcApagar.Image = LandaRia.EmbeddedResources.MyResources.GetIcon(LandaRia.EmbeddedResources.MyResourcesIcons.DeleteIcon24)
+    Private Sub FillDataGrid(ByVal l As List(Of InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre))
+        dgcApagar.Image = InovarAlunos.EmbeddedResources.MyResources.GetIcon(InovarAlunos.EmbeddedResources.MyResourcesIcons.DeleteIcon24)
 
         l.ForEach(
             Sub(x)
@@ -145,7 +145,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
                 ' A date range is shown only when both the start and end dates are set.
                 If x.DataFim.HasValue Then
                     If x.DataInico.HasValue Then
-                        mydate = MilaLia.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataInico) & " - " & MilaLia.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataFim)
+                        mydate = InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataInico) & " - " & InovarMais.Core.Extensions.Dates.To_ddmmyyyy_ZeroPadded(x.DataFim)
                     End If
                 End If
 
@@ -166,7 +166,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         MostrarContas()
     End Sub
 
-    Private Sub UpdateList(ByVal l As List(Of TalroZo.ModelosDeInstrumentosDeAvaliacao.Instrumento))
+    Private Sub UpdateList(ByVal l As List(Of InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
 
         l.ForEach(
             Sub(x)
@@ -186,27 +186,27 @@ Partial Public Class ConfigurarCriteriosDominioPro
                 'adiocionar indtrumento
                 p.Instrumentos.Add(nInst)
 
-                SetLog(TalroZo.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.InsertIntrumento, x.CodigoInstrumento, x.Nome)
+                SetLog(InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.InsertIntrumento, x.CodigoInstrumento, x.Nome)
             End Sub)
 
         DGInstrumentosDeAvaliacao.Update()
         RaiseEvent UpdatePesos()
     End Sub
 
-    Private Function CriaInstrumentoPeriodo(x As TalroZo.ModelosDeInstrumentosDeAvaliacao.Instrumento, numeroDePeriodos As Integer) As LorroTix.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre
+    Private Function CriaInstrumentoPeriodo(x As InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento, numeroDePeriodos As Integer) As InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre
 
 
-        Dim l As New List(Of LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
+        Dim l As New List(Of InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
 
         ' Creates one zero weight for each period from 1 to numeroDePeriodos. This panel passes
         ' Periodo, so there is a single entry.
         For x1 = 1 To numeroDePeriodos
-            l.Add(New LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre With {.Periodo = x1, .Peso = 0})
+            l.Add(New InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre With {.Periodo = x1, .Peso = 0})
         Next
 
 
         ' The code is stored as a string; ApagaLinha converts it back to an integer for the log.
-        Return New LorroTix.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre With {.CodigoIntrumento = x.CodigoInstrumento.ToString, .Instrumento = x.Nome, .AnoLetivo = x.AnoLetivo, .Pesos = l}
+        Return New InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre With {.CodigoIntrumento = x.CodigoInstrumento.ToString, .Instrumento = x.Nome, .AnoLetivo = x.AnoLetivo, .Pesos = l}
 
     End Function
 
@@ -218,8 +218,8 @@ Partial Public Class ConfigurarCriteriosDominioPro
     ''' Método que aplica o estilo customizado que define.
     ''' </summary>
     Public Sub AplyCustomStyle()
-        MilaLia.Core.Web.Style.Styler.ForceApply(Me.DGInstrumentosDeAvaliacao)
-        MilaLia.Core.Web.Style.Styler.ForceApply(Me.btnAdd)
+        InovarMais.Core.Web.Style.Styler.ForceApply(Me.DGInstrumentosDeAvaliacao)
+        InovarMais.Core.Web.Style.Styler.ForceApply(Me.btnAdd)
 
         DGInstrumentosDeAvaliacao.ColumnHeadersHeight = 50
 
@@ -273,7 +273,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         Dim index = CInt(rowIndex)
         ' The tag is read before the row is removed; afterwards the index points at another row or
         ' is out of range.
-        Dim rowInstrumento As LorroTix.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre = DGInstrumentosDeAvaliacao.Rows.Item(index).Tag
+        Dim rowInstrumento As InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre = DGInstrumentosDeAvaliacao.Rows.Item(index).Tag
 
         DGInstrumentosDeAvaliacao.Rows.RemoveAt(index)
 
@@ -281,7 +281,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         ' in step.
         p.Instrumentos.Remove(rowInstrumento)
 
-        SetLog(TalroZo.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.RemoveIntrumento, CInteger(rowInstrumento.CodigoIntrumento), rowInstrumento.Instrumento)
+        SetLog(InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.RemoveIntrumento, CInteger(rowInstrumento.CodigoIntrumento), rowInstrumento.Instrumento)
 
         RaiseEvent UpdatePesos()
 
@@ -306,7 +306,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         cenasDoPopUp.Coluna = _ColunaClicada
         cenasDoPopUp.Linha = _LinhaClicada
 
-        Dim obj As LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre = TryCast(DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna).Tag, LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
+        Dim obj As InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre = TryCast(DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna).Tag, InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
         Dim restante = p.RemaningPesoPorPeriodo(Periodo)
         Dim antigoPeso = Convert.ToDouble(obj.Peso)
 
@@ -321,10 +321,10 @@ Partial Public Class ConfigurarCriteriosDominioPro
     Private Sub AtualizaValor(ByVal valor As String)
 
         Dim newPeso As Decimal = CDec(valor)
-        Dim criterios = TalroZo.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(MilaLia.Core.Shared.AppItem.IdentorMais)
+        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.IdentorMais)
 
         Dim cell As DataGridViewCell = DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna)
-        Dim par = TryCast(cell.Tag, LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
+        Dim par = TryCast(cell.Tag, InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
 
         '' Se for em percentagem
         If criterios.Opcao = TipoDePercentagem.PesoNotaFinal Then
@@ -377,7 +377,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
     Private Sub RenderValorCelula(colIndex As Integer, rowIndex As Integer)
         Dim cell As DataGridViewCell = DGInstrumentosDeAvaliacao.Rows(rowIndex).Cells(colIndex)
 
-        Dim par As LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre = TryCast(cell.Tag, LorroTix.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
+        Dim par As InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre = TryCast(cell.Tag, InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
 
         cell.Value = FormatToShow(Convert.ToDouble(par.Peso), Convert.ToDouble(p.ConverteValorParaBasePesoDominio(par)))
         cell.ToolTipText = FormatToShowToToolTip(Convert.ToDouble(par.Peso), Convert.ToDouble(p.ConverteValorParaBasePesoDominio(par)))
@@ -511,7 +511,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
     Private Sub HandlerRemaning(ByVal valor As String)
         Dim d = CDbl(valor)
 
-        Dim criterios = TalroZo.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(MilaLia.Core.Shared.AppItem.Alunos)
+        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Alunos)
         If criterios.Opcao = TipoDePercentagem.PesoNotaFinal Then
             d = If(p.Peso = 0, 0, d * 100 / p.Peso)
         End If
@@ -532,12 +532,12 @@ Partial Public Class ConfigurarCriteriosDominioPro
 
 #Region "define logs"
 
-    Public OnGerouLog As Action(Of TalroZo.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.LogDominio)
+    Public OnGerouLog As Action(Of InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.LogDominio)
 
-    Private Sub SetLog(ByVal Accao As TalroZo.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio, ByVal CodigoInstrumento As Integer, ByVal Instrumento As String, Optional ByVal DescicaoExtra As String = "")
+    Private Sub SetLog(ByVal Accao As InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio, ByVal CodigoInstrumento As Integer, ByVal Instrumento As String, Optional ByVal DescicaoExtra As String = "")
         ' Log entries are produced only when a handler has been assigned.
         If OnGerouLog IsNot Nothing Then
-            OnGerouLog.Invoke(New TalroZo.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.LogDominio With {
+            OnGerouLog.Invoke(New InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.LogDominio With {
                           .Dominio = p.Dominio,
                           .IDDominio = p.IDDominio,
                           .TimeStamp = Now,
@@ -567,8 +567,8 @@ Partial Public Class ConfigurarCriteriosDominioPro
 #End Region
 
 
-    Private p As LorroTix.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres
-    Private modulo As BriteRix.DAL.ModuloCurricular
+    Private p As InovarDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres
+    Private modulo As InovarProfissionalDAL.DAL.ModuloCurricular
     Private idAno As Integer
 
 End Class

@@ -1,11 +1,11 @@
 Imports System.ComponentModel
 Imports Gizmox.WebGUI.Forms
 
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Extensions.Collections
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Extensions.Collections
 
-Imports GalmelioServices.EnsinoBasico
+Imports InovarServices.EnsinoBasico
 
 ''' <summary>
 ''' Owns the context menu of one grid. Items appear only once registered through

@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class ControloDeManuais
     Inherits Gizmox.WebGUI.Forms.UserControl
-    Implements GalmelioServices.IConfigureAccess
+    Implements InovarServices.IConfigureAccess
 
 #Region "Propriedades"
 
@@ -29,14 +29,14 @@ Public Class ControloDeManuais
     End Sub
 
 
-    Public ReadOnly Property Grupo As String Implements GalmelioServices.IConfigureAccess.Grupo
+    Public ReadOnly Property Grupo As String Implements InovarServices.IConfigureAccess.Grupo
         Get
             ' Access to this screen is configured under the courses menu group, named "Manuais".
             Return MenuCursos.MENU_NAME
         End Get
     End Property
 
-    Public ReadOnly Property NomeDescritivo As String Implements GalmelioServices.IConfigureAccess.NomeDescritivo
+    Public ReadOnly Property NomeDescritivo As String Implements InovarServices.IConfigureAccess.NomeDescritivo
         Get
             Return "Manuais"
         End Get

@@ -1,11 +1,11 @@
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioDal
-Imports GalmelioDal.IdentOrmModel
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Shared
-Imports LandaRia.EmbeddedResources
+Imports InovarDal
+Imports InovarDal.IdentOrmModel
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Shared
+Imports InovarAlunos.EmbeddedResources
 
 Public Class CriteriosDominioV2Modulos
     Inherits UserControlBase
@@ -43,7 +43,7 @@ Public Class CriteriosDominioV2Modulos
         myIdOrganizacao = idOrganizacao
         Me.idAno = idAno
         Me.idDominio = idDominio
-        lblDominio.Text = GalmelioServices.CriteriosDeAvaliacao.DominiosHelper.GetNomeDominio(idDominio, app)
+        lblDominio.Text = InovarServices.CriteriosDeAvaliacao.DominiosHelper.GetNomeDominio(idDominio, app)
         ' The Tag marks this total label as period 1.
         lblSumPeriodoUm.Tag = 1
         lblsSum = lblSumPeriodoUm
@@ -195,7 +195,7 @@ Public Class CriteriosDominioV2Modulos
                 DG.LastRow.Tag = crit
                 myCriterios.Add(crit)
 
-                SetLog(Accao:=GalmelioServices.EnsinoBasico.Log.
+                SetLog(Accao:=InovarServices.EnsinoBasico.Log.
                        AlteracaoCriterios.
                        DTO.AccaoDominio.Inserir, CodigoInstrumento:=crit.IDSubDominio, Instrumento:=c.Designacao)
             End If
@@ -250,7 +250,7 @@ Public Class CriteriosDominioV2Modulos
 
         MostrarContas()
 
-        SetLog(Accao:=GalmelioServices.EnsinoBasico.Log.
+        SetLog(Accao:=InovarServices.EnsinoBasico.Log.
                AlteracaoCriterios.
                DTO.AccaoDominio.Eliminar, CodigoInstrumento:=Utils.CInteger(c.IDSubDominio), Instrumento:="")
 
@@ -349,6 +349,6 @@ Public Class CriteriosDominioV2Modulos
         Public Property Linha As Integer
     End Class
 
-    Private Sub SetLog(Accao As GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.AccaoDominio, CodigoInstrumento As Integer, Instrumento As String, Optional DescicaoExtra As String = "")
+    Private Sub SetLog(Accao As InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.AccaoDominio, CodigoInstrumento As Integer, Instrumento As String, Optional DescicaoExtra As String = "")
     End Sub
 End Class

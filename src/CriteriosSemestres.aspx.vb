@@ -1,31 +1,31 @@
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
-Imports GalmelioServices.Semestres.Criterios
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Extensions.Collections
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioMais.Core.Web.Style
-Imports GalmelioServices.EnsinoBasico
+Imports InovarServices
+Imports InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
+Imports InovarServices.Semestres.Criterios
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Style
+Imports InovarServices.EnsinoBasico
 
 Partial Public Class CriteriosSemestres
-    Inherits GalmelioMais.Core.Web.UserControlBase
-    Implements GalmelioServices.IConfigureAccess
+    Inherits InovarMais.Core.Web.UserControlBase
+    Implements InovarServices.IConfigureAccess
 
     Dim sCurriculo As New CurriculosService
     Dim listaAnosDisciplinas As List(Of AnosDisciplinaHelper)
-    Dim criterios As New List(Of GalmelioDal.IdentOrmModel.CriteriosSemestre.AnosCriteriosAvaliacaoSemestres)
+    Dim criterios As New List(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosCriteriosAvaliacaoSemestres)
     Dim anoDisciplinaSelecionada As AnosDisciplinaHelper
     Dim idCursoSelecionado As Integer
     Dim dirtyWarning As New WarningOnDirty
     Dim anoLetivo As Integer
-    Dim visibilidadeDisciplinas As List(Of GalmelioServices.Semestres.Criterios.DisciplinasPauta)
+    Dim visibilidadeDisciplinas As List(Of InovarServices.Semestres.Criterios.DisciplinasPauta)
     Dim populated As Boolean = False
-    Dim mapasDominios As New List(Of GalmelioServices.Semestres.Criterios.MapeadorDeDominio)
-    Dim mapasInstrumentos As New List(Of GalmelioServices.Semestres.Criterios.MapeadorDeInstrumentos)
+    Dim mapasDominios As New List(Of InovarServices.Semestres.Criterios.MapeadorDeDominio)
+    Dim mapasInstrumentos As New List(Of InovarServices.Semestres.Criterios.MapeadorDeInstrumentos)
 
     Dim dLogDisciplina As Dictionary(Of AnosDisciplinaHelper, List(Of LogDominio))
 
@@ -55,13 +55,13 @@ Partial Public Class CriteriosSemestres
 
 #End Region
 
-    Public ReadOnly Property Grupo As String Implements GalmelioServices.IConfigureAccess.Grupo
+    Public ReadOnly Property Grupo As String Implements InovarServices.IConfigureAccess.Grupo
         Get
             Return MenuCursos.MENU_NAME
         End Get
     End Property
 
-    Public ReadOnly Property NomeDescritivo As String Implements GalmelioServices.IConfigureAccess.NomeDescritivo
+    Public ReadOnly Property NomeDescritivo As String Implements InovarServices.IConfigureAccess.NomeDescritivo
         Get
             Return "Critérios de avaliação"
         End Get
@@ -120,17 +120,17 @@ Partial Public Class CriteriosSemestres
 
         ' Only these roles can change the global weighting mode and the grid-only instruments
         ' option.
-        Me.cbxTipoPercentagem.Enabled = user.E_GALMELIO OrElse user.E_Executivo OrElse user.E_Administrador
-        Me.cbxApenasInstrumentos.Enabled = user.E_GALMELIO OrElse user.E_Executivo OrElse user.E_Administrador
+        Me.cbxTipoPercentagem.Enabled = user.E_INOVAR OrElse user.E_Executivo OrElse user.E_Administrador
+        Me.cbxApenasInstrumentos.Enabled = user.E_INOVAR OrElse user.E_Executivo OrElse user.E_Administrador
 
-        btnDeleteAll.Visible = (user.Username.ToLower = "dev_joaosilva" AndAlso user.E_GALMELIO)
+        btnDeleteAll.Visible = (user.Username.ToLower = "dev_joaosilva" AndAlso user.E_INOVAR)
 
         Dim obj As CriteriosDeAvaliacaoConfigCursos = CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.DesempenhoREF)
 
         FillCombo(obj.Opcao)
         SetCbxApenasInstrumentosGrelha(obj.ApenasIntrumentosDaGrelha)
 
-        Dim niveisEB = GalmelioServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.NiveisQueUsamNotasZeroVinte.SelectMany(Function(x) x.NiveisMisicorrespondentes)
+        Dim niveisEB = InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.NiveisQueUsamNotasZeroVinte.SelectMany(Function(x) x.NiveisMisicorrespondentes)
         Dim idNivelCursoActual As Integer = sCurriculo.DaIDNivelEnsinoPeloCurso(idCurso)
 
         ' The intervals button is hidden for courses whose level is among the levels that use 0-20
@@ -172,7 +172,7 @@ Partial Public Class CriteriosSemestres
         FillGridAnoDisciplina()
 
         If user.E_Administrador Then
-            Me.BarraImpressoesBasico1.PopulateForm({New EB208(False, True, False, False, False)}, 2025, Nothing, GalmelioServices.ModalidadeDeEnsino.TODOS, "")
+            Me.BarraImpressoesBasico1.PopulateForm({New EB208(False, True, False, False, False)}, 2025, Nothing, InovarServices.ModalidadeDeEnsino.TODOS, "")
         End If
 
         ' Dirty warnings are enabled only when there is at least one discipline to edit.
@@ -188,7 +188,7 @@ Partial Public Class CriteriosSemestres
         Dim dt As New DataTable
         dt.SetStructure
 
-        Dim niveis = GalmelioServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(SessionHelper.GetFromSession.AnoLectivo.Inteiro)
+        Dim niveis = InovarServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(SessionHelper.GetFromSession.AnoLectivo.Inteiro)
 
         niveis.Where(Function(x) x.Disponivel).ForEach(Sub(x) dt.Rows.Add(x.Id, x.Designacao))
 
@@ -198,7 +198,7 @@ Partial Public Class CriteriosSemestres
 
         Me.cmbOrganizacao.SetDataSource(dt, "Key", "Value")
 
-        Dim oEscola = niveis.Where(Function(x) x.Tipo = GalmelioDal.IdentOrmModel.Organizacao.TipoOrganizacao.Escola AndAlso x.Disponivel).FirstOrDefault()
+        Dim oEscola = niveis.Where(Function(x) x.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Escola AndAlso x.Disponivel).FirstOrDefault()
 
         ' Prefers the available organization of type Escola; otherwise the first available one is
         ' used.
@@ -235,7 +235,7 @@ Partial Public Class CriteriosSemestres
     End Sub
 
     Private Function TemCriteriosAMigrar() As Boolean
-        Return Not criterios.Where(Function(x) x.Id <> 0).Any() AndAlso GalmelioDal.DataAcessFactorys.CriteriosFactory.ExistCriteriosNoCurso(idCursoSelecionado, anoLetivo - 1, Me.cmbOrganizacao.SelectedValue, AplicacaoOrigem)
+        Return Not criterios.Where(Function(x) x.Id <> 0).Any() AndAlso InovarDal.DataAcessFactorys.CriteriosFactory.ExistCriteriosNoCurso(idCursoSelecionado, anoLetivo - 1, Me.cmbOrganizacao.SelectedValue, AplicacaoOrigem)
     End Function
 
     Private Sub DistintaAnosDisciplinas()
@@ -271,7 +271,7 @@ Partial Public Class CriteriosSemestres
 
     Private Sub FillGridAnoDisciplina()
 
-        Dim htvoGrupos = GalmelioServices.EnsinoBasico.UtilService.HashNomesGrupoOpcaoDisciplinar(listaAnosDisciplinas.Select(Function(x) x.IDGrupoOpcaoDisciplinar).Distinct)
+        Dim htvoGrupos = InovarServices.EnsinoBasico.UtilService.HashNomesGrupoOpcaoDisciplinar(listaAnosDisciplinas.Select(Function(x) x.IDGrupoOpcaoDisciplinar).Distinct)
 
         DGAnoDisciplina.Rows.Clear()
 
@@ -334,7 +334,7 @@ Partial Public Class CriteriosSemestres
                           End Sub)
     End Sub
 
-    Private Function CreateAnPopulateControl(p As GalmelioDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres, idAno As Integer) As CriteriosDominioSemestre
+    Private Function CreateAnPopulateControl(p As InovarDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres, idAno As Integer) As CriteriosDominioSemestre
 
         ' Child controls inherit this control's enabled state at creation time.
         Dim c As New CriteriosDominioSemestre() : c.SetState(Me.Enabled)
@@ -401,18 +401,18 @@ Partial Public Class CriteriosSemestres
                                                 AndAlso x.IDModulo = 0 _
                                                 AndAlso x.IDOrganizacao = Me.cmbOrganizacao.SelectedValue)
 
-        Dim auxOrganizacao As GalmelioDal.IdentOrmModel.Organizacao = GalmelioDal.DataAcessFactorys.OrganizacaoFactory.GetById(Me.cmbOrganizacao.SelectedValue)
+        Dim auxOrganizacao As InovarDal.IdentOrmModel.Organizacao = InovarDal.DataAcessFactorys.OrganizacaoFactory.GetById(Me.cmbOrganizacao.SelectedValue)
         Dim periodosMostrar As New List(Of Integer)
         ' The periods checked depend on the organization type: Escola checks 1-3, NivelEscola_3P
         ' checks 1-4 and NivelEscola_2P checks 1-2. Any other type leaves the list empty, so no
         ' check is made.
-        If auxOrganizacao.Tipo = GalmelioDal.IdentOrmModel.Organizacao.TipoOrganizacao.Escola Then periodosMostrar = {1, 2, 3}.ToList
-        If auxOrganizacao.Tipo = GalmelioDal.IdentOrmModel.Organizacao.TipoOrganizacao.NivelEscola_3P Then periodosMostrar = {1, 2, 3, 4}.ToList
-        If auxOrganizacao.Tipo = GalmelioDal.IdentOrmModel.Organizacao.TipoOrganizacao.NivelEscola_2P Then periodosMostrar = {1, 2}.ToList
+        If auxOrganizacao.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Escola Then periodosMostrar = {1, 2, 3}.ToList
+        If auxOrganizacao.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.NivelEscola_3P Then periodosMostrar = {1, 2, 3, 4}.ToList
+        If auxOrganizacao.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.NivelEscola_2P Then periodosMostrar = {1, 2}.ToList
 
         If critTocriar.Count > 0 Then
-            Dim selected As GalmelioDal.IdentOrmModel.CriteriosSemestre.AnosCriteriosAvaliacaoSemestres = critTocriar.FirstOrDefault
-            For Each dominio As GalmelioDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres In selected.Dominios
+            Dim selected As InovarDal.IdentOrmModel.CriteriosSemestre.AnosCriteriosAvaliacaoSemestres = critTocriar.FirstOrDefault
+            For Each dominio As InovarDal.IdentOrmModel.CriteriosSemestre.DominiosCriteriosAvaliacaoSemestres In selected.Dominios
                 ' Domains without instruments are not checked for the 100% total.
                 If dominio.Instrumentos.Count = 0 Then Continue For
                 For Each p In periodosMostrar
@@ -446,7 +446,7 @@ Partial Public Class CriteriosSemestres
 
         dirtyWarning.IsInEditMode = False
 
-        Dim lDisciplinasAnos As List(Of GalmelioDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig) = Service.GetDisciplinasAnosParaCopia(idCursoSelecionado, SessionHelper.GetFromSession.AnoLectivo.Inteiro, cbxShowOnlyVisible.Checked, AplicacaoOrigem)
+        Dim lDisciplinasAnos As List(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig) = Service.GetDisciplinasAnosParaCopia(idCursoSelecionado, SessionHelper.GetFromSession.AnoLectivo.Inteiro, cbxShowOnlyVisible.Checked, AplicacaoOrigem)
         ' Removes the source discipline from the targets. IDModulo is not compared here.
         lDisciplinasAnos.RemoveAll(Function(x) x.IDCurso = idCursoSelecionado AndAlso x.Fk_Disciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso x.Fk_Ano = anoDisciplinaSelecionada.IDAno AndAlso x.Fk_GrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso x.Fk_TipoDisciplina = anoDisciplinaSelecionada.IDTipoDisciplina)
 
@@ -458,7 +458,7 @@ Partial Public Class CriteriosSemestres
 
     End Sub
 
-    Private Sub CopiaParaOutrosAnosDisciplinas(l As IEnumerable(Of GalmelioDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
+    Private Sub CopiaParaOutrosAnosDisciplinas(l As IEnumerable(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
 
         ' Copies from criterios, which the save above has just reloaded.
         Service.CopyTo(criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina _
@@ -482,7 +482,7 @@ Partial Public Class CriteriosSemestres
 
         ' Runs the domain migration first. CheckDominios then looks for previous-year domains that
         ' still have no match in the current year.
-        GalmelioServices.CriteriosDeAvaliacao.DominiosHelper.ExecutaMigracaoDeDominios(idCursoSelecionado, anoLetivo, session.User.Username, UI.General.GetCallerIP(Me))
+        InovarServices.CriteriosDeAvaliacao.DominiosHelper.ExecutaMigracaoDeDominios(idCursoSelecionado, anoLetivo, session.User.Username, UI.General.GetCallerIP(Me))
 
         CheckDominios()
 
@@ -609,7 +609,7 @@ Partial Public Class CriteriosSemestres
     Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnDeleteAll.Click
 
         ' Takes only the year and organization, with no course, discipline or origin filter.
-        GalmelioDal.DataAcessFactorys.CriteriosFactory.DeleteCriterios(SessionHelper.GetFromSession.AnoLectivo.Inteiro, Me.cmbOrganizacao.SelectedValue)
+        InovarDal.DataAcessFactorys.CriteriosFactory.DeleteCriterios(SessionHelper.GetFromSession.AnoLectivo.Inteiro, Me.cmbOrganizacao.SelectedValue)
 
     End Sub
 
@@ -628,8 +628,8 @@ Partial Public Class CriteriosSemestres
         ' Nothing is written when no change was recorded for this discipline.
         If Me.dLogDisciplina Is Nothing OrElse Not Me.dLogDisciplina.ContainsKey(adh) OrElse Not Me.dLogDisciplina(adh).Any() Then Return
 
-        Dim logger As New GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios
-        Dim dLog As New GalmelioServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
+        Dim logger As New InovarServices.EnsinoBasico.Log.AlteracaoCriterios
+        Dim dLog As New InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO
         dLog.AnoLectivo = anoLetivo
         dLog.IDCurso = idCursoSelecionado
         ' Curso is left empty; only IDCurso identifies the course in the log.

@@ -1,9 +1,9 @@
-Imports MilaLia.Core.Bus
+Imports InovarMais.Core.Bus
 Imports InovarServices.AcessoMenusAlunos
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class DisciplinasLicenciatura
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
     Implements IMenuCursos
     Implements IHandle(Of Msg.MenuCursoLicenciatura.ClicouNoCurso)
 

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
-Imports LandaRia.EmbeddedResources
-Imports GalmelioDal.DALENSINOBASICO
-Imports GalmelioServices.EnsinoSecundario
-Imports GalmelioServices.EnsinoSecundario.Cursos9128
+Imports InovarAlunos.EmbeddedResources
+Imports InovarDal.DALENSINOBASICO
+Imports InovarServices.EnsinoSecundario
+Imports InovarServices.EnsinoSecundario.Cursos9128
 
 Public Class JConfigCurso
     Private myCurso As Cursos9128.CursoDTO
@@ -16,7 +16,7 @@ Public Class JConfigCurso
         myLDisciplinas = New DisciplinaCollection().Load().GetList()
         txtNome.Text = myCurso.C.Nome
         PreencheDisciplinas()
-        GalmelioMais.Core.Web.Style.Styler.ForceApply(Me)
+        InovarMais.Core.Web.Style.Styler.ForceApply(Me)
     End Sub
     Private Sub PreencheDisciplinas()
         DG.Clear()

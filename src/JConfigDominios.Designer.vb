@@ -1,8 +1,8 @@
-Imports GalmelioMais.Core.Web
-Imports GalmelioDal.DALIDENT
+Imports InovarMais.Core.Web
+Imports InovarDal.DALIDENT
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common
-Imports LandaRia.EmbeddedResources
+Imports InovarAlunos.EmbeddedResources
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JConfigDominios
     Inherits FormBase

@@ -1,8 +1,8 @@
-Imports GalmelioMais.Core.Web
-Imports GalmelioDal.DALIDENT
+Imports InovarMais.Core.Web
+Imports InovarDal.DALIDENT
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common
-Imports LandaRia.EmbeddedResources
+Imports InovarAlunos.EmbeddedResources
 
 ''' <summary>
 ''' Pop-up for one course offer's grading domains. Each grid row's Tag holds the domain object that
@@ -12,7 +12,7 @@ Public Class JConfigDominios
     Inherits FormBase
 
     Private _runAfter As Action
-    Private sDominio As New GalmelioServices.Profissional.DominiosService
+    Private sDominio As New InovarServices.Profissional.DominiosService
     Private currentDomino As DominiosParaCriteriosProfissional
     Private dirtyWarning As New WarningOnDirty
     Private numeroOferta As Integer
@@ -71,7 +71,7 @@ Public Class JConfigDominios
         End If
 
         If currentDomino IsNot Nothing Then
-            Dim emuso = GalmelioDal.DataAcessFactorys.CriteriosV2Factory.VerificaDominioEmUso(currentDomino.Pk_DominiosParaCriteriosProfissional, GalmelioMais.Core.Shared.AppItem.Gestao_do_Curso_EstruturaDescricritivaProf)
+            Dim emuso = InovarDal.DataAcessFactorys.CriteriosV2Factory.VerificaDominioEmUso(currentDomino.Pk_DominiosParaCriteriosProfissional, InovarMais.Core.Shared.AppItem.Gestao_do_Curso_EstruturaDescricritivaProf)
 
             If emuso Then
                 MyMsg.W("Não é possível eliminar este domínio porque está em uso nos critérios de avaliação.")

@@ -1,10 +1,10 @@
-Imports GalmelioDal.DALENSINOBASICO
-Imports GalmelioDal.DALIDENT
-Imports GalmelioServices.EnsinoSecundario
+Imports InovarDal.DALENSINOBASICO
+Imports InovarDal.DALIDENT
+Imports InovarServices.EnsinoSecundario
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 Public Class JConfigExame9128
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Dim sSecundario As New SecundarioService
     Dim dirtyWarning As New WarningOnDirty
@@ -20,7 +20,7 @@ Public Class JConfigExame9128
         idHab = pkHabilitacoes
         idAluno = pkAluno
 
-        Dim mSerAn As New GalmelioServices.EnsinoSecundario.MatriculaServiceNew
+        Dim mSerAn As New InovarServices.EnsinoSecundario.MatriculaServiceNew
         Dim mTurmaAtivaGetTop = mSerAn.DaTurmaPrincipalDoAlunoAnoLectivo(pkAluno, SessionHelper.GetFromSession().AnoLectivo.Inteiro)
 
         ' Warnings are off while filling, so loading values does not mark the form dirty.
@@ -57,7 +57,7 @@ Public Class JConfigExame9128
             Next
         End If
 
-        Dim mHab = New GalmelioDal.DALIDENT.HabilitacoesSecundario(idHab)
+        Dim mHab = New InovarDal.DALIDENT.HabilitacoesSecundario(idHab)
         ckbIgnorarExames.Checked = mHab.IgnorarExames
 
         dirtyWarning.SetWarningsToEnableTo(True)
@@ -88,7 +88,7 @@ Public Class JConfigExame9128
             End If
         End If
 
-        Dim mHab As New GalmelioDal.DALIDENT.HabilitacoesSecundario(idHab)
+        Dim mHab As New InovarDal.DALIDENT.HabilitacoesSecundario(idHab)
         mHab.IgnorarExames = ckbIgnorarExames.Checked
         mHab.Save()
 
@@ -98,7 +98,7 @@ Public Class JConfigExame9128
 
         ' Only the first row is used. With no row, grades are not recalculated.
         If dtTurma.Rows.Count > 0 Then ' Quando o estado da matricula é inativa n tem turma ativa
-            Dim mSec As New GalmelioServices.AvaliacaoSecundario
+            Dim mSec As New InovarServices.AvaliacaoSecundario
             mSec.CalculaEGuardaNotasMatricula(CInt(dtTurma.Rows(0)(Matricula.Columns.Pk_Matricula)),
                                               CInt(dtTurma.Rows(0)(Turma.Columns.Pk_Turma)),
                                               SessionHelper.GetFromSession().User.Nome, Me.GetCallerIP())

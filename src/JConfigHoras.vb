@@ -1,5 +1,5 @@
-Imports GalmelioProfissionalDAL
-Imports GalmelioProfissionalDAL.DALDTOs
+Imports InovarProfissionalDAL
+Imports InovarProfissionalDAL.DALDTOs
 
 Public Class JConfigHoras
 

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices.EnsinoBasico
 Imports InovarServices.DALDTOs
-Imports MilaLia.Core.Extensions
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Web
 
 Public Class JConfigurarAvaliacaoQualitativa
 
@@ -107,7 +107,7 @@ Public Class JConfigurarAvaliacaoQualitativa
             cTipoAvaliacao.Activo = CBool(row.Cells(dgtchkactivo.Index).Value)
 
             Dim m As New CurriculosService()
-            m.GravaEstadoDaNotaQualitativa(cTipoAvaliacao.PK_TipoAvaliacao, cTipoAvaliacao.Activo, SessionHelper.GetFromSession.User.Nome, MilaLia.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+            m.GravaEstadoDaNotaQualitativa(cTipoAvaliacao.PK_TipoAvaliacao, cTipoAvaliacao.Activo, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
             lblToast.ShowToast(msg2.FormatWith(If(cTipoAvaliacao.Activo, "ativada", "desativada")))
 
             Exit Sub

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
 Imports InovarServices
 Imports InovarServices.EnsinoBasico
-Imports MilaLia.Core
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core
+Imports InovarMais.Core.Web.Extensions.UI
 Imports InovarServices.DALDTOs
 Imports InovarServices.EmbeddedResources
 

@@ -1,10 +1,10 @@
 Imports System.ComponentModel
 Imports InovarServices
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Web
 Imports Gizmox.WebGUI.Forms
 
 Partial Public Class JConfigurarDisciplinaUFCDProfissional
-    Inherits MilaLia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Private sCurso As New InovarProfissionalDAL.DAL.CursoUFCDService
     Private dirtyWarning As New WarningOnDirty

@@ -1,9 +1,9 @@
-Imports GalmelioMais.Core.Web.Extensions
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico.Vocacional
+Imports InovarMais.Core.Web.Extensions
+Imports InovarServices
+Imports InovarServices.EnsinoBasico.Vocacional
 
 Friend Class JConfigurarModulosDisciplinaVocacional
-   Inherits GalmelioMais.Core.Web.UserControlBase
+   Inherits InovarMais.Core.Web.UserControlBase
 
 #Region "Declaraations"
 
@@ -105,7 +105,7 @@ Friend Class JConfigurarModulosDisciplinaVocacional
 
         Dim srvCurso As New CursoService
         Dim curSession = SessionHelper.GetFromSession()
-        Dim callerIp = GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)
+        Dim callerIp = InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)
 
         For Each r As Gizmox.WebGUI.Forms.DataGridViewRow In dg.Rows
             Dim modulo As DTOModulo
@@ -141,8 +141,8 @@ Friend Class JConfigurarModulosDisciplinaVocacional
     End Sub
 
     Private Sub btnAdd_Click(sender As System.Object, e As System.EventArgs) Handles btnAdd.Click
-        Dim srvCurr As New GalmelioServices.EnsinoBasico.CurriculosService
-        Dim srvTurma As New GalmelioServices.EnsinoBasico.TurmaService
+        Dim srvCurr As New InovarServices.EnsinoBasico.CurriculosService
+        Dim srvTurma As New InovarServices.EnsinoBasico.TurmaService
 
         Dim dalCurso = srvCurr.DaCurso(Me.pPKCurso)
         Dim anos = srvTurma.DaListaAnosEscolares(New Integer() {dalCurso.Fk_NivelEnsino})
@@ -158,7 +158,7 @@ Friend Class JConfigurarModulosDisciplinaVocacional
     End Sub
 
     Private Sub AddRow(modulo As DTOModulo)
-        Dim srvUtil As New GalmelioServices.EnsinoBasico.UtilService
+        Dim srvUtil As New InovarServices.EnsinoBasico.UtilService
         Dim curSession = SessionHelper.GetFromSession()
 
         Dim j = Me.dg.Rows.Add
@@ -220,7 +220,7 @@ Friend Class JConfigurarModulosDisciplinaVocacional
         ' user confirms.
         Dim modulo = dg.CurrentTag(Of DTOModulo)(-1)
         Dim curSession = SessionHelper.GetFromSession()
-        Dim callerIp = GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)
+        Dim callerIp = InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)
 
         ' Deletion goes to the server at once, not at Save.
         srv.ApagarModulo(modulo.Pk_MatrizModuloVocacional, curSession.User.Nome, callerIp)
@@ -248,7 +248,7 @@ Friend Class JConfigurarModulosDisciplinaVocacional
                 Return
         End Select
 
-        Dim srvUtil As New GalmelioServices.EnsinoBasico.UtilService
+        Dim srvUtil As New InovarServices.EnsinoBasico.UtilService
         Dim curSession = SessionHelper.GetFromSession()
 
         Dim ch = CDouble(Me.dg(e.ColumnIndex, e.RowIndex).Value)

@@ -1,7 +1,7 @@
-Imports GalmelioDal.DALIDENT
+Imports InovarDal.DALIDENT
 
 Public Class JCopiarAlineas
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     ' Raised when the items have been copied
     Public Event AlineasCopiadas()
@@ -37,7 +37,7 @@ Public Class JCopiarAlineas
         Dim dt As New DataTable
         UiExtensions.SetStructure(dt)
 
-        Dim lservice As New GalmelioServices.EnsinoBasico.AnoLectivoService
+        Dim lservice As New InovarServices.EnsinoBasico.AnoLectivoService
         For Each lectiveYear As AnoLectivo In lservice.DaListaAnosLectivos(ApplicationHelper.GetFromApplication.Escola.ID)
             ' The key is the year number, the same kind of value SetCurrentData passes, so
             ' preselection matches on it.
@@ -57,9 +57,9 @@ Public Class JCopiarAlineas
         Dim dt As New DataTable
         UiExtensions.SetStructure(dt)
 
-        Dim service As New GalmelioServices.GLOBAL_.UtilService
-        For Each l As GalmelioServices.DALDTOs.DTONiveisEnsino In _
-            service.DaListaNiveisEnsino(True, GalmelioServices.Culture.GetCountry = GalmelioServices.Culture.Country.Portugal, GalmelioServices.Culture.GetCountry = GalmelioServices.Culture.Country.Angola)
+        Dim service As New InovarServices.GLOBAL_.UtilService
+        For Each l As InovarServices.DALDTOs.DTONiveisEnsino In _
+            service.DaListaNiveisEnsino(True, InovarServices.Culture.GetCountry = InovarServices.Culture.Country.Portugal, InovarServices.Culture.GetCountry = InovarServices.Culture.Country.Angola)
 
 
             dt.Rows.Add(l.PK_NivelEnsino, l.Designacao)
@@ -84,7 +84,7 @@ Public Class JCopiarAlineas
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         If BadDataOn() Then Exit Sub
 
-        Dim s As New GalmelioServices.EnsinoBasico.AlineasService
+        Dim s As New InovarServices.EnsinoBasico.AlineasService
         Dim sess As SessionHelper = SessionHelper.GetFromSession()
 
         ' The source comes from the dropdowns; the destination is always the opening course's
@@ -94,7 +94,7 @@ Public Class JCopiarAlineas
             cmbNivelEnsino.GetSelectedItem(Of Integer)("Key", 0), _
             cmbAnoLectivo.GetSelectedItem(Of Integer)("Key", 0), _
             Me._pkNivelEnsino, _
-            sess.AnoLectivo.Inteiro, sess.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+            sess.AnoLectivo.Inteiro, sess.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
 
         ' Raised before DisposeHandlers, which detaches every listener; in the other order nobody
         ' would be notified.

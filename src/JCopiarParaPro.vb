@@ -1,9 +1,9 @@
 Imports System.Collections.Generic
 Imports System.Linq
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioDal.IdentOrmModel.CriteriosSemestre
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioServices.EnsinoBasico
+Imports InovarDal.IdentOrmModel.CriteriosSemestre
+Imports InovarMais.Core.Extensions
+Imports InovarServices.EnsinoBasico
 
 Public Class JCopiarParaPro
 

@@ -1,8 +1,8 @@
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Web
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico
+Imports InovarMais.Core
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarServices
+Imports InovarServices.EnsinoBasico
 Imports galnevex.PresentationHelper
 Imports galnevex.PresentationHelper.Extensions
 
@@ -13,7 +13,7 @@ Public Class JCopyParametrosEDominios
     Private vm As CopyParametrosEDominiosVM
     Private _app As AppItem = AppItem.GestaoCurricular
 
-    Public Sub Populate(app As GalmelioMais.Core.Shared.AppItem)
+    Public Sub Populate(app As InovarMais.Core.Shared.AppItem)
         ' Warnings stay off while the combos are filled, so the initial data binding does not mark
         ' the form as changed.
         dirtyWarning.SetWarningsToEnableTo(False)

@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioServices
-Imports GalmelioProfissionalDAL
-Imports GalmelioProfissionalDAL.DAL
-Imports GalmelioProfissionalDAL.DALDTOs
+Imports InovarServices
+Imports InovarProfissionalDAL
+Imports InovarProfissionalDAL.DAL
+Imports InovarProfissionalDAL.DALDTOs
 
 Public Class JCriarUFCDProfissional
 

@@ -1,6 +1,6 @@
 Imports Gizmox.WebGUI.Forms
 Imports InovarProfissionalDAL.DALDTOs
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Web
 Public Class JCriarUFCDProfissional_Escolher
 
     Private _LDTO As New List(Of DTOLinhaUFCD)

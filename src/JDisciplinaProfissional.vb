@@ -6,17 +6,17 @@ Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Forms.Office
 Imports i9.ExcelManager
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.Extensions
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioMais.Core.Extensions.Data
-Imports GalmelioProfissionalDAL
-Imports GalmelioProfissionalDAL.DAL
-Imports GalmelioProfissionalDAL.DALDTOs
-Imports GalmelioServices.GLOBAL_.Profissional
-Imports LandaRia.Commons.Const
-Imports GalmelioMais.Core
-Imports GalmelioServices.GLOBAL_
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Extensions.Data
+Imports InovarProfissionalDAL
+Imports InovarProfissionalDAL.DAL
+Imports InovarProfissionalDAL.DALDTOs
+Imports InovarServices.GLOBAL_.Profissional
+Imports InovarAlunos.Commons.Const
+Imports InovarMais.Core
+Imports InovarServices.GLOBAL_
 
 
 Public Class JDisciplinaProfissional
@@ -45,7 +45,7 @@ Public Class JDisciplinaProfissional
     Private _DisciplMatematica As Boolean = False
     Private _MostraLegendaMatematica2024 As Boolean = False
 
-    Private _confp As GalmelioServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
+    Private _confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
 
     Public Event GravouDados()
 
@@ -115,7 +115,7 @@ Public Class JDisciplinaProfissional
     ''' <summary>
     ''' Access rules are applied before loading, so DefineAcessos uses the permissions passed in.
     ''' </summary>
-    Public Sub PopulateForm(ByVal confP As GalmelioServices.AcessoMenusAlunos.ConfiguracaoDeAcesso)
+    Public Sub PopulateForm(ByVal confP As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso)
         _confp = confP
         DefineAcessos()
         Me.PopulateForm()
@@ -215,8 +215,8 @@ Public Class JDisciplinaProfissional
             ' An available configurable period of type Periodo overrides the semester setting for
             ' choosing which PLNM modules to hide.
             If (UsaSemestres) Then
-                Dim lperiodosConfig = GalmelioServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(SessionHelper.GetFromSession.AnoLectivoProfissional.AnoLectivoInteiro)
-                Dim PeriodosOk = lperiodosConfig.FirstOrDefault(Function(x) x.Tipo = GalmelioDal.IdentOrmModel.Organizacao.TipoOrganizacao.Periodo AndAlso x.Disponivel)
+                Dim lperiodosConfig = InovarServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(SessionHelper.GetFromSession.AnoLectivoProfissional.AnoLectivoInteiro)
+                Dim PeriodosOk = lperiodosConfig.FirstOrDefault(Function(x) x.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Periodo AndAlso x.Disponivel)
                 If (PeriodosOk IsNot Nothing) Then UsaSemestres = False
             End If
 
@@ -324,8 +324,8 @@ Public Class JDisciplinaProfissional
         DaTotaisHorasTempos()
 
         'aponta modulos português 2016_2017
-        If (SessionHelper.GetFromSession.User.E_GALMELIO AndAlso ID_Disciplina = 578) Then
-            ' For discipline 578 and GALMELIO users, the Portuguese modules button shows when the
+        If (SessionHelper.GetFromSession.User.E_INOVAR AndAlso ID_Disciplina = 578) Then
+            ' For discipline 578 and INOVAR users, the Portuguese modules button shows when the
             ' grid is empty, or when the check reports the modules missing.
             If (DGRegistoModulos.Rows.Count = 0) Then
                 btModulosPortugues.Visible = True
@@ -707,7 +707,7 @@ Public Class JDisciplinaProfissional
         ServicoModulo.GravaModulosDisciplinaDisponivel(ListaAGravar, Utils.ConstroiNomeUtilizadorParaLOGS(Me.GetCallerIP))
 
         If Trim(sGravaLog) <> "" Then
-            Dim sLog As New GalmelioProfissionalDAL.DAL.LogService
+            Dim sLog As New InovarProfissionalDAL.DAL.LogService
             sLog.SaveLog("ALTEROU CARGAS HORARIAS MODULOS", Me.GetCallerIP, sGravaLog, "", Nothing, Utils.ConstroiNomeUtilizadorParaLOGS(), 0)
         End If
 

@@ -2,11 +2,11 @@ Option Explicit On
 
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Shared
-Imports GalmelioServices
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioDal.DataAcessFactorys
+Imports InovarMais.Core.Shared
+Imports InovarServices
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
+Imports InovarDal.DataAcessFactorys
 
 Public Class JDominios
    Implements IConfigureAccess
@@ -138,7 +138,7 @@ Public Class JDominios
 
       Cursor = Cursors.WaitCursor
 
-      sCurriculo.ApagaAreaParametro(cDominio.Pk_AreaParametroCurriculoDisciplina, SessionHelper.GetFromSession.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+      sCurriculo.ApagaAreaParametro(cDominio.Pk_AreaParametroCurriculoDisciplina, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
       ' The domain's criteria are deleted right after the domain itself.
       CriteriosFactory.DeleteCriteriosDoDominio(cDominio.Pk_AreaParametroCurriculoDisciplina)
       ' The current row is removed, which must be the row whose Tag was stored in cDominio.
@@ -206,7 +206,7 @@ Public Class JDominios
    End Sub
 
    Private Sub SaveDominios()
-      sCurriculo.GravaAreaParametro(ApplicationHelper.GetFromApplication.Escola.ID, lToSave, SessionHelper.GetFromSession.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+      sCurriculo.GravaAreaParametro(ApplicationHelper.GetFromApplication.Escola.ID, lToSave, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
       RaiseEvent GravouDados()
 
       ' Handlers are removed first, so the GravouDados raised again in FormClosing reaches no

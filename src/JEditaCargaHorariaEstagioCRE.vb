@@ -1,4 +1,4 @@
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Partial Friend Class JEditaCargaHorariaEstagioCRE
 

@@ -1,7 +1,7 @@
-Imports GalmelioDal.DALENSINOBASICO
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Extensions
+Imports InovarDal.DALENSINOBASICO
+Imports InovarServices.EnsinoBasico
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Extensions
 Imports Gizmox.WebGUI.Forms
 
 Public Class JEditaCategoriaSubCategoria
@@ -131,7 +131,7 @@ Public Class JEditaCategoriaSubCategoria
 
         Dim service As CurriculosService = New CurriculosServiceNovoLayout
         ' The shown texts are saved, not the keys.
-        service.GravaCategoriaESubCategoria(pkMatrizCurricular, txtCategoria, txtSubCategoria, SessionHelper.GetFromSession.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+        service.GravaCategoriaESubCategoria(pkMatrizCurricular, txtCategoria, txtSubCategoria, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
 
         Cursor = Cursors.Default
 

@@ -1,13 +1,13 @@
-Imports GalmelioDAL
-Imports GalmelioMais.Core.Web
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioServices.DALDTOs
+Imports InovarDal
+Imports InovarMais.Core.Web
+Imports InovarServices
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.DALDTOs
 
 Public Class JEditarContratoCurso
     Inherits FormBase
 
-    Dim scnl As New GalmelioServices.EnsinoBasico.CurriculosServiceNovoLayout
+    Dim scnl As New InovarServices.EnsinoBasico.CurriculosServiceNovoLayout
     Dim pkCurso As Integer
     Dim pkClausula As Integer
     Dim dirtyWarning As New WarningOnDirty()

@@ -1,24 +1,24 @@
 Imports System.ComponentModel
-Imports LandaRia.Commons
-Imports LandaRia.GestaoCurricular
-Imports GalmelioDal.DALIDENT
-Imports GalmelioDal.DALMISI
-Imports GalmelioMais
-Imports GalmelioMais.Constantes
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Extensions
-Imports GalmelioMais.Core.Shared
-Imports GalmelioMais.Core.Web
-Imports GalmelioProfissionalDAL.DAL
-Imports GalmelioProfissionalDAL.DALDTOs
-Imports GalmelioServices.AcessoMenusAlunos
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioServices.GLOBAL_
+Imports InovarAlunos.Commons
+Imports InovarAlunos.GestaoCurricular
+Imports InovarDal.DALIDENT
+Imports InovarDal.DALMISI
+Imports InovarMais
+Imports InovarMais.Constantes
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarProfissionalDAL.DAL
+Imports InovarProfissionalDAL.DALDTOs
+Imports InovarServices.AcessoMenusAlunos
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.GLOBAL_
 Imports System.IO
 Imports GUICaracterizacao
 Imports Gizmox.WebGUI.Forms.Office
-Imports LandaRia.ExportacaoIGEFE
+Imports InovarAlunos.ExportacaoIGEFE
 Imports CrystalDecisions.Shared
 Imports Gizmox.WebGUI.Forms
 
@@ -218,7 +218,7 @@ Public Class JEditarContratoCursoProfissional
 
 	Private Sub btP022_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btP022.Click
 
-		If SessionHelper.GetFromSession.User.E_GALMELIO = True Then Exit Sub
+		If SessionHelper.GetFromSession.User.E_INOVAR = True Then Exit Sub
 
 		If DGEditarContrato.Rows.Count = 0 Then
 			MyMsg.W("Ainda não existe contrato para este curso.", "Impressões")
@@ -246,7 +246,7 @@ Public Class JEditarContratoCursoProfissional
 
 	Private Function ImprimeMapa022(IDAluno As Integer) As Stream
 
-		Dim svtl As New GalmelioProfissionalDAL.DAL.UtilService
+		Dim svtl As New InovarProfissionalDAL.DAL.UtilService
 		Dim svip As New ImpressoesService
 		Dim svm As New MatriculaService
 
@@ -284,7 +284,7 @@ Public Class JEditarContratoCursoProfissional
 		If matric.DataInicioContratoHasValue Then
 
 			DiaData = svtl.PorExtenso2(matric.DataInicioContrato.Day)
-			MesData = GalmelioProfissionalDAL.DAL.UtilService.DaNomeMes(matric.DataInicioContrato.Month, False, False)
+			MesData = InovarProfissionalDAL.DAL.UtilService.DaNomeMes(matric.DataInicioContrato.Month, False, False)
 			AnoData = svtl.PorExtenso2(matric.DataInicioContrato.Year)
 		End If
 
@@ -345,7 +345,7 @@ Public Class JEditarContratoCursoProfissional
 		Morada2 = aluno.Residencia
 
 		Dim codfreg As String = Mid(svtl.DaCodFreguesia(svtl.TryGetValue(aluno.Id_Naturalidade, 0)), 1, 4)
-		Dim ets As New GalmelioServices.GLOBAL_.UtilService
+		Dim ets As New InovarServices.GLOBAL_.UtilService
 		Concelho = ets.DaConcelho(codfreg).Concelho
 
 		Dim report As Stream = P022.GetReportAsStream(tabelaReport, DiaData, MesData, AnoData, aluno.Nome, Morada, TipoDIdent, DocId_Num, ExportFormatType.PortableDocFormat, DocIdNrFContribuinte, DocIdNrCC, DocIdFilMae, DocIdFilPai, DocIdValidade, DocId, Morada2, Concelho, dadosaluno.Naturalidade.Estrangeiro, NacionalidadePortuguesa)

@@ -1,11 +1,11 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioMais.Core.Web
-Imports GalmelioProfissionalDAL.DAL
-Imports GalmelioProfissionalDAL.DALDTOs
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web
+Imports InovarProfissionalDAL.DAL
+Imports InovarProfissionalDAL.DALDTOs
 
 
-Public Class JEditarDisciplinaProfissional : Inherits GalmelioMais.Core.Web.FormBase
+Public Class JEditarDisciplinaProfissional : Inherits InovarMais.Core.Web.FormBase
 
 
     Private sCurso As New CursoService()

@@ -1,4 +1,4 @@
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JEditarPortariaCursoProfissional : Inherits Gizmox.WebGUI.Forms.UserControl : Implements JInsereCurso.I
 
@@ -15,7 +15,7 @@ Public Class JEditarPortariaCursoProfissional : Inherits Gizmox.WebGUI.Forms.Use
     Public Sub PopulateForm(nivelEnsinoId As Integer, cursoId As Integer, nome As String) Implements JInsereCurso.I.PopulateForm
         pCursoId = cursoId
 
-        Dim sCurso = New GalmelioProfissionalDAL.DAL.CursoService
+        Dim sCurso = New InovarProfissionalDAL.DAL.CursoService
         txtCurso.Text = sCurso.GetNomeCurso(pCursoId)
         txtPortaria.Text = sCurso.DaPortariaCursoPelaTurma(_idTurma, pCursoId)
 
@@ -24,7 +24,7 @@ Public Class JEditarPortariaCursoProfissional : Inherits Gizmox.WebGUI.Forms.Use
         Dim iEditar As Boolean = True
         ' Each flag is compared with True, so the ordinance box stays enabled if any one of the
         ' three flags is set.
-        If iEditar <> oSessaoDirector.E_GALMELIO _
+        If iEditar <> oSessaoDirector.E_INOVAR _
             AndAlso iEditar <> oSessaoDirector.E_Administrador _
             AndAlso iEditar <> oSessaoDirector.E_CoordenadorProfissinal Then
             '' Um Coordenador SO pode aceder a funcionalidade se for Profissional
@@ -34,7 +34,7 @@ Public Class JEditarPortariaCursoProfissional : Inherits Gizmox.WebGUI.Forms.Use
     End Sub
 
     Public Sub Save() Implements JInsereCurso.I.Save
-        Dim sCurso = New GalmelioProfissionalDAL.DAL.CursoService
+        Dim sCurso = New InovarProfissionalDAL.DAL.CursoService
         sCurso.UpdatePortariaCurso(pCursoId, _idTurma, txtPortaria.Text, General.GetCallerIP(Me), ConstroiNomeUtilizadorParaLOGS(General.GetCallerIP(Me)))
 
         ' Raised only after the update call returns.

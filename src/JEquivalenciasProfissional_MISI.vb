@@ -2,14 +2,14 @@ Imports System.ComponentModel
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms
-Imports LandaRia.EmbeddedResources
-Imports LorroTix
-Imports MilaLia.Core.Web
-Imports MilaLia.Core.Web.Extensions.UI
-Imports TalroZo.DALDTOs
-Imports TalroZo.EnsinoBasico
-Imports TalroZo.GLOBAL_
-Imports TalroZo.GLOBAL_.MISI
+Imports InovarAlunos.EmbeddedResources
+Imports InovarDal
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.GLOBAL_
+Imports InovarServices.GLOBAL_.MISI
 
 ''' <summary>
 ''' Popup that links each subject of a class, or of the profissional list, to a MISI subject code.
@@ -23,7 +23,7 @@ Public Class JEquivalenciasProfissional_MISI
     ''' Holds the grid rows collected by btGravar_Click and the subjects whose link changed. Both
     ''' are kept as fields because the save itself runs later, in the Yes/No callbacks.
     ''' </summary>
-    Dim ServicoMISI As New Global.TalroZo.GLOBAL_.MISIService
+    Dim ServicoMISI As New Global.InovarServices.GLOBAL_.MISIService
     Dim Inicio As Boolean = True
     Dim dirtyWarning As New WarningOnDirty
     Dim ListaParaPerguntarMesmaEquiv As New Dictionary(Of Integer, String)
@@ -270,7 +270,7 @@ Public Class JEquivalenciasProfissional_MISI
         ' Falls back to 0 when no class is selected, which is always the case in profissional mode
         ' since the combo stays empty.
         Dim idTurma As Integer = cmbTurma.GetSelectedItem(Of Integer)("ID", 0)
-        Dim ServicoTurma As New Global.TalroZo.EnsinoBasico.TurmaService
+        Dim ServicoTurma As New Global.InovarServices.EnsinoBasico.TurmaService
 
         Dim hasArticuladoIntegrado As Boolean = ServicoTurma.VerificaSeTurmaTemAlunosNoEnsinoArticuladoIntegrado(idTurma)
         pnlCursosArtisticos.Visible = hasArticuladoIntegrado
@@ -381,7 +381,7 @@ Public Class JEquivalenciasProfissional_MISI
             GravaDadosSemEquiv()
         End If
 
-        Dim s As New Global.TalroZo.EnsinoBasico.TurmaServiceNovoLayout
+        Dim s As New Global.InovarServices.EnsinoBasico.TurmaServiceNovoLayout
         Dim AnosTurma As Dictionary(Of NivelEnsino, Boolean) = s.VerificaAnoTurmaPelaTurma(idTurma)
 
         Dim TemVocacional As Boolean = AnosTurma(NivelEnsino.Vocacional)
@@ -390,7 +390,7 @@ Public Class JEquivalenciasProfissional_MISI
             ' An empty selection converts to 0 under late binding, and that value is saved as the
             ' area.
             Dim AreaFormacaoVocSec As Integer = cmbVocSec.SelectedValue
-            Dim serv As New Global.TalroZo.GLOBAL_.UtilService
+            Dim serv As New Global.InovarServices.GLOBAL_.UtilService
             serv.SetAreaFormacaoVocSecundario(idTurma, AreaFormacaoVocSec, ss.User.Username)
 
         End If

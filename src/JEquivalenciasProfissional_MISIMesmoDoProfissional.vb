@@ -1,7 +1,7 @@
 Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
-    Dim ServicoMISI As New GalmelioProfissionalDAL.DAL.MISIService
+    Dim ServicoMISI As New InovarProfissionalDAL.DAL.MISIService
     Dim dirtyWarning As New WarningOnDirty
 
     '' listas de trabalho
@@ -10,13 +10,13 @@ Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
     '' Datatables de trabalho
     Dim _dtDisciplinasMISI As New DataTable
 
-    Private _iconPesquisar As Gizmox.WebGUI.Common.Resources.AssemblyResourceHandle = LandaRia.EmbeddedResources.MyResources.GetIcon(LandaRia.EmbeddedResources.MyResourcesIcons.view_16x16)
+    Private _iconPesquisar As Gizmox.WebGUI.Common.Resources.AssemblyResourceHandle = InovarAlunos.EmbeddedResources.MyResources.GetIcon(InovarAlunos.EmbeddedResources.MyResourcesIcons.view_16x16)
 
     <System.ComponentModel.Browsable(False)> _
     Public Property MostraTodasAsDisciplinas() As Boolean
 
     <System.ComponentModel.Browsable(False)> _
-    Public Property ListaDisciplinasEquiv() As System.Collections.Generic.List(Of GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
+    Public Property ListaDisciplinasEquiv() As System.Collections.Generic.List(Of InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
 
 #Region "PreencheTabela"
     Private Sub PreencheComboDisciplinasMISI()
@@ -40,8 +40,8 @@ Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
 
     Private Sub DGEquivalenciasMISI_CellDoubleClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGEquivalenciasMISI.CellDoubleClick
         If DGEquivalenciasMISI.CurrentRow IsNot Nothing AndAlso e.ColumnIndex = dgtParametro.Index Then
-            Dim DtoEquivMISI As GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI = _
-                DirectCast(DGEquivalenciasMISI.CurrentRow.Tag, GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
+            Dim DtoEquivMISI As InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI = _
+                DirectCast(DGEquivalenciasMISI.CurrentRow.Tag, InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
 
             ' The check uses the Cod_ME loaded into the Tag, not the code now chosen in the combo,
             ' so changing the combo does not enable or disable this editor.
@@ -106,11 +106,11 @@ Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
     Private Sub btGravar_Click(sender As Object, e As EventArgs) Handles btGravar.Click
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
 
-        Dim NovaListaEquiv As New System.Collections.Generic.List(Of GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
+        Dim NovaListaEquiv As New System.Collections.Generic.List(Of InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
         
         For Each Row As Gizmox.WebGUI.Forms.DataGridViewRow In Me.DGEquivalenciasMISI.Rows
-            Dim OldEq As GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI = _
-                DirectCast(Row.Tag, GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
+            Dim OldEq As InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI = _
+                DirectCast(Row.Tag, InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI)
 
             ' CInt turns the placeholder value, or an empty cell, into 0.
             Dim CodDisciplinaMISI As Integer = CInt(Row.Cells(Me.dgcmbDisciplinasMISI.Index).Value)
@@ -119,7 +119,7 @@ Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
 
             ' Only PK, chosen code, parameter and the flag from the loaded DTO are sent; the name
             ' is passed empty.
-            NovaListaEquiv.Add(New GalmelioProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI(OldEq.PK_Disciplina, "", CodDisciplinaMISI, Parametro, OldEq._PassouAPoderMexer))
+            NovaListaEquiv.Add(New InovarProfissionalDAL.DALDTOs.DTOEquivalenciaDisciplinasMISI(OldEq.PK_Disciplina, "", CodDisciplinaMISI, Parametro, OldEq._PassouAPoderMexer))
         Next
 
         Dim User As String = ApplicationHelper.GetFromApplication.Config_profissional.LogUtilizadorIP

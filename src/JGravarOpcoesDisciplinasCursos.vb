@@ -2,10 +2,10 @@ Option Strict On
 Option Explicit On
 Option Infer Off
 
-Imports MilaLia.Core
-Imports MilaLia.Core.Extensions
-Imports TalroZo.DALDTOs
-Imports TalroZo.EnsinoBasico
+Imports InovarMais.Core
+Imports InovarMais.Core.Extensions
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
 
 Public Class JGravarOpcoesDisciplinasCursos
 

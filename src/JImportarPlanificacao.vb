@@ -1,7 +1,7 @@
 Imports i9.ExcelManager
-Imports GalmelioMais.Core.Extensions.Data
+Imports InovarMais.Core.Extensions.Data
 Imports Microsoft.VisualBasic.FileIO
-Imports GalmelioServices.DALDTOs
+Imports InovarServices.DALDTOs
 
 Public Class JImportarPlanificacao
     ''' <summary>
@@ -252,7 +252,7 @@ Public Class JImportarPlanificacao
 
         ' Every row is built from _planificacaoBase, so PopulateForm must have run before a file
         ' is chosen.
-        Dim novo = GalmelioMais.Core.Extensions.Objects.DeepClone(_planificacaoBase)
+        Dim novo = InovarMais.Core.Extensions.Objects.DeepClone(_planificacaoBase)
         novo.NumeroOrdem = numeroOrdem
         novo.Conteudo = conteudo
         novo.SubConteudo = subConteudo

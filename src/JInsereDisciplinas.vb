@@ -1,12 +1,12 @@
-Imports TalroZo.EnsinoBasico
-Imports TalroZo.EnsinoBasico.MatrizCurricular.Curso
-Imports TalroZo.EnsinoBasico.MatrizCurricular.Curso.DTO
-Imports MilaLia.Core.Extensions.Enums
-Imports MilaLia.Core.Web.Extensions.UI
-Imports MilaLia.Core.Web.Extensions.UI.WarningOnDirty
-Imports MilaLia.Core.Extensions.Collections
-Imports MilaLia.Core.Extensions.StringExt
-Imports MilaLia.Core.Web
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.EnsinoBasico.MatrizCurricular.Curso
+Imports InovarServices.EnsinoBasico.MatrizCurricular.Curso.DTO
+Imports InovarMais.Core.Extensions.Enums
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI.WarningOnDirty
+Imports InovarMais.Core.Extensions.Collections
+Imports InovarMais.Core.Extensions.StringExt
+Imports InovarMais.Core.Web
 
 Public Class JInsereDisciplinas
 
@@ -17,13 +17,13 @@ Public Class JInsereDisciplinas
 #End Region
 
 #Region "Variables"
-    Private pNivelDaTurma As Dictionary(Of TalroZo.EnsinoBasico.NivelEnsino, Boolean)
+    Private pNivelDaTurma As Dictionary(Of InovarServices.EnsinoBasico.NivelEnsino, Boolean)
     Private pPkCurso As Integer
     Private codigoInternoCurso As Integer
     ''' <summary>
     ''' These are the subjects the course can still take. Each search rebuilds the list from here.
     ''' </summary>
-    Private _ListaDisciplinas As New List(Of TalroZo.EnsinoBasico.MatrizCurricular.Curso.DTO.MatrizCurso)
+    Private _ListaDisciplinas As New List(Of InovarServices.EnsinoBasico.MatrizCurricular.Curso.DTO.MatrizCurso)
 
     Dim dirtyWarning As New WarningOnDirty
 
@@ -37,19 +37,19 @@ Public Class JInsereDisciplinas
         ' pNivelDaTurma must hold a key for each level tested here, or the indexer throws. CEF is
         ' tested first, so it wins when several flags are true. The same order is repeated in
         ' PreencheCategoria.
-        If pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
+        If pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
             lblCategoria.SetFormatText("Categoria")
             pnlCategoria.Visible = True
             Return True
 
-        ElseIf pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Formacao) Then
+        ElseIf pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Formacao) Then
             lblCategoria.SetFormatText("Formação")
             pnlCategoria.Visible = True
             lblSubCategoria.Visible = False
             cmbSubCategoria.Visible = False
             Return True
 
-        ElseIf pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Ensino_Profissional) Then
+        ElseIf pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Ensino_Profissional) Then
             lblCategoria.SetFormatText("Componente")
             pnlCategoria.Visible = True
             lblSubCategoria.Visible = False
@@ -67,13 +67,13 @@ Public Class JInsereDisciplinas
 
     Private Sub PreencheCategoria()
         Dim source As New Dictionary(Of Integer, String)
-        If pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
+        If pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
             source = GetSourceForCategoriaCEF()
 
-        ElseIf pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Formacao) Then
+        ElseIf pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Formacao) Then
             source = GetSourceForCategoriaAngola()
 
-        ElseIf pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Ensino_Profissional) Then
+        ElseIf pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Ensino_Profissional) Then
             source = GetSourceForCategoriaProfissionalizante()
         Else
             Exit Sub
@@ -87,16 +87,16 @@ Public Class JInsereDisciplinas
     End Sub
 
     Private Function GetSourceForCategoriaCEF() As Dictionary(Of Integer, String)
-        Dim listaCategorias As Dictionary(Of TalroZo.EnsinoBasico.ComponenteCEF, List(Of String)) = New TalroZo.EnsinoBasico.CurriculosServiceNovoLayout().DaListaCategoriasESubCategoriasCEF(codigoInternoCurso)
+        Dim listaCategorias As Dictionary(Of InovarServices.EnsinoBasico.ComponenteCEF, List(Of String)) = New InovarServices.EnsinoBasico.CurriculosServiceNovoLayout().DaListaCategoriasESubCategoriasCEF(codigoInternoCurso)
         ' COTR is never offered as a CEF category.
-        Dim listaCEFFiltrada = listaCategorias.Where(Function(x) x.Key <> TalroZo.EnsinoBasico.ComponenteCEF.COTR)
+        Dim listaCEFFiltrada = listaCategorias.Where(Function(x) x.Key <> InovarServices.EnsinoBasico.ComponenteCEF.COTR)
         Dim source As Dictionary(Of Integer, String) = listaCEFFiltrada.ToDictionary(Function(k) CInt(k.Key), Function(v) v.Key.GetDescription())
         Return source
     End Function
 
     Private Function GetSourceForCategoriaAngola() As Dictionary(Of Integer, String)
         Dim source As New Dictionary(Of Integer, String)
-        For Each item As TalroZo.EnsinoBasico.ComponentAngola In [Enum].GetValues(GetType(TalroZo.EnsinoBasico.ComponentAngola))
+        For Each item As InovarServices.EnsinoBasico.ComponentAngola In [Enum].GetValues(GetType(InovarServices.EnsinoBasico.ComponentAngola))
             source(CInt(item)) = item.GetDescription
         Next
         Return source
@@ -104,7 +104,7 @@ Public Class JInsereDisciplinas
 
     Private Function GetSourceForCategoriaProfissionalizante() As Dictionary(Of Integer, String)
         Dim source As New Dictionary(Of Integer, String)
-        For Each item As TalroZo.Acores.Profissionalizante.Enums.Componentes In [Enum].GetValues(GetType(TalroZo.Acores.Profissionalizante.Enums.Componentes))
+        For Each item As InovarServices.Acores.Profissionalizante.Enums.Componentes In [Enum].GetValues(GetType(InovarServices.Acores.Profissionalizante.Enums.Componentes))
             source(CInt(item)) = item.GetDescription
         Next
 
@@ -116,10 +116,10 @@ Public Class JInsereDisciplinas
 
         Dim listaSubCategoriasDaCategoria As New List(Of String)
 
-        If pNivelDaTurma(TalroZo.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
+        If pNivelDaTurma(InovarServices.EnsinoBasico.NivelEnsino.Ensino_CEF) Then
             ' With no selection the key falls back to 0, which is then cast to ComponenteCEF.
-            Dim categoriaCEF As TalroZo.EnsinoBasico.ComponenteCEF = CType(cmbCategoria.GetSelectedItem(Of Integer)("key", 0), TalroZo.EnsinoBasico.ComponenteCEF)
-            Dim listaCategorias As Dictionary(Of TalroZo.EnsinoBasico.ComponenteCEF, List(Of String)) = New TalroZo.EnsinoBasico.CurriculosServiceNovoLayout().DaListaCategoriasESubCategoriasCEF(codigoInternoCurso)
+            Dim categoriaCEF As InovarServices.EnsinoBasico.ComponenteCEF = CType(cmbCategoria.GetSelectedItem(Of Integer)("key", 0), InovarServices.EnsinoBasico.ComponenteCEF)
+            Dim listaCategorias As Dictionary(Of InovarServices.EnsinoBasico.ComponenteCEF, List(Of String)) = New InovarServices.EnsinoBasico.CurriculosServiceNovoLayout().DaListaCategoriasESubCategoriasCEF(codigoInternoCurso)
             listaSubCategoriasDaCategoria = listaCategorias.Try(categoriaCEF, New List(Of String))
 
             For Each subCategoria As String In listaSubCategoriasDaCategoria
@@ -142,14 +142,14 @@ Public Class JInsereDisciplinas
 
     Public Sub PopulateForm(ByVal pkCurso As Integer)
         Me.pPkCurso = pkCurso
-        Me.codigoInternoCurso = TalroZo.EnsinoBasico.CurriculosService.GetCodigoInternoCurso(pkCurso)
+        Me.codigoInternoCurso = InovarServices.EnsinoBasico.CurriculosService.GetCodigoInternoCurso(pkCurso)
 
         ' Dirty warnings stay off while the form is filled and are turned back on only at the end
         ' of PopulateForm.
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
 
-        Dim turmaSrv As New TalroZo.EnsinoBasico.TurmaServiceNovoLayout
+        Dim turmaSrv As New InovarServices.EnsinoBasico.TurmaServiceNovoLayout
         pNivelDaTurma = turmaSrv.VerificaNivelPeloCurso(pkCurso)
 
         ' MostaComponentes must run before PreencheCategoria and after pNivelDaTurma is set. Both
@@ -157,7 +157,7 @@ Public Class JInsereDisciplinas
         MostaComponentes()
         PreencheCategoria()
 
-        Dim mcSrv As New TalroZo.EnsinoBasico.MatrizCurricular.Curso.Service("")
+        Dim mcSrv As New InovarServices.EnsinoBasico.MatrizCurricular.Curso.Service("")
         Me._ListaDisciplinas = mcSrv.ListarDisciplinasPossiveisAdicionarAoCurso(pPkCurso).ToList
 
         PreencheListaNovasDisciplinas()
@@ -200,7 +200,7 @@ Public Class JInsereDisciplinas
             End If
         End If
 
-        Dim lstDisciplinasDaMatrizCurricular As New List(Of TalroZo.EnsinoBasico.MatrizCurricular.Curso.DTO.MatrizCurso)
+        Dim lstDisciplinasDaMatrizCurricular As New List(Of InovarServices.EnsinoBasico.MatrizCurricular.Curso.DTO.MatrizCurso)
         ' Items are DataRowViews over the table built in PreencheListaNovasDisciplinas. Only rows
         ' that pass the current search filter can be checked and saved.
         For i As Integer = 0 To lstDisciplinas.Items.Count - 1
@@ -221,7 +221,7 @@ Public Class JInsereDisciplinas
         Dim service As New Service(SessionHelper.GetFromSession.User.Nome, Extensions.UI.General.GetCallerIP(Me))
 
         ' Only Cabo Verde sends an assessment type. Every other country sends Nothing.
-        If TalroZo.Culture.GetCountry = TalroZo.Culture.Country.Cabo_Verde Then
+        If InovarServices.Culture.GetCountry = InovarServices.Culture.Country.Cabo_Verde Then
             service.GravarNovasDisciplinasNoCurso(lstDisciplinasDaMatrizCurricular, pPkCurso, TipoAvaliacao.CabVerde, Componente, SubCategoria)
         Else
             service.GravarNovasDisciplinasNoCurso(lstDisciplinasDaMatrizCurricular, pPkCurso, Nothing, Componente, SubCategoria)
@@ -315,7 +315,7 @@ Public Class JInsereDisciplinas
     Private Sub ApagaDisciplina()
         Dim idDisciplina As Integer = lstDisciplinas.GetSelectedItem(Of Integer)("PK_Disciplina", 0)
 
-        Dim s As New TalroZo.EnsinoBasico.CurriculosService
+        Dim s As New InovarServices.EnsinoBasico.CurriculosService
         s.ApagaDisciplinaInseridaPelaEscola(idDisciplina, _
                                             SessionHelper.GetFromSession.User.Nome, Extensions.UI.General.GetCallerIP(Me))
 

@@ -1,15 +1,15 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioServices.EnsinoBasico.DataHelpers
-Imports GalmelioServices.EnsinoBasico.Vocacional
-Imports GalmelioServices.EnsinoBasico.Vocacional.Enums
-Imports GalmelioMais.Core.Web.Extensions
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioMais.Core.Web.MessageBoxHelper
-Imports GalmelioMais.Core.Web.MessageExtensions
-Imports GalmelioMais.Core.Web.SimpleCSharpEmu
+Imports InovarMais.Core.Web
+Imports InovarServices
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.EnsinoBasico.DataHelpers
+Imports InovarServices.EnsinoBasico.Vocacional
+Imports InovarServices.EnsinoBasico.Vocacional.Enums
+Imports InovarMais.Core.Web.Extensions
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.MessageBoxHelper
+Imports InovarMais.Core.Web.MessageExtensions
+Imports InovarMais.Core.Web.SimpleCSharpEmu
 
 ''' <summary>
 ''' Pop-up that binds the subjects available to one course, saves the checked ones with a component

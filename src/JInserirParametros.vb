@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioServices
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.EnsinoBasico
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarServices
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
 
 Public Class JInserirParametros
 
@@ -75,7 +75,7 @@ Public Class JInserirParametros
         Me.dto.FK_AreaParametroCurriculoDisciplina = CInt(Me.cbxDominio.SelectedValue)
         Me.dto.OrdemParametro = CInt(Me.txtOrdem.Text)
 
-        Dim sParametros = New GalmelioServices.EnsinoBasico.ParametroAvaliacaoService
+        Dim sParametros = New InovarServices.EnsinoBasico.ParametroAvaliacaoService
         ' The DTO returned by the save replaces the local one, so the event passes on the stored
         ' values.
         Me.dto = sCurriculoBasico.GravaParametro(Me.dto, SessionHelper.GetFromSession.User.Nome, GetCallerIP(Me))

@@ -1,6 +1,6 @@
-Imports LorroTix.P_Letivo
-Imports TalroZo
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarDal.P_Letivo
+Imports InovarServices
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JInserirPesos
     Public Event InserirIntervalo(ByVal coluna As Integer, ByVal linha As Integer, ByVal valor As String, ByVal nextLinhaIndex As Integer)

@@ -2,10 +2,10 @@ Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms.Extension
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JInserirPesosDecimaisComCasasDecimais
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event InserirIntervalo(coluna As Integer, linha As Integer, valor As String, nextLinhaIndex As Integer)
     Public Event RemoveCores(coluna As Integer)

@@ -1,6 +1,6 @@
-Imports LorroTix.P_Letivo
-Imports MilaLia.Core.Web.Extensions.UI
-Imports TalroZo.Semestres.Criterios
+Imports InovarDal.P_Letivo
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarServices.Semestres.Criterios
 
 Public Class JInserirPesosEspecial
 
@@ -11,7 +11,7 @@ Public Class JInserirPesosEspecial
 
     Public Sub PopulateForm()
 
-        Dim criteriosCursos As CriteriosDeAvaliacaoConfigCursos = CriteriosDeAvaliacaoConfigCursosService.Get(MilaLia.Core.Shared.AppItem.Alunos)
+        Dim criteriosCursos As CriteriosDeAvaliacaoConfigCursos = CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Alunos)
 
         ' Opcao 0 labels the weight as a share of the domain; any other value labels it as a share
         ' of the final grade.

@@ -1,9 +1,9 @@
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Forms.Extension
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web.Extensions.UI
 
 Public Class JInserirPesosRestantes
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Public Event InserirValor(valor As Double)
     Public Property MaxValor As Double

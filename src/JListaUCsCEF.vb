@@ -2,13 +2,13 @@ Imports System.Drawing
 
 Imports Gizmox.WebGUI.Forms
 
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core
+Imports InovarMais.Core.Web
 
-Imports GalmelioServices
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioServices.Formacoes
+Imports InovarServices
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
+Imports InovarServices.Formacoes
 
 ''' <summary>
 ''' Pop-up listing every UC. Ticks survive between searches, and codes already added elsewhere

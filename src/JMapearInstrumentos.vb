@@ -5,7 +5,7 @@ Imports InovarServices.CriteriosDeAvaliacao
 Imports InovarServices.ModelosDeInstrumentosDeAvaliacao
 
 Partial Public Class JMapearInstrumentos
-    Inherits MilaLia.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Dim mapa As List(Of MapeadorDeInstrumentos)
     Private dirtyWarning As New WarningOnDirty

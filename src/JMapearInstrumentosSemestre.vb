@@ -1,7 +1,7 @@
-Imports GalmelioServices.Semestres
-Imports GalmelioServices.Semestres.Criterios
-Imports GalmelioMais.Core.Web.Extensions.UI
-Imports GalmelioServices
+Imports InovarServices.Semestres
+Imports InovarServices.Semestres.Criterios
+Imports InovarMais.Core.Web.Extensions.UI
+Imports InovarServices
 
 Public Class JMapearInstrumentosSemestre
 
@@ -76,7 +76,7 @@ Public Class JMapearInstrumentosSemestre
                 Dim iGetData = registo.IDInstrumentoAnoAnterior
                 Dim instrumentoEncontrado = instrumentosAnoAnterior.Find(Function(x) x.CodigoInstrumento = iGetData)
                 If instrumentoEncontrado IsNot Nothing Then
-                    Dim adicionado = servico.Add(instrumentoEncontrado.Nome, instrumentoEncontrado.Ativo, instrumentoEncontrado.Galmelio, instrumentoEncontrado.Aplicavel, SessionHelper.GetFromSession.User.Nome, General.GetCallerIP(Me))
+                    Dim adicionado = servico.Add(instrumentoEncontrado.Nome, instrumentoEncontrado.Ativo, instrumentoEncontrado.Inovar, instrumentoEncontrado.Aplicavel, SessionHelper.GetFromSession.User.Nome, General.GetCallerIP(Me))
                     mapa.Find(Function(x) x.IDInstrumentoAnoAnterior = iGetData).IDInstrumento = adicionado.CodigoInstrumento
                 Else
                     ' Not found in last year's catalogue, so it is created from the stored name

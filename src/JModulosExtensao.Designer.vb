@@ -1,4 +1,4 @@
-Imports MilaLia.Core.Web
+Imports InovarMais.Core.Web
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JModulosExtensao
     Inherits FormBase

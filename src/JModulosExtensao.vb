@@ -1,8 +1,8 @@
 Imports Gizmox.WebGUI.Forms
 Imports System.Collections.Generic
 Imports InovarServices
-Imports MilaLia.Core
-Imports MilaLia.Core.Web
+Imports InovarMais.Core
+Imports InovarMais.Core.Web
 Imports InovarProfissionalDAL.DALDTOs
 Imports InovarProfissionalDAL
 Public Class JModulosExtensao

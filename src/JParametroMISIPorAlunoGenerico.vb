@@ -1,18 +1,18 @@
 Imports System.Data.SqlClient
 Imports System.ComponentModel
 Imports Gizmox.WebGUI.Forms
-Imports LorroTix
-Imports MilaLia.Core.Web
-Imports MilaLia.Core.Web.Extensions
-Imports TalroZo
-Imports TalroZo.DALDTOs
-Imports TalroZo.EnsinoBasico
+Imports InovarDal
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions
+Imports InovarServices
+Imports InovarServices.DALDTOs
+Imports InovarServices.EnsinoBasico
 
 Public Class JParametroMISIPorAlunoGenerico
 
 #Region " Construtores "
 
-    Private sMisi As New TalroZo.GLOBAL_.MISIService
+    Private sMisi As New InovarServices.GLOBAL_.MISIService
 #End Region
 
 #Region " Eventos "

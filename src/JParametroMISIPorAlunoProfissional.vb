@@ -1,14 +1,14 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web.FormBase
-Imports GalmelioMais.Core
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico
-Imports GalmelioMais.Core.Web
+Imports InovarMais.Core.Web.FormBase
+Imports InovarMais.Core
+Imports InovarServices
+Imports InovarServices.EnsinoBasico
+Imports InovarMais.Core.Web
 
 Public Class JParametroMISIPorAlunoProfissional
 
-    Private sMisi As New GalmelioServices.GLOBAL_.Profissional.ProfissionalMisiService
-    Private sT As New GalmelioServices.GLOBAL_.Profissional.ProfissionalTurmaService
+    Private sMisi As New InovarServices.GLOBAL_.Profissional.ProfissionalMisiService
+    Private sT As New InovarServices.GLOBAL_.Profissional.ProfissionalTurmaService
 
     Public Event Gravou(ByVal Parametro As String)
 
@@ -33,7 +33,7 @@ Public Class JParametroMISIPorAlunoProfissional
         PKMatriz = GetPKMatriz()
         PKOfertaC = GetPKOfertaC()
 
-        For Each L As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno In sMisi.GetListaAlunosDisciplinasMISI_Matriculados(PKTurma, PKOfertaC, PKMatriz)
+        For Each L As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno In sMisi.GetListaAlunosDisciplinasMISI_Matriculados(PKTurma, PKOfertaC, PKMatriz)
             Dim PK_Parametro As String = L.Nome_Parametro
             DGAlunos.Rows.Add(L.Numero_Processo, L.Nome_Aluno, PK_Parametro, " ")
             ' Save and delete both read the DTO back from this Tag.
@@ -72,7 +72,7 @@ Public Class JParametroMISIPorAlunoProfissional
         Dt.Columns.Add("Turma", GetType(String))
         Dt.AcceptChanges()
 
-        For Each L As GalmelioProfissionalDAL.DALDTOs.DTOCursosOferecidos In sT.GetListaTurmasDaDisciplina(SessionHelper.GetFromSession.AnoLectivoProfissional.AnoLectivoInteiro, 1, Me._FKDisciplina, False)
+        For Each L As InovarProfissionalDAL.DALDTOs.DTOCursosOferecidos In sT.GetListaTurmasDaDisciplina(SessionHelper.GetFromSession.AnoLectivoProfissional.AnoLectivoInteiro, 1, Me._FKDisciplina, False)
             ' The three parts are read back by position: 0 by GetPKTurma, 1 by GetPKMatriz and 2
             ' by GetPKOfertaC, so "12##3##7" gives turma 12, matriz 3 and oferta 7. Each part must
             ' parse as an Integer.
@@ -126,12 +126,12 @@ Public Class JParametroMISIPorAlunoProfissional
 
     Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click
         Dim PKTurma As Integer, PKMatriz As Integer, PKOfertaC As Integer, PKParametro As String = ""
-        Dim lTurmas As New List(Of GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+        Dim lTurmas As New List(Of InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
 
         Me.Cursor = Cursors.WaitCursor
 
         For Each L As DataGridViewRow In DGAlunos.Rows
-            Dim AD As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(L.Tag, GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+            Dim AD As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(L.Tag, InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
 
             AD.Nome_Parametro = CType(L.Cells(dgtParametro.Name).Value, String)
 
@@ -156,7 +156,7 @@ Public Class JParametroMISIPorAlunoProfissional
         PKMatriz = GetPKMatriz()
         PKOfertaC = GetPKOfertaC()
 
-        Dim U = GalmelioServices.EnsinoBasico.UtilService.BuildBySubSonic(SessionHelper.GetFromSession.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), 50)
+        Dim U = InovarServices.EnsinoBasico.UtilService.BuildBySubSonic(SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), 50)
 
         sMisi.SaveListaAlunosDisciplinasMISI(PKTurma, PKOfertaC, PKMatriz, lTurmas, U)
 
@@ -186,7 +186,7 @@ Public Class JParametroMISIPorAlunoProfissional
         Me.Cursor = Cursors.WaitCursor
 
         ' Uses the row that is current when this runs, after the confirmation.
-        Dim A As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(Me.DGAlunos.CurrentRow.Tag, GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+        Dim A As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(Me.DGAlunos.CurrentRow.Tag, InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
 
         sMisi.DeleteAlunoDisciplinaMISI(A.PK_DisciplinaTurmaMISIAluno)
 

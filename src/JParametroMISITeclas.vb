@@ -1,7 +1,7 @@
 Imports Gizmox.WebGUI.Forms
 
 Public Class JParametroMISITeclas
-    Dim sMisi As New GalmelioServices.GLOBAL_.MISIService
+    Dim sMisi As New InovarServices.GLOBAL_.MISIService
 
     Public Event Gravou(ByVal Parametro As String)
 
@@ -40,7 +40,7 @@ Public Class JParametroMISITeclas
     Private Sub PreencheAlunos()
         DGAlunos.Clear()
 
-        For Each oDis As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno In sMisi.DaListaAlunosDisciplinasMISI_Matriculados(FkTurmaDisciplinaMISI, FkTurma, FkDisciplina, 0)
+        For Each oDis As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno In sMisi.DaListaAlunosDisciplinasMISI_Matriculados(FkTurmaDisciplinaMISI, FkTurma, FkDisciplina, 0)
             Dim Parametro As String = oDis.Nome_Parametro
             ' A blank or whitespace-only parameter becomes "-1" so the cell matches the "--"
             ' entry. The combo IDs must keep this value.
@@ -75,12 +75,12 @@ Public Class JParametroMISITeclas
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
         Dim Parametro As String = "" ' para retornar na chamada
 
-        Dim LisDisc As New List(Of GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+        Dim LisDisc As New List(Of InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
 
         For Each rw As Gizmox.WebGUI.Forms.DataGridViewRow In DGAlunos.Rows
 
             ' The row's Tag is the record from PreencheAlunos, updated in place.
-            Dim oAlu As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(rw.Tag, GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+            Dim oAlu As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(rw.Tag, InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
             oAlu.Nome_Parametro = CStr(rw.Cells(dgcmbParametro.Name).Value)
             ' "-1" is the "--" placeholder and is saved as empty. Parametro keeps the last
             ' non-empty choice, so with two rows set it returns the lower row's instrument.
@@ -97,7 +97,7 @@ Public Class JParametroMISITeclas
         End If
 
         sMisi.GravaListaAlunosDisciplinasMISI(FkTurmaDisciplinaMISI, LisDisc,
-                                              GalmelioServices.EnsinoBasico.UtilService.BuildBySubSonic(SessionHelper.GetFromSession().User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), 50))
+                                              InovarServices.EnsinoBasico.UtilService.BuildBySubSonic(SessionHelper.GetFromSession().User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), 50))
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.Default
         ' Raised before DisposeHandlers, because detaching first would leave no listener to hear
         ' that the data was saved.
@@ -116,7 +116,7 @@ Public Class JParametroMISITeclas
 
     Private Sub ApagaRegisto()
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
-        Dim oAlu As GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(DGAlunos.CurrentRow.Tag, GalmelioServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
+        Dim oAlu As InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno = CType(DGAlunos.CurrentRow.Tag, InovarServices.DALDTOs.DTODisciplinaTurmaMISIAluno)
         sMisi.ApagaAlunoDisciplinaMISI(oAlu.PK_DisciplinaTurmaMISIAluno)
         PreencheAlunos()
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.Default

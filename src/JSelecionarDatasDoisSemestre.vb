@@ -1,5 +1,5 @@
 Option Strict On
-Imports GalmelioDal
+Imports InovarDal
 Public Class JSelecionarDatasDoisSemestre
 
 #Region "FIELDS"

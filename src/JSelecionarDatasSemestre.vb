@@ -1,11 +1,11 @@
 Imports Gizmox.WebGUI.Common.Resources
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioDal.DataAcessFactorys
-Imports GalmelioDal.IdentOrmModel
-Imports GalmelioMais.Core.Extensions
+Imports InovarDal.DataAcessFactorys
+Imports InovarDal.IdentOrmModel
+Imports InovarMais.Core.Extensions
 
 Public Class JSelecionarDatasSemestre
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     ''' <summary>
     ''' Raised with both dates set on save, or both Nothing when the interval is reset.

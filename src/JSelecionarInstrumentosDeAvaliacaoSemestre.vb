@@ -2,17 +2,17 @@ Imports Gizmox.WebGUI.Forms
 Imports INTV = Gizmox.WebGUI.Forms
 
 Public Class JSelecionarInstrumentosDeAvaliacaoSemestre
-    Inherits GalmelioMais.Core.Web.FormBase
+    Inherits InovarMais.Core.Web.FormBase
 
     Private vm As CriarEditarInstrumentoDeAvaliacaoVM
-    Event EscolheuInstrumentos(l As List(Of GalmelioServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
+    Event EscolheuInstrumentos(l As List(Of InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
 
 
     Private dirtyWarning As WarningOnDirty = New WarningOnDirty
 
     Public Sub PopulateForm(idAno As Integer)
         Dim session = SessionHelper.GetFromSession()
-        Me.vm = New CriarEditarInstrumentoDeAvaliacaoVM(session.AnoLectivo.Inteiro, session.User.Nome, GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
+        Me.vm = New CriarEditarInstrumentoDeAvaliacaoVM(session.AnoLectivo.Inteiro, session.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
 
 
         ' Warnings stay off while the list is filled, so loading the items does not mark the form
@@ -20,13 +20,13 @@ Public Class JSelecionarInstrumentosDeAvaliacaoSemestre
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
         ' First throws if GetNivelEnsinoAno returns no level for idAno.
-        Dim niv = GalmelioServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.GetNivelEnsinoAno(idAno).First
+        Dim niv = InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.GetNivelEnsinoAno(idAno).First
         ' Keeps only instruments whose Aplicavel list contains the level's Codigo.
         Dim linst = (From v In vm.GetInstrumentos Where v.Aplicavel.Intersect({niv.Codigo}).Count > 0).ToList
         Fill(linst)
         dirtyWarning.SetWarningsToEnableTo(True)
     End Sub
-    Private Sub Fill(l As List(Of GalmelioServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
+    Private Sub Fill(l As List(Of InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
         For Each val In l
             Dim lvi As New INTV.ListViewItem
             lvi.SubItems.Add(val.Nome)
@@ -37,12 +37,12 @@ Public Class JSelecionarInstrumentosDeAvaliacaoSemestre
 
 
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
-        Dim l = New List(Of GalmelioServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
+        Dim l = New List(Of InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
 
         ' The ticked items are read before Close and Dispose below, since they come from lvpesos.
         For Each li As INTV.ListViewItem In lvpesos.Items
             If li.Checked Then
-                Dim val = TryCast(li.Tag, GalmelioServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
+                Dim val = TryCast(li.Tag, InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
                 l.Add(val)
             End If
         Next

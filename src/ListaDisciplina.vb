@@ -1,7 +1,7 @@
-Imports GalmelioMais.Core.Web
-Imports GalmelioProfissionalDAL
-Imports GalmelioProfissionalDAL.DALDTOs
-Imports GalmelioServices
+Imports InovarMais.Core.Web
+Imports InovarProfissionalDAL
+Imports InovarProfissionalDAL.DALDTOs
+Imports InovarServices
 
 Public Class ListaDisciplina
     Inherits UserControlBase

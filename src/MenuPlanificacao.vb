@@ -1,15 +1,15 @@
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common
-Imports GalmelioDal.DALIDENT
-Imports GalmelioServices
-Imports GalmelioServices.EnsinoBasico.Currículos
-Imports GalmelioServices.Semestres.Criterios
-Imports GalmelioServices.DALDTOs
-Imports GalmelioServices.Components
-Imports GalmelioMais.Core.Web
+Imports InovarDal.DALIDENT
+Imports InovarServices
+Imports InovarServices.EnsinoBasico.Currículos
+Imports InovarServices.Semestres.Criterios
+Imports InovarServices.DALDTOs
+Imports InovarServices.Components
+Imports InovarMais.Core.Web
 Imports EnsinoBasico.Msg
-Imports EnsinoBasico.LandaRia.Currículos
-Imports GalmelioMais.Core
+Imports EnsinoBasico.InovarAlunos.Currículos
+Imports InovarMais.Core
 
 ''' <summary>
 ''' Lists a course's subjects by school year and edits the content plan of the chosen one. Listens
@@ -18,8 +18,8 @@ Imports GalmelioMais.Core
 Public Class MenuPlanificacao
     Inherits UserControlBase
     Implements IConfigureAccess
-    Implements GalmelioMais.Core.Bus.IHandle(Of MenuCurso.AlterouMatrizCurricular)
-    Implements GalmelioMais.Core.Bus.IHandle(Of MenuCurso.AlterouDistribuicaoCurricular)
+    Implements InovarMais.Core.Bus.IHandle(Of MenuCurso.AlterouMatrizCurricular)
+    Implements InovarMais.Core.Bus.IHandle(Of MenuCurso.AlterouDistribuicaoCurricular)
 
     Public ReadOnly Property Grupo As String Implements IConfigureAccess.Grupo
         Get
@@ -158,7 +158,7 @@ Public Class MenuPlanificacao
 
     Private Sub FillGridAnoDisciplina(Optional ByVal preSelect As Boolean = False)
 
-        Dim lista = (New Global.GalmelioServices.EnsinoBasico.CurriculosService).DaListaDisciplinasPorAnoDoCurriculo(_fkCurso, SessionHelper.GetFromSession.AnoLectivo.Inteiro, True, False)
+        Dim lista = (New Global.InovarServices.EnsinoBasico.CurriculosService).DaListaDisciplinasPorAnoDoCurriculo(_fkCurso, SessionHelper.GetFromSession.AnoLectivo.Inteiro, True, False)
 
 
         Me.DGAnoDisciplina.Rows.Clear()
@@ -167,7 +167,7 @@ Public Class MenuPlanificacao
         For Each item In From x As DTODisciplinasDoAnoDoCurriculo In lista
                          Order By x.FK_Ano, x.OrdemDisciplina
             If Not cbxShowOnlyVisible.Checked OrElse item.MostrarNaPauta Then
-                Dim ano = (New Global.GalmelioServices.GLOBAL_.UtilService).DaListaNomeAnoEscolar(New List(Of Integer)({item.FK_Ano})).First.Value
+                Dim ano = (New Global.InovarServices.GLOBAL_.UtilService).DaListaNomeAnoEscolar(New List(Of Integer)({item.FK_Ano})).First.Value
                 ' The empty second value fills the narrow scroll-space column.
                 DGAnoDisciplina.Rows.Add($"{ano.NomeAbreviadoParaTurma}   {item.NomeDisciplina} {item.GrupoOpcaoDisciplinar}", "")
 
@@ -253,13 +253,13 @@ Public Class MenuPlanificacao
                 disciplina.FK_TipoDisciplina,
                 0,
                 SessionHelper.GetFromSession.AnoLectivo.Inteiro,
-                GalmelioMais.Core.[Shared].AppItem.Alunos)
+                InovarMais.Core.[Shared].AppItem.Alunos)
 
     End Sub
 
     Private Sub CarregaEstadoVisibilidadeDisciplinas()
 
-        Dim preferências = PreferenciasMostraDisciplinasPauta.Get(Me._fkCurso, SessionHelper.GetFromSession.AnoLectivo.Inteiro, GalmelioMais.Core.[Shared].AppItem.Alunos)
+        Dim preferências = PreferenciasMostraDisciplinasPauta.Get(Me._fkCurso, SessionHelper.GetFromSession.AnoLectivo.Inteiro, InovarMais.Core.[Shared].AppItem.Alunos)
 
         _populated = False
         Me.cbxShowOnlyVisible.Tag = preferências

@@ -1,7 +1,7 @@
 Imports Gizmox.WebGUI.Forms
-Imports GalmelioMais.Core.Web
-Imports GalmelioProfissionalDAL.DALDTOs
-Imports GalmelioMais.Core.Web.Extensions.UI
+Imports InovarMais.Core.Web
+Imports InovarProfissionalDAL.DALDTOs
+Imports InovarMais.Core.Web.Extensions.UI
 
 Partial Public Class MenuPlanificacaoCursoProfissional
     Inherits UserControlBase
@@ -158,15 +158,15 @@ Partial Public Class MenuPlanificacaoCursoProfissional
         Next
 
         'Acumulado horas previstas curso
-        txt1PAno1.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h1_a1_S, 2)
-        txt2PAno1.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h1_a2_S, 2)
-        txt3PAno1.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h1_a3_S, 2)
-        txt1PAno2.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h2_a1_S, 2)
-        txt2PAno2.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h2_a2_S, 2)
-        txt3PAno2.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h2_a3_S, 2)
-        txt1PAno3.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h3_a1_S, 2)
-        txt2PAno3.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h3_a2_S, 2)
-        txt3PAno3.Text = GalmelioProfissionalDAL.DAL.UtilService.Arredonda(h3_a3_S, 2)
+        txt1PAno1.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h1_a1_S, 2)
+        txt2PAno1.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h1_a2_S, 2)
+        txt3PAno1.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h1_a3_S, 2)
+        txt1PAno2.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h2_a1_S, 2)
+        txt2PAno2.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h2_a2_S, 2)
+        txt3PAno2.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h2_a3_S, 2)
+        txt1PAno3.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h3_a1_S, 2)
+        txt2PAno3.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h3_a2_S, 2)
+        txt3PAno3.Text = InovarProfissionalDAL.DAL.UtilService.Arredonda(h3_a3_S, 2)
 
         Me.CalculaHorasEmFalta()
 

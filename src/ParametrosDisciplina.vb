@@ -1,12 +1,12 @@
-Imports TalroZo.EnsinoBasico.ParametroAvaliacao
-Imports TalroZo.EnsinoBasico
-Imports TalroZo
-Imports TalroZo.EstruturasDeDados
-Imports TalroZo.DALDTOs
-Imports TalroZo.GLOBAL_.Profissional
-Imports MilaLia.Core.Shared
-Imports MilaLia.Core.Web
-Imports MilaLia.Core.Web.Extensions
+Imports InovarServices.EnsinoBasico.ParametroAvaliacao
+Imports InovarServices.EnsinoBasico
+Imports InovarServices
+Imports InovarServices.EstruturasDeDados
+Imports InovarServices.DALDTOs
+Imports InovarServices.GLOBAL_.Profissional
+Imports InovarMais.Core.Shared
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.Extensions
 
 ''' <summary>
 ''' Edits one course subject's assessment parameters: their name, order and the school years each

@@ -1,13 +1,13 @@
 Imports System.ComponentModel
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common.Resources
-Imports GalmelioMais.Core
-Imports GalmelioMais.Core.Web
-Imports GalmelioMais.Core.Web.SkipDGClick
-Imports Utils = GalmelioServices.Utils
-Imports Bus = GalmelioMais.Core.Bus
-Imports GalmelioMais.Core.Shared
-Imports GalmelioServices.IntervalosNotasEstatisticaService
+Imports InovarMais.Core
+Imports InovarMais.Core.Web
+Imports InovarMais.Core.Web.SkipDGClick
+Imports Utils = InovarServices.Utils
+Imports Bus = InovarMais.Core.Bus
+Imports InovarMais.Core.Shared
+Imports InovarServices.IntervalosNotasEstatisticaService
 
 ''' <summary>
 ''' Shows one course's curricular matrix over three school years. It is filled when a ClicouNoCurso
@@ -16,14 +16,14 @@ Imports GalmelioServices.IntervalosNotasEstatisticaService
 Public Class SelecaoDisciplinaAdicionarModuloProfissional
     Inherits UserControlBase
     Implements IMenuCursos
-    Implements GalmelioMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso)
+    Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso)
 
 
-    Dim ServicoProfessor As New GalmelioProfissionalDAL.DAL.ProfessorService
-    Dim ServicoTurmaWeb As New GalmelioProfissionalDAL.DAL.TurmaWebService
-    Dim ServicoCurso As New GalmelioProfissionalDAL.DAL.CursoService
-    Dim ServicoTurma As New GalmelioProfissionalDAL.DAL.TurmaService
-    Private sCursoUFCD As New GalmelioProfissionalDAL.DAL.CursoUFCDService
+    Dim ServicoProfessor As New InovarProfissionalDAL.DAL.ProfessorService
+    Dim ServicoTurmaWeb As New InovarProfissionalDAL.DAL.TurmaWebService
+    Dim ServicoCurso As New InovarProfissionalDAL.DAL.CursoService
+    Dim ServicoTurma As New InovarProfissionalDAL.DAL.TurmaService
+    Private sCursoUFCD As New InovarProfissionalDAL.DAL.CursoUFCDService
 
     ''' <summary>
     ''' Set only by RenomearCabecalhos. It stays 0 until a course is selected, and
@@ -53,7 +53,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
     Dim _idTurma3 As Integer
     Dim _idCurso As Integer
     Dim _Ano_Lectivo As Integer
-    Dim confp As GalmelioServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
+    Dim confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso
     Dim dcPode As Boolean
 
     ''' <summary>
@@ -132,7 +132,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
            oSession.User.E_Servicos = False AndAlso
            oSession.User.E_Professor = True Then
 
-            Dim oTurmaService As New GalmelioProfissionalDAL.DAL.TurmaService
+            Dim oTurmaService As New InovarProfissionalDAL.DAL.TurmaService
             ' True when the user directs the course for that turma. The button stays hidden unless
             ' DCPodeMexerAreaAdministrativa is on.
             Dim DCCAT1 As Boolean = ServicoTurma.VerificaDirectorCursoDaTurma(_idTurma1, oSession.User.IDProfessor,
@@ -151,14 +151,14 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
         ' This replaces the value React set just before calling this method. Only administrators
         ' see the button, and only on courses where CheckCursoDecLei91_2013_NaoOficial holds.
         btConfigurarDisciplinasUFCDs.Visible = False
-        Dim c As New GalmelioProfissionalDAL.DAL.CursoUFCDService
+        Dim c As New InovarProfissionalDAL.DAL.CursoUFCDService
         If c.CheckCursoDecLei91_2013_NaoOficial(_idCurso) Then
             If oSession.User.E_Administrador Then
                 btConfigurarDisciplinasUFCDs.Visible = True
             End If
         End If
 
-        btDisciplinasOficiais.Visible = oSession.User.E_GALMELIO
+        btDisciplinasOficiais.Visible = oSession.User.E_INOVAR
 
     End Sub
 
@@ -199,13 +199,13 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
         clear(DGSeleccaoDisciplinaAdicionarModulo)
 
         'Montar a MATRIZ CURRICULAR deste curso
-        Dim ServicoCurso As New GalmelioProfissionalDAL.DAL.CursoService
+        Dim ServicoCurso As New InovarProfissionalDAL.DAL.CursoService
         Dim OSession As SessionHelper = SessionHelper.GetFromSession
-        Dim listaDisciplinas As List(Of GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso) = ServicoCurso.PreencheDisciplinasCursoDisponivel(_idTurma1, _idTurma2, _idTurma3)
+        Dim listaDisciplinas As List(Of InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso) = ServicoCurso.PreencheDisciplinasCursoDisponivel(_idTurma1, _idTurma2, _idTurma3)
 
-        For Each row As GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso In listaDisciplinas
-            ' Rows with zero HorasFixas are shown only to E_GALMELIO users.
-            If OSession.User.E_GALMELIO() OrElse
+        For Each row As InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso In listaDisciplinas
+            ' Rows with zero HorasFixas are shown only to E_INOVAR users.
+            If OSession.User.E_INOVAR() OrElse
                 row.HorasFixas <> 0 Then
                 'Percorrer todas as disciplinas que este curso tem 
                 'e adicionar esta disciplina a este curso
@@ -283,7 +283,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
         If o.User.E_Consulta Then Exit Sub
         If o.User.E_Contabilidade Then Exit Sub
 
-        Dim t = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso)
+        Dim t = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso)
         Dim Pos As Integer = e.RowIndex
         ' Cell 0 holds IDMatrizCurricular, so that value is what DisciplinaSeleccionadaChanged
         ' carries.
@@ -340,9 +340,9 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
     ''' turma found missing, or 0 if none was, and is logged with the exception.
     ''' </summary>
     Private Sub CheckTurmasNasOfertas(ByVal FKTurma1 As Integer, ByVal FKTurma2 As Integer, ByVal FKTurma3 As Integer)
-        Dim o_CursoService As New GalmelioProfissionalDAL.DAL.CursoServiceNew
-        Dim o_ServicoAuxilios As New GalmelioProfissionalDAL.DAL.AuxiliosService
-        Dim o_TurmasWebService As New GalmelioProfissionalDAL.DAL.TurmaWebService
+        Dim o_CursoService As New InovarProfissionalDAL.DAL.CursoServiceNew
+        Dim o_ServicoAuxilios As New InovarProfissionalDAL.DAL.AuxiliosService
+        Dim o_TurmasWebService As New InovarProfissionalDAL.DAL.TurmaWebService
         Dim sErrorTurma As Integer = 0
         Try
             If o_CursoService.CheckTurmaExisteNaOfertaCurricular(FKTurma1, 578, 0) = False Then
@@ -364,10 +364,10 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
                                                         o_TurmasWebService.GetAnoLetivoTurma(FKTurma3), FKTurma3)
             End If
         Catch ex As Exception
-            Dim myServLog As New GalmelioProfissionalDAL.DAL.LogService
-            myServLog.SaveLog("CHECK TURMAS EM FALTA NA OFERTA CURRICULAR", GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), ex.ToString,
+            Dim myServLog As New InovarProfissionalDAL.DAL.LogService
+            myServLog.SaveLog("CHECK TURMAS EM FALTA NA OFERTA CURRICULAR", InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me), ex.ToString,
                               "",
-                              Nothing, Utils.ConstroiNomeUtilizadorParaLOGS(GalmelioMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)), sErrorTurma)
+                              Nothing, Utils.ConstroiNomeUtilizadorParaLOGS(InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me)), sErrorTurma)
         End Try
     End Sub
 
@@ -418,7 +418,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
                     'Já existe nesta escola um contrato para ESTE CURSO 
                     'Perguntar se se quer copiar essas informaçoes para este curso
                     Me.Cursor = Cursors.Default
-                    Dim Curso As New GalmelioProfissionalDAL.DAL.Curso(_idCurso)
+                    Dim Curso As New InovarProfissionalDAL.DAL.Curso(_idCurso)
 
                     CopiaContratoIDCursoOrigem = _idCurso
                     CopiaContratoIDNovoCurso = _idCurso
@@ -442,7 +442,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
                     If ListaContratos_COPIA.Count = 3 Then
                         'Já existe nesta escola um contrato NUM OUTRO CURSO 
                         'Perguntar se se quer copiar essas informaçoes para este curso
-                        Dim Curso As New GalmelioProfissionalDAL.DAL.Curso(ListaContratos_COPIA(0))
+                        Dim Curso As New InovarProfissionalDAL.DAL.Curso(ListaContratos_COPIA(0))
 
                         Dim MsgPerg As String = "Já existe um contrato feito para o curso '" & Curso.Nome & "' para o ano de " & ListaContratos_COPIA(1) &
                             " a " & ListaContratos_COPIA(2) + 1 & "."
@@ -494,18 +494,18 @@ abrejanelacontratos:
         Dim Ano_Lectivo As Integer = SessionHelper.GetFromSession().AnoLectivoProfissional.AnoLectivoInteiro
 
         Dim TurmaID As Integer = 0
-        Dim obj As New GalmelioProfissionalDAL.DAL.Turma(_idTurma1)
+        Dim obj As New InovarProfissionalDAL.DAL.Turma(_idTurma1)
         If obj.AnoLectivo = Ano_Lectivo Then
             TurmaID = _idTurma1
         End If
         If TurmaID = 0 Then
-            obj = New GalmelioProfissionalDAL.DAL.Turma(_idTurma2)
+            obj = New InovarProfissionalDAL.DAL.Turma(_idTurma2)
             If obj.AnoLectivo = Ano_Lectivo Then
                 TurmaID = _idTurma2
             End If
         End If
         If TurmaID = 0 Then
-            obj = New GalmelioProfissionalDAL.DAL.Turma(_idTurma3)
+            obj = New InovarProfissionalDAL.DAL.Turma(_idTurma3)
             If obj.AnoLectivo = Ano_Lectivo Then
                 TurmaID = _idTurma3
             End If
@@ -529,7 +529,7 @@ abrejanelacontratos:
             If e.RowIndex >= 0 Then
                 Select Case e.ColumnIndex
                     Case dgtHoras.Index
-                        Dim dgc As GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso)
+                        Dim dgc As InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso)
                         Dim Cargacurricular As New JCargaCurricularProfissional With {
                             .idMatriz = dgc.IDMatrizCurricular,
                             .NumHoras = CInt(dgc.HorasFixas)
@@ -541,7 +541,7 @@ abrejanelacontratos:
                         Cargacurricular.ShowDialog()
 
                     Case dgtDisciplina.Index
-                        Dim dgc As GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, GalmelioProfissionalDAL.DALDTOs.DTODisciplinasCurso)
+                        Dim dgc As InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso = CType(DGSeleccaoDisciplinaAdicionarModulo.Rows(e.RowIndex).Tag, InovarProfissionalDAL.DALDTOs.DTODisciplinasCurso)
                         Dim EditarDisciplinaProf As New JEditarDisciplinaProfissional
                         EditarDisciplinaProf.FomLoad_Mine(dgc.Fk_Disciplina)
                         EditarDisciplinaProf.ShowDialog()
@@ -568,7 +568,7 @@ abrejanelacontratos:
             AbrePopupDisciplinasUFCD()
             Return
         Else
-            Dim iAct As New GalmelioProfissionalDAL.DAL.ActualizacaoService
+            Dim iAct As New InovarProfissionalDAL.DAL.ActualizacaoService
             ' The database version text is read before the task starts, because CriaUFCd passes it
             ' to CreateUFCDs.
             _Versao = iAct.DaVersaoBaseDadosWebTexto(1)
@@ -609,7 +609,7 @@ abrejanelacontratos:
     ''' Registers this control on the bus for course clicks. dcPode stays False until React computes
     ''' it.
     ''' </summary>
-    Public Sub Load(ByVal confp As GalmelioServices.AcessoMenusAlunos.ConfiguracaoDeAcesso) Implements IMenuCursos.Load
+    Public Sub Load(ByVal confp As InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso) Implements IMenuCursos.Load
         Bus.Register(Of Msg.MenuCursoProfissional.ClicouNoCurso)(Me)
         Me.confp = confp
         dcPode = False
@@ -618,13 +618,13 @@ abrejanelacontratos:
     ''' <summary>
     ''' The handler identity is this control's SessionId.
     ''' </summary>
-    Public ReadOnly Property Identity() As String Implements GalmelioMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso).Identity
+    Public ReadOnly Property Identity() As String Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso).Identity
         Get
             Return Me.SessionId
         End Get
     End Property
 
-    Public Sub React(ByVal message As Msg.MenuCursoProfissional.ClicouNoCurso) Implements GalmelioMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso).React
+    Public Sub React(ByVal message As Msg.MenuCursoProfissional.ClicouNoCurso) Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso).React
         Dim oSession As SessionHelper = SessionHelper.GetFromSession
         ' The ids must be stored before AnoInicial and LoadForm_Mine run, because the directors,
         ' the grid and the permission checks read them.

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports GalmelioProfissionalDAL.DALDTOs
-Imports GalmelioServices
+Imports InovarProfissionalDAL.DALDTOs
+Imports InovarServices
 
 Namespace ViewModels
 ' Interface para a ViewModel de janela de criar/editar UFCDs (profissional)
