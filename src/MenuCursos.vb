@@ -18,8 +18,29 @@ Class MenuCursos
     Private confp As ConfiguracaoDeAcesso
     Private cursoActual As MenuCursosVM.Curso
 
+    ''' <summary>
+    ''' A screen shown as a tab: the panel of a kind of course (IMenuCursos, loaded with the course screen's
+    ''' rights) or a screen of the group (IConfigureAccess, its NomeDescritivo is the tab's text). It is created
+    ''' the first time a course it serves is selected, and told of each selected course it serves.
+    ''' </summary>
+    Private Class Separador
+        Public Texto As String
+        Public Cria As Func(Of System.Windows.Forms.Control)
+        Public Serve As Func(Of MenuCursosVM.Curso, Boolean)
+        Public Mostra As Action(Of System.Windows.Forms.Control, MenuCursosVM.Curso)
+        Public Ecra As System.Windows.Forms.Control
+    End Class
+
+    Private ReadOnly separadores As New List(Of Separador)
+
     Public Sub New()
         InitializeComponent()
+    End Sub
+
+    ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
+    Private Sub Regista(Of T As {System.Windows.Forms.Control, New})(texto As String, serve As Func(Of MenuCursosVM.Curso, Boolean), mostra As Action(Of T, MenuCursosVM.Curso))
+        separadores.Add(New Separador With {.Texto = texto, .Cria = Function() New T, .Serve = serve,
+                                            .Mostra = Sub(ecra, curso) mostra(DirectCast(ecra, T), curso)})
     End Sub
 
     Private Sub MenuCursos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -48,6 +69,19 @@ Class MenuCursos
     ''' MenuCurso.ClicouNoCurso, then the message of its kind; a professional offer gets its own.
     ''' </summary>
     Private Sub MostraCurso(curso As MenuCursosVM.Curso)
+        tabSeparadores.TabPages.Clear()
+        For Each sep In separadores.Where(Function(x) x.Serve(curso))
+            If sep.Ecra Is Nothing Then
+                sep.Ecra = sep.Cria()
+                sep.Ecra.Dock = DockStyle.Fill
+                If TypeOf sep.Ecra Is IMenuCursos Then DirectCast(sep.Ecra, IMenuCursos).Load(confp)
+            End If
+            Dim pagina As New TabPage With {.Text = If(TryCast(sep.Ecra, IConfigureAccess)?.NomeDescritivo, sep.Texto)}
+            pagina.Controls.Add(sep.Ecra)
+            tabSeparadores.TabPages.Add(pagina)
+            sep.Mostra?.Invoke(sep.Ecra, curso)
+        Next
+
         If Not curso.IsRegular Then
             Bus.Publish(New Msg.MenuCursoProfissional.ClicouNoCurso(SessionId, curso.CursoId, curso.Turma1Id, curso.Turma2Id, curso.Turma3Id,
                                                                   CInt(Val(Mid(curso.AnoLetivo1, 1, 4))), curso.Nome))

@@ -21,7 +21,7 @@ Public Class FrameworkTests
         Implements IHandle(Of Mensagem), IHandle(Of OutraMensagem)
         Public Sessao As String
         Public Recebidas As Integer
-        Public ReadOnly Property Identity As String Implements IHandle.Identity
+        Public ReadOnly Property Identity As String Implements IHandle(Of Mensagem).Identity, IHandle(Of OutraMensagem).Identity
             Get
                 Return Sessao
             End Get

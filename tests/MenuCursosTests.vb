@@ -72,7 +72,7 @@ Public Class MenuCursosTests
     Private Class Ouvinte
         Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoCEF.ClicouNoCurso), InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso)
         Public Recebidas As New List(Of String)
-        Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle.Identity
+        Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoCEF.ClicouNoCurso).Identity, InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso).Identity
             Get
                 Return SessionHelper.GetFromSession().SessionId
             End Get

@@ -1,15 +1,11 @@
 Namespace InovarMais.Core.Bus
 
     ''' <summary>
-    ''' A handler of bus messages. Identity is the session the handler belongs to: a message reaches only
-    ''' the handlers of its own session.
+    ''' A handler of one kind of bus message. Identity is the session the handler belongs to: a message reaches
+    ''' only the handlers of its own session.
     ''' </summary>
-    Public Interface IHandle
-        ReadOnly Property Identity As String
-    End Interface
-
     Public Interface IHandle(Of T)
-        Inherits IHandle
+        ReadOnly Property Identity As String
         Sub React(message As T)
     End Interface
 
@@ -65,6 +61,7 @@ Namespace InovarMais.Core.Bus
             End SyncLock
             Dim sessao = TryCast(message, Message)?.SessionId
             For Each h In alvos
+                If TypeOf h Is System.Windows.Forms.Control AndAlso DirectCast(h, Object).IsDisposed Then Continue For
                 If sessao Is Nothing OrElse h.Identity = sessao Then h.React(message)
             Next
         End Sub

@@ -18,8 +18,9 @@ Namespace Gizmox.WebGUI.Forms
         <Runtime.CompilerServices.Extension> Public Function HasChildren(x As Control) As Boolean
             Return C(x).HasChildren
         End Function
-        <Runtime.CompilerServices.Extension> Public Function Controls(x As Control) As SWF.Control.ControlCollection
-            Return C(x).Controls
+        ' The children that are controls of this namespace (not WinForms' own parts, such as a grid's editing box).
+        <Runtime.CompilerServices.Extension> Public Function Controls(x As Control) As List(Of Control)
+            Return C(x).Controls.OfType(Of Control)().ToList()
         End Function
         <Runtime.CompilerServices.Extension> Public Sub BringToFront(x As Control)
             C(x).BringToFront()
@@ -37,9 +38,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Shared Widening Operator CType(p As Padding) As SWF.Padding
             Return New SWF.Padding(p.Left, p.Top, p.Right, p.Bottom)
         End Operator
-        Public Shared Widening Operator CType(p As SWF.Padding) As Padding
-            Return New Padding(p.Left, p.Top, p.Right, p.Bottom)
-        End Operator
     End Structure
 
     Public Structure BorderColor
@@ -49,9 +47,6 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
         Public Shared Widening Operator CType(c As Drawing.Color) As BorderColor
             Return New BorderColor(c)
-        End Operator
-        Public Shared Widening Operator CType(b As BorderColor) As Drawing.Color
-            Return b.Color
         End Operator
     End Structure
 
@@ -63,9 +58,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub New(left As Integer, top As Integer, right As Integer, bottom As Integer)
             Me.Left = left : Me.Top = top : Me.Right = right : Me.Bottom = bottom
         End Sub
-        Public Shared Widening Operator CType(w As Integer) As BorderWidth
-            Return New BorderWidth(w)
-        End Operator
     End Structure
 
     Public NotInheritable Class Cursors
@@ -76,8 +68,6 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class RowStyle
         Inherits SWF.RowStyle
-        Public Sub New()
-        End Sub
         Public Sub New(sizeType As SizeType, height As Single)
             MyBase.New(CType(sizeType, SWF.SizeType), height)
         End Sub
@@ -85,8 +75,6 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class ColumnStyle
         Inherits SWF.ColumnStyle
-        Public Sub New()
-        End Sub
         Public Sub New(sizeType As SizeType, width As Single)
             MyBase.New(CType(sizeType, SWF.SizeType), width)
         End Sub
@@ -97,13 +85,9 @@ Namespace Gizmox.WebGUI.Forms
         Function Border(b As BorderStyle) As SWF.BorderStyle
             Select Case b
                 Case BorderStyle.None, BorderStyle.Clear : Return SWF.BorderStyle.None
-                Case BorderStyle.Fixed3D, BorderStyle.Inset, BorderStyle.Outset : Return SWF.BorderStyle.Fixed3D
+                Case BorderStyle.Fixed3D, BorderStyle.Inset : Return SWF.BorderStyle.Fixed3D
                 Case Else : Return SWF.BorderStyle.FixedSingle
             End Select
-        End Function
-        ' Blank placeholder for missing icons and images.
-        Function Blank() As Drawing.Image
-            Return New Drawing.Bitmap(16, 16)
         End Function
     End Module
 End Namespace

@@ -6,8 +6,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.Panel
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
         Public Property BorderWidth As BorderWidth
         Public Shadows Property BorderStyle As BorderStyle
@@ -39,11 +37,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class FlowLayoutPanel
         Inherits SWF.FlowLayoutPanel
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Shadows Property BorderStyle As BorderStyle
             Get
                 Return MyBase.BorderStyle
@@ -73,19 +67,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class TableLayoutPanel
         Inherits SWF.TableLayoutPanel
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -108,8 +90,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.Label
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
         Public Property BorderWidth As BorderWidth
         Public Shadows Property BorderStyle As BorderStyle
@@ -141,25 +121,13 @@ Namespace Gizmox.WebGUI.Forms
     Public Class LinkLabel
         Inherits SWF.LinkLabel
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Public Shadows Event LinkClicked As LinkLabelLinkClickedEventHandler
         Protected Overrides Sub OnLinkClicked(e As SWF.LinkLabelLinkClickedEventArgs)
             Dim g As New LinkLabelLinkClickedEventArgs(e.Link)
             MyBase.OnLinkClicked(g)
             RaiseEvent LinkClicked(Me, g)
         End Sub
+        Public Property ClientMode As Boolean
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -183,10 +151,6 @@ Namespace Gizmox.WebGUI.Forms
         Implements Control
         Public Property CustomTemplate As String
         Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Property BorderStyle As BorderStyle
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -212,7 +176,6 @@ Namespace Gizmox.WebGUI.Forms
         Public Property CustomStyle As String
         Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Shadows Property BorderStyle As BorderStyle
             Get
                 Return MyBase.BorderStyle
@@ -231,6 +194,23 @@ Namespace Gizmox.WebGUI.Forms
             If g.KeyCode = SWF.Keys.Enter Then RaiseEvent EnterKeyDown(Me, g)
             e.Handled = g.Handled : e.SuppressKeyPress = g.SuppressKeyPress
         End Sub
+        ' Keys that would leave a text the validator rejects are dropped.
+        Public Property Validator As TextBoxValidation
+        Protected Overrides Sub OnKeyPress(e As SWF.KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            If Validator Is Nothing OrElse e.Handled OrElse Char.IsControl(e.KeyChar) Then Return
+            Dim t = Text.Remove(SelectionStart, SelectionLength).Insert(SelectionStart, e.KeyChar)
+            If Not Validator.IsValid(t) Then e.Handled = True
+        End Sub
+        ' WinForms' text box can't be transparent: it takes the colour opaque.
+        Public Overrides Property BackColor As Drawing.Color
+            Get
+                Return MyBase.BackColor
+            End Get
+            Set(value As Drawing.Color)
+                MyBase.BackColor = If(value.A = 0, Drawing.SystemColors.Window, Drawing.Color.FromArgb(255, value))
+            End Set
+        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -257,10 +237,8 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.ComboBox
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
         Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Property BorderStyle As BorderStyle
         Private Property IText As String Implements Control.Text
             Get
@@ -284,10 +262,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.CheckBox
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Property BorderStyle As BorderStyle
         Private Property IText As String Implements Control.Text
             Get
@@ -311,11 +286,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.RadioButton
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Property BorderStyle As BorderStyle
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -338,11 +308,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.GroupBox
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Property BorderStyle As BorderStyle
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -363,13 +328,11 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class TabControl
         Inherits SWF.TabControl
-        Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Property BorderStyle As BorderStyle
+        Implements Control, ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -391,19 +354,6 @@ Namespace Gizmox.WebGUI.Forms
     Public Class TabPage
         Inherits SWF.TabPage
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -426,18 +376,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.ListBox
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -460,16 +398,22 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.CheckedListBox
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Shadows Property BorderStyle As BorderStyle
             Get
                 Return MyBase.BorderStyle
             End Get
             Set(value As BorderStyle)
                 MyBase.BorderStyle = Border(value)
+            End Set
+        End Property
+        ' WinForms' CheckedListBox takes one selection only.
+        Public Shadows Property SelectionMode As SelectionMode
+            Get
+                Return MyBase.SelectionMode
+            End Get
+            Set(value As SelectionMode)
+                MyBase.SelectionMode = If(value = SelectionMode.None, SWF.SelectionMode.None, SWF.SelectionMode.One)
             End Set
         End Property
         Private Property IText As String Implements Control.Text
@@ -493,19 +437,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Class NumericUpDown
         Inherits SWF.NumericUpDown
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
         Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Public Shadows Event KeyDown As KeyEventHandler
         Protected Overrides Sub OnKeyDown(e As SWF.KeyEventArgs)
             Dim g As New KeyEventArgs(e.KeyData)
@@ -513,6 +445,16 @@ Namespace Gizmox.WebGUI.Forms
             RaiseEvent KeyDown(Me, g)
             e.Handled = g.Handled : e.SuppressKeyPress = g.SuppressKeyPress
         End Sub
+        Public Property HideButtons As Boolean
+        Public Property CurrentValueChanged As Boolean
+        Public Property CurrentValue As Decimal
+            Get
+                Return Value
+            End Get
+            Set(v As Decimal)
+                Value = Math.Max(Minimum, Math.Min(Maximum, v))
+            End Set
+        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -534,19 +476,6 @@ Namespace Gizmox.WebGUI.Forms
     Public Class Splitter
         Inherits SWF.Splitter
         Implements Control
-        Public Property CustomTemplate As String
-        Public Property CustomStyle As String
-        Public Property AllowDrag As Boolean
-        Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
@@ -568,6 +497,7 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class ContextMenu
         Inherits SWF.ContextMenu
+        Friend Grid As DataGridView
         Public Sub Update()
         End Sub
     End Class
@@ -577,7 +507,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.MenuItem
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
-            Dim dg = TryCast(GetContextMenu()?.SourceControl, DataGridView)
+            Dim dg = TryCast(GetContextMenu(), ContextMenu)?.Grid
             If dg IsNot Nothing Then dg.OnMenuClick(New MenuItemEventArgs(Me))
         End Sub
     End Class
@@ -590,4 +520,15 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
     Public Delegate Sub MenuEventHandler(sender As Object, e As MenuItemEventArgs)
+
+    ' A text box's input rule: a regular expression that the whole text must match.
+    Public Class TextBoxValidation
+        Public ReadOnly Property Pattern As String
+        Public Sub New(pattern As String)
+            Me.Pattern = pattern
+        End Sub
+        Public Function IsValid(text As String) As Boolean
+            Return System.Text.RegularExpressions.Regex.IsMatch(If(text, ""), Pattern)
+        End Function
+    End Class
 End Namespace

@@ -8,8 +8,47 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub New()
             RowTemplate = New DataGridViewRow()
         End Sub
+        Protected Overrides Function CreateRowsInstance() As SWF.DataGridViewRowCollection
+            Return New DataGridViewRowCollection(Me)
+        End Function
+        Public Shadows ReadOnly Property Rows As DataGridViewRowCollection
+            Get
+                Return DirectCast(MyBase.Rows, DataGridViewRowCollection)
+            End Get
+        End Property
+        Public Shadows ReadOnly Property CurrentRow As DataGridViewRow
+            Get
+                Return DirectCast(MyBase.CurrentRow, DataGridViewRow)
+            End Get
+        End Property
+        Public Shadows Property RowsDefaultCellStyle As DataGridViewCellStyle
+            Get
+                Dim s = TryCast(MyBase.RowsDefaultCellStyle, DataGridViewCellStyle)
+                If s Is Nothing Then
+                    s = New DataGridViewCellStyle(MyBase.RowsDefaultCellStyle)
+                    MyBase.RowsDefaultCellStyle = s
+                End If
+                Return s
+            End Get
+            Set(value As DataGridViewCellStyle)
+                MyBase.RowsDefaultCellStyle = value
+            End Set
+        End Property
+        ' Column selection doesn't go with automatic sorting in WinForms: those columns sort programmatically then.
+        Public Shadows Property SelectionMode As DataGridViewSelectionMode
+            Get
+                Return MyBase.SelectionMode
+            End Get
+            Set(value As DataGridViewSelectionMode)
+                If value = DataGridViewSelectionMode.FullColumnSelect OrElse value = DataGridViewSelectionMode.ColumnHeaderSelect Then
+                    For Each c As SWF.DataGridViewColumn In Columns
+                        If c.SortMode = SWF.DataGridViewColumnSortMode.Automatic Then c.SortMode = SWF.DataGridViewColumnSortMode.Programmatic
+                    Next
+                End If
+                MyBase.SelectionMode = CType(value, SWF.DataGridViewSelectionMode)
+            End Set
+        End Property
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
         Public Property AllowDrag As Boolean
         Public Property AllowDragTargetsPropagation As Boolean
         Public Property UseInternalPaging As Boolean
@@ -31,6 +70,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return TryCast(MyBase.ContextMenu, ContextMenu)
             End Get
             Set(value As ContextMenu)
+                If value IsNot Nothing Then value.Grid = Me
                 MyBase.ContextMenu = value
             End Set
         End Property
@@ -127,14 +167,32 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
+    ' Rows(i) gives this namespace's DataGridViewRow.
+    Public Class DataGridViewRowCollection
+        Inherits SWF.DataGridViewRowCollection
+        Public Sub New(owner As SWF.DataGridView)
+            MyBase.New(owner)
+        End Sub
+        Default Public Shadows ReadOnly Property Item(index As Integer) As DataGridViewRow
+            Get
+                Return DirectCast(MyBase.Item(index), DataGridViewRow)
+            End Get
+        End Property
+    End Class
+
     Public Class DataGridViewCellStyle
         Inherits SWF.DataGridViewCellStyle
-        Public Shadows Property Padding As Padding
+        Public Sub New()
+        End Sub
+        Public Sub New(style As SWF.DataGridViewCellStyle)
+            MyBase.New(style)
+        End Sub
+        Public Shadows Property WrapMode As DataGridViewTriState
             Get
-                Return MyBase.Padding
+                Return MyBase.WrapMode
             End Get
-            Set(value As Padding)
-                MyBase.Padding = value
+            Set(value As DataGridViewTriState)
+                MyBase.WrapMode = CType(value, SWF.DataGridViewTriState)
             End Set
         End Property
     End Class
@@ -153,6 +211,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
         Public Property CanGroupBy As Boolean
         Public Property AllowRowFiltering As Boolean
+        Public Property IsExcludedFromColumnChooser As Boolean
         Private Property ITag As Object Implements DataGridViewBand.Tag
             Get
                 Return Tag
@@ -188,27 +247,17 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class DataGridViewImageColumn
         Inherits DataGridViewColumn
-        Private _image As Drawing.Image
         Public Sub New()
             MyBase.New(New DataGridViewImageCell())
-            DefaultCellStyle.NullValue = Nothing
         End Sub
-        ' Cells without a value show the column's image.
+        ' Cells without a value show it.
         Public Property Image As Drawing.Image
-            Get
-                Return _image
-            End Get
-            Set(value As Drawing.Image)
-                _image = value
-                DefaultCellStyle.NullValue = value
-            End Set
-        End Property
-        Public Property ImageLayout As SWF.DataGridViewImageCellLayout
+        Public Property ImageLayout As DataGridViewImageCellLayout
             Get
                 Return DirectCast(CellTemplate, SWF.DataGridViewImageCell).ImageLayout
             End Get
-            Set(value As SWF.DataGridViewImageCellLayout)
-                DirectCast(CellTemplate, SWF.DataGridViewImageCell).ImageLayout = value
+            Set(value As DataGridViewImageCellLayout)
+                DirectCast(CellTemplate, SWF.DataGridViewImageCell).ImageLayout = CType(value, SWF.DataGridViewImageCellLayout)
             End Set
         End Property
         Public Property ValuesAreIcons As Boolean
@@ -216,21 +265,12 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class DataGridViewButtonColumn
         Inherits DataGridViewColumn
-        Private _text As String
         Public Sub New()
             MyBase.New(New DataGridViewButtonCell())
         End Sub
+        ' With UseColumnTextForButtonValue the cells show Text.
         Public Property UseColumnTextForButtonValue As Boolean
-        ' Cells without a value show the column's text.
         Public Property Text As String
-            Get
-                Return _text
-            End Get
-            Set(value As String)
-                _text = value
-                DefaultCellStyle.NullValue = value
-            End Set
-        End Property
     End Class
 
     Public Class DataGridViewComboBoxColumn
@@ -326,6 +366,9 @@ Namespace Gizmox.WebGUI.Forms
     ' A cell, as the screens name it: the cells of the grid's columns implement it.
     Public Interface DataGridViewCell
         Property Value As Object
+        Property Tag As Object
+        Property Style As SWF.DataGridViewCellStyle
+        Property ToolTipText As String
     End Interface
 
     Public Class DataGridViewTextBoxCell
@@ -337,6 +380,30 @@ Namespace Gizmox.WebGUI.Forms
             End Get
             Set(v As Object)
                 Value = v
+            End Set
+        End Property
+        Private Property ITag As Object Implements DataGridViewCell.Tag
+            Get
+                Return Tag
+            End Get
+            Set(v As Object)
+                Tag = v
+            End Set
+        End Property
+        Private Property IStyle As SWF.DataGridViewCellStyle Implements DataGridViewCell.Style
+            Get
+                Return Style
+            End Get
+            Set(v As SWF.DataGridViewCellStyle)
+                Style = v
+            End Set
+        End Property
+        Private Property IToolTipText As String Implements DataGridViewCell.ToolTipText
+            Get
+                Return ToolTipText
+            End Get
+            Set(v As String)
+                ToolTipText = v
             End Set
         End Property
     End Class
@@ -352,17 +419,73 @@ Namespace Gizmox.WebGUI.Forms
                 Value = v
             End Set
         End Property
+        Private Property ITag As Object Implements DataGridViewCell.Tag
+            Get
+                Return Tag
+            End Get
+            Set(v As Object)
+                Tag = v
+            End Set
+        End Property
+        Private Property IStyle As SWF.DataGridViewCellStyle Implements DataGridViewCell.Style
+            Get
+                Return Style
+            End Get
+            Set(v As SWF.DataGridViewCellStyle)
+                Style = v
+            End Set
+        End Property
+        Private Property IToolTipText As String Implements DataGridViewCell.ToolTipText
+            Get
+                Return ToolTipText
+            End Get
+            Set(v As String)
+                ToolTipText = v
+            End Set
+        End Property
     End Class
 
     Public Class DataGridViewImageCell
         Inherits SWF.DataGridViewImageCell
         Implements DataGridViewCell
+        ' A resource handle as value shows its image; no value shows the column's image.
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As SWF.DataGridViewCellStyle, valueTypeConverter As ComponentModel.TypeConverter, formattedValueTypeConverter As ComponentModel.TypeConverter, context As SWF.DataGridViewDataErrorContexts) As Object
+            Dim h = TryCast(value, Common.Resources.ResourceHandle)
+            If h IsNot Nothing Then Return h.Image
+            Dim col = TryCast(OwningColumn, DataGridViewImageColumn)
+            If (value Is Nothing OrElse IsDBNull(value)) AndAlso col IsNot Nothing Then Return col.Image
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
         Private Property IValue As Object Implements DataGridViewCell.Value
             Get
                 Return Value
             End Get
             Set(v As Object)
                 Value = v
+            End Set
+        End Property
+        Private Property ITag As Object Implements DataGridViewCell.Tag
+            Get
+                Return Tag
+            End Get
+            Set(v As Object)
+                Tag = v
+            End Set
+        End Property
+        Private Property IStyle As SWF.DataGridViewCellStyle Implements DataGridViewCell.Style
+            Get
+                Return Style
+            End Get
+            Set(v As SWF.DataGridViewCellStyle)
+                Style = v
+            End Set
+        End Property
+        Private Property IToolTipText As String Implements DataGridViewCell.ToolTipText
+            Get
+                Return ToolTipText
+            End Get
+            Set(v As String)
+                ToolTipText = v
             End Set
         End Property
     End Class
@@ -370,6 +493,11 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewButtonCell
         Inherits SWF.DataGridViewButtonCell
         Implements DataGridViewCell
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As SWF.DataGridViewCellStyle, valueTypeConverter As ComponentModel.TypeConverter, formattedValueTypeConverter As ComponentModel.TypeConverter, context As SWF.DataGridViewDataErrorContexts) As Object
+            Dim col = TryCast(OwningColumn, DataGridViewButtonColumn)
+            If col IsNot Nothing AndAlso col.UseColumnTextForButtonValue Then Return col.Text
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
         Private Property IValue As Object Implements DataGridViewCell.Value
             Get
                 Return Value
@@ -378,17 +506,70 @@ Namespace Gizmox.WebGUI.Forms
                 Value = v
             End Set
         End Property
+        Private Property ITag As Object Implements DataGridViewCell.Tag
+            Get
+                Return Tag
+            End Get
+            Set(v As Object)
+                Tag = v
+            End Set
+        End Property
+        Private Property IStyle As SWF.DataGridViewCellStyle Implements DataGridViewCell.Style
+            Get
+                Return Style
+            End Get
+            Set(v As SWF.DataGridViewCellStyle)
+                Style = v
+            End Set
+        End Property
+        Private Property IToolTipText As String Implements DataGridViewCell.ToolTipText
+            Get
+                Return ToolTipText
+            End Get
+            Set(v As String)
+                ToolTipText = v
+            End Set
+        End Property
     End Class
 
     Public Class DataGridViewComboBoxCell
         Inherits SWF.DataGridViewComboBoxCell
         Implements DataGridViewCell
+        Public Overrides ReadOnly Property EditType As Type
+            Get
+                Return GetType(DataGridViewComboBoxEditingControl)
+            End Get
+        End Property
         Private Property IValue As Object Implements DataGridViewCell.Value
             Get
                 Return Value
             End Get
             Set(v As Object)
                 Value = v
+            End Set
+        End Property
+        Private Property ITag As Object Implements DataGridViewCell.Tag
+            Get
+                Return Tag
+            End Get
+            Set(v As Object)
+                Tag = v
+            End Set
+        End Property
+        Private Property IStyle As SWF.DataGridViewCellStyle Implements DataGridViewCell.Style
+            Get
+                Return Style
+            End Get
+            Set(v As SWF.DataGridViewCellStyle)
+                Style = v
+            End Set
+        End Property
+        Private Property IToolTipText As String Implements DataGridViewCell.ToolTipText
+            Get
+                Return ToolTipText
+            End Get
+            Set(v As String)
+                ToolTipText = v
             End Set
         End Property
     End Class
@@ -429,4 +610,73 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
     Public Delegate Sub DataGridViewEditingControlShowingEventHandler(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+
+    ' The grid's combo editor is this namespace's ComboBox.
+    Public Class DataGridViewComboBoxEditingControl
+        Inherits ComboBox
+        Implements SWF.IDataGridViewEditingControl
+        Private _changed As Boolean
+        Public Sub New()
+            TabStop = False
+        End Sub
+        Public Property EditingControlDataGridView As SWF.DataGridView Implements SWF.IDataGridViewEditingControl.EditingControlDataGridView
+        Public Property EditingControlRowIndex As Integer Implements SWF.IDataGridViewEditingControl.EditingControlRowIndex
+        Public Property EditingControlFormattedValue As Object Implements SWF.IDataGridViewEditingControl.EditingControlFormattedValue
+            Get
+                Return Text
+            End Get
+            Set(value As Object)
+                Dim s = TryCast(value, String)
+                If s IsNot Nothing Then
+                    Text = s
+                    If String.Compare(s, Text, True) <> 0 Then SelectedIndex = -1
+                End If
+            End Set
+        End Property
+        Public Property EditingControlValueChanged As Boolean Implements SWF.IDataGridViewEditingControl.EditingControlValueChanged
+            Get
+                Return _changed
+            End Get
+            Set(value As Boolean)
+                _changed = value
+            End Set
+        End Property
+        Public ReadOnly Property EditingPanelCursor As SWF.Cursor Implements SWF.IDataGridViewEditingControl.EditingPanelCursor
+            Get
+                Return SWF.Cursors.Default
+            End Get
+        End Property
+        Public ReadOnly Property RepositionEditingControlOnValueChange As Boolean Implements SWF.IDataGridViewEditingControl.RepositionEditingControlOnValueChange
+            Get
+                Return False
+            End Get
+        End Property
+        Public Sub ApplyCellStyleToEditingControl(style As SWF.DataGridViewCellStyle) Implements SWF.IDataGridViewEditingControl.ApplyCellStyleToEditingControl
+            Font = style.Font
+            BackColor = Drawing.Color.FromArgb(255, style.BackColor)
+            ForeColor = style.ForeColor
+        End Sub
+        Public Function EditingControlWantsInputKey(keyData As SWF.Keys, dataGridViewWantsInputKey As Boolean) As Boolean Implements SWF.IDataGridViewEditingControl.EditingControlWantsInputKey
+            Select Case keyData And SWF.Keys.KeyCode
+                Case SWF.Keys.Down, SWF.Keys.Up, SWF.Keys.PageDown, SWF.Keys.PageUp, SWF.Keys.Home, SWF.Keys.End, SWF.Keys.Enter, SWF.Keys.Escape
+                    Return DroppedDown
+                Case SWF.Keys.Left, SWF.Keys.Right
+                    Return DropDownStyle <> SWF.ComboBoxStyle.DropDownList
+            End Select
+            Return Not dataGridViewWantsInputKey
+        End Function
+        Public Function GetEditingControlFormattedValue(context As SWF.DataGridViewDataErrorContexts) As Object Implements SWF.IDataGridViewEditingControl.GetEditingControlFormattedValue
+            Return Text
+        End Function
+        Public Sub PrepareEditingControlForEdit(selectAll As Boolean) Implements SWF.IDataGridViewEditingControl.PrepareEditingControlForEdit
+            If selectAll AndAlso DropDownStyle <> SWF.ComboBoxStyle.DropDownList Then Me.SelectAll()
+        End Sub
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If SelectedIndex <> -1 AndAlso EditingControlDataGridView IsNot Nothing Then
+                _changed = True
+                EditingControlDataGridView.NotifyCurrentCellDirty(True)
+            End If
+        End Sub
+    End Class
 End Namespace

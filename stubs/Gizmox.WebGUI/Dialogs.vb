@@ -62,7 +62,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         ' The results of the buttons shown, in order.
-        Public Shared Function ResultsOf(buttons As MessageBoxButtons) As DialogResult()
+        Private Shared Function ResultsOf(buttons As MessageBoxButtons) As DialogResult()
             Select Case buttons
                 Case MessageBoxButtons.OKCancel : Return {DR.OK, DR.Cancel}
                 Case MessageBoxButtons.AbortRetryIgnore : Return {DR.Abort, DR.Retry, DR.Ignore}

@@ -8,7 +8,7 @@ Namespace Gizmox.WebGUI.Forms
     End Enum
     ' Values past Fixed3D are VWG's own: the BorderStyle properties map them onto WinForms.
     Public Enum BorderStyle
-        None = 0 : FixedSingle = 1 : [Single] = 1 : Fixed3D = 2 : Fixed = 3 : Solid = 4 : Dashed = 5 : Dotted = 6 : Clear = 7 : [Double] = 8 : Inset = 9 : Flat = 10 : Outset = 11
+        None = 0 : FixedSingle = 1 : [Single] = 1 : Fixed3D = 2 : Fixed = 3 : Solid = 4 : Dashed = 5 : Dotted = 6 : Clear = 7 : [Double] = 8 : Inset = 9 : Flat = 10
     End Enum
     Public Enum DataGridViewBorderStyle
         None = 0 : [Single] = 1 : Fixed3D = 2
@@ -110,11 +110,10 @@ Namespace Gizmox.WebGUI.Forms
     Public Enum MessageBoxIcon
         None = 0 : Hand = 16 : [Stop] = 16 : [Error] = 16 : Question = 32 : Exclamation = 48 : Warning = 48 : Asterisk = 64 : Information = 64
     End Enum
-    Public Enum MessageBoxDefaultButton
-        Button1 = 0 : Button2 = 256 : Button3 = 512
+    Public Enum Keys
+        Enter = 13
     End Enum
-    <Flags> Public Enum Keys
-        None = 0 : Back = 8 : Tab = 9 : Enter = 13 : [Return] = 13 : Escape = 27 : Space = 32 : Delete = 46 : F2 = 113
-        KeyCode = 65535 : Shift = 65536 : Control = 131072 : Alt = 262144 : Modifiers = -65536
+    Public Enum DataGridViewImageCellLayout
+        NotSet = 0 : Normal = 1 : Stretch = 2 : Zoom = 3
     End Enum
 End Namespace

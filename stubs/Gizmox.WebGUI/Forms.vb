@@ -32,14 +32,10 @@ Namespace Gizmox.WebGUI.Forms
             Return Gizmox.WebGUI.Forms.DialogResult.None
         End Function
 
-        ' A dialog that is still open is disposed when it closes, not when its caller's Using ends.
+        ' A dialog that is still open is not disposed when its caller's Using ends: WinForms disposes it when it closes.
         Public Overloads Sub Dispose() Implements IDisposable.Dispose
             If _asDialog AndAlso Visible AndAlso Not IsDisposed Then Return
             MyBase.Dispose()
-        End Sub
-        Protected Overrides Sub OnFormClosed(e As SWF.FormClosedEventArgs)
-            MyBase.OnFormClosed(e)
-            If _asDialog AndAlso Not IsDisposed Then BeginInvoke(New Action(AddressOf MyBase.Dispose))
         End Sub
 
         Public Shadows Event FormClosing As FormClosingEventHandler
@@ -72,25 +68,8 @@ Namespace Gizmox.WebGUI.Forms
         Inherits SWF.UserControl
         Implements Control
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
         Public Property BorderColor As BorderColor
         Public Property BorderWidth As BorderWidth
-        Public Shadows Property BorderStyle As BorderStyle
-            Get
-                Return MyBase.BorderStyle
-            End Get
-            Set(value As BorderStyle)
-                MyBase.BorderStyle = Border(value)
-            End Set
-        End Property
-        Public Shadows Property AutoValidate As AutoValidate
-            Get
-                Return MyBase.AutoValidate
-            End Get
-            Set(value As AutoValidate)
-                MyBase.AutoValidate = CType(value, SWF.AutoValidate)
-            End Set
-        End Property
 
         Private Property IText As String Implements Control.Text
             Get

@@ -10,9 +10,7 @@ Namespace Gizmox.WebGUI.Forms
             FullRowSelect = True
         End Sub
         Public Property CustomTemplate As String
-        Public Property CustomStyle As String
         Public Property BorderColor As BorderColor
-        Public Property BorderWidth As BorderWidth
         Public Property ItemsPerPage As Integer
         Public Property DataMember As String
         Public Property AutoGenerateColumns As Boolean
@@ -96,6 +94,7 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.New(text)
         End Sub
 
+        ' Sub-items as the screens use them: an item starts with none, so the first one added fills the first column.
         Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
             Get
                 Return New ListViewSubItemCollection(Me)
@@ -103,21 +102,39 @@ Namespace Gizmox.WebGUI.Forms
         End Property
 
         Public Shadows Class ListViewSubItemCollection
-            Inherits SWF.ListViewItem.ListViewSubItemCollection
+            Implements IEnumerable
+            Private ReadOnly _items As SWF.ListViewItem.ListViewSubItemCollection
             Private ReadOnly _owner As ListViewItem
             Public Sub New(owner As ListViewItem)
-                MyBase.New(owner)
                 _owner = owner
+                _items = DirectCast(owner, SWF.ListViewItem).SubItems
             End Sub
-            ' The first control of an item without text takes the item's own (first) cell.
-            Public Overloads Function Add(control As SWF.Control) As ListViewSubControlItem
-                Dim s As New ListViewSubControlItem(control)
-                If Count = 1 AndAlso String.IsNullOrEmpty(_owner.Text) AndAlso Not TypeOf Item(0) Is ListViewSubControlItem Then
-                    Item(0) = s
+            Public ReadOnly Property Count As Integer
+                Get
+                    Return _items.Count
+                End Get
+            End Property
+            Default Public ReadOnly Property Item(index As Integer) As SWF.ListViewItem.ListViewSubItem
+                Get
+                    Return _items(index)
+                End Get
+            End Property
+            Private Function Put(s As SWF.ListViewItem.ListViewSubItem) As SWF.ListViewItem.ListViewSubItem
+                If _items.Count = 1 AndAlso String.IsNullOrEmpty(_owner.Text) AndAlso Not TypeOf _items(0) Is ListViewSubControlItem Then
+                    _items(0) = s
                 Else
-                    Add(DirectCast(s, SWF.ListViewItem.ListViewSubItem))
+                    _items.Add(s)
                 End If
                 Return s
+            End Function
+            Public Function Add(text As String) As SWF.ListViewItem.ListViewSubItem
+                Return Put(New SWF.ListViewItem.ListViewSubItem With {.Text = text})
+            End Function
+            Public Function Add(control As SWF.Control) As ListViewSubControlItem
+                Return DirectCast(Put(New ListViewSubControlItem(control)), ListViewSubControlItem)
+            End Function
+            Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+                Return _items.GetEnumerator()
             End Function
         End Class
 

@@ -19,6 +19,25 @@ Namespace InovarMais.Core.Web
                 Return DesignMode OrElse SessionHelper.GetFromSession() Is Nothing
             End Get
         End Property
+
+        Private _continuacao As Action
+
+        ''' <summary>Runs a long task; its continuation runs once the task says it finished (SetAsyncTaskAsFinished).</summary>
+        Public Sub StartAsyncTask(trabalho As Action, continuacao As Action, tempoLimiteSegundos As Integer, mensagem As String, origem As Object)
+            _continuacao = continuacao
+            trabalho()
+        End Sub
+
+        Public Sub SetAsyncTaskAsFinished()
+            Dim c = _continuacao
+            _continuacao = Nothing
+            c?.Invoke()
+        End Sub
+
+        ''' <summary>Hands a file to the user.</summary>
+        Public Sub SendFile(conteudo As Byte(), nome As String, tipo As InovarMais.Core.Shared.DownloadContentType)
+            Ficheiros.SendFile(conteudo, nome, tipo)
+        End Sub
     End Class
 
     ''' <summary>Base of the program's dialogs.</summary>
@@ -38,6 +57,10 @@ Namespace InovarMais.Core.Web
                 Return DesignMode OrElse SessionHelper.GetFromSession() Is Nothing
             End Get
         End Property
+
+        Public Sub SendFile(conteudo As Byte(), nome As String, tipo As InovarMais.Core.Shared.DownloadContentType)
+            Ficheiros.SendFile(conteudo, nome, tipo)
+        End Sub
     End Class
 
 End Namespace
