@@ -32,9 +32,9 @@ Namespace InovarMais.Core.Web.Extensions.UI
         End Sub
 
         ''' <summary>Watches these controls and every control inside them.</summary>
-        Public Sub SetControlsToHandlerWhenDirty(ParamArray controlos As System.Windows.Forms.Control())
+        Public Sub SetControlsToHandlerWhenDirty(ParamArray controlos As Object())
             For Each c In controlos
-                Observa(c)
+                Observa(DirectCast(c, System.Windows.Forms.Control))
             Next
         End Sub
 
