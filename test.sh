@@ -5,7 +5,7 @@ cd "$(dirname "$0")"
 dotnet build EnsinoBasico.sln -nologo -v q
 export MONO_IOMAP=all
 rc=0
-xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll > /tmp/xunit.out 2>&1 || rc=$?
-cat /tmp/xunit.out
-awk '/Total:/ { gsub(",", ""); print ($3 - $5 - $7 - $9) " passed, " ($5 + $7) " failed" }' /tmp/xunit.out
+xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll > tests/bin/xunit.out 2>&1 || rc=$?
+cat tests/bin/xunit.out
+awk '/Total:/ { gsub(",", ""); print ($3 - $5 - $7 - $9) " passed, " ($5 + $7) " failed" }' tests/bin/xunit.out
 exit $rc
