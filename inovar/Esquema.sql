@@ -139,3 +139,13 @@ INSERT INTO NivelEnsino (PK_NivelEnsino, Designacao, CEF, Vocacional, Profij, Li
 
 INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PCriar, PEditar, PApagar) VALUES
     ('Servicos', 'Área Administrativa - Cursos', '*', 1, 1, 1);
+
+-- Class characterisation: the configuration lines of each course's class characterisation.
+CREATE TABLE CaracterizacaoLinha (
+    PK_Linha INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    AnoLectivo INTEGER NOT NULL,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    Ordem INTEGER NOT NULL,
+    Descricao TEXT NOT NULL
+);

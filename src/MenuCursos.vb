@@ -35,6 +35,9 @@ Class MenuCursos
 
     Public Sub New()
         InitializeComponent()
+        Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
+            Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
+                                                                                 .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
     End Sub
 
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>

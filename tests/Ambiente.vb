@@ -34,3 +34,32 @@ Public Module Ambiente
         Return c
     End Function
 End Module
+
+Public Module Procurar
+    ''' <summary>The first control of type T inside c (depth first) that satisfies the condition.</summary>
+    Public Function Procura(Of T As System.Windows.Forms.Control)(c As System.Windows.Forms.Control, Optional condicao As Func(Of T, Boolean) = Nothing) As T
+        For Each filho As System.Windows.Forms.Control In c.Controls
+            If TypeOf filho Is T AndAlso (condicao Is Nothing OrElse condicao(DirectCast(filho, T))) Then Return DirectCast(filho, T)
+            Dim r = Procura(filho, condicao)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Public Function Botao(c As System.Windows.Forms.Control, texto As String) As System.Windows.Forms.Button
+        Return Procura(Of System.Windows.Forms.Button)(c, Function(b) b.Text = texto)
+    End Function
+
+    ''' <summary>The open message box, pressed with the answer given; its text is returned.</summary>
+    Public Function Responde(resposta As Gizmox.WebGUI.Forms.DialogResult) As String
+        Dim caixa = System.Windows.Forms.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Last()
+        caixa.Press(resposta)
+        Return caixa.Message
+    End Function
+
+    ''' <summary>Brings the course screen's tab with this text to the front.</summary>
+    Public Sub Separador(ecra As EnsinoBasico.MenuCursos, texto As String)
+        ecra.tabSeparadores.SelectedTab = ecra.tabSeparadores.TabPages.Cast(Of System.Windows.Forms.TabPage).Single(Function(p) p.Text = texto)
+        System.Windows.Forms.Application.DoEvents()
+    End Sub
+End Module
