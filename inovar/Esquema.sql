@@ -139,3 +139,110 @@ INSERT INTO NivelEnsino (PK_NivelEnsino, Designacao, CEF, Vocacional, Profij, Li
 
 INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PCriar, PEditar, PApagar) VALUES
     ('Servicos', 'Área Administrativa - Cursos', '*', 1, 1, 1);
+
+-- Instrumentos de avaliação (issue 13)
+
+-- The levels that assessment instruments apply to. Each covers the teaching levels (NivelEnsino) listed in
+-- NivelInstrumentoNivelEnsino; NotasZeroVinte: its mentions use the 0-20 scale (else 0-100); AnoInicio..AnoFim:
+-- the curricular years it covers.
+CREATE TABLE NivelInstrumento (
+    Codigo INTEGER PRIMARY KEY,
+    Descricao TEXT NOT NULL,
+    Ordem INTEGER NOT NULL,
+    NotasZeroVinte INTEGER NOT NULL DEFAULT 0,
+    AnoInicio INTEGER,
+    AnoFim INTEGER
+);
+
+CREATE TABLE NivelInstrumentoNivelEnsino (
+    FK_NivelInstrumento INTEGER NOT NULL REFERENCES NivelInstrumento,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    PRIMARY KEY (FK_NivelInstrumento, FK_NivelEnsino)
+);
+
+-- A school year's assessment instruments. Inovar marks the program's own (the defaults): their name is fixed.
+-- Utilizador and IP: who wrote the row last.
+CREATE TABLE InstrumentoAvaliacao (
+    CodigoInstrumento INTEGER PRIMARY KEY AUTOINCREMENT,
+    AnoLectivo INTEGER NOT NULL,
+    Nome TEXT NOT NULL,
+    Ativo INTEGER NOT NULL DEFAULT 1,
+    Inovar INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT,
+    IP TEXT
+);
+
+-- The levels (NivelInstrumento.Codigo) each instrument applies to.
+CREATE TABLE InstrumentoAvaliacaoNivel (
+    FK_Instrumento INTEGER NOT NULL REFERENCES InstrumentoAvaliacao ON DELETE CASCADE,
+    Nivel INTEGER NOT NULL,
+    PRIMARY KEY (FK_Instrumento, Nivel)
+);
+
+-- Whether marks of instruments may be recorded for past periods of the school year.
+CREATE TABLE UtilizacaoInstrumentosAvaliacao (
+    AnoLectivo INTEGER PRIMARY KEY,
+    PodeAlterarPeriodosAnteriores INTEGER NOT NULL
+);
+
+-- The qualitative mentions of a level of instruments: the marks from Inicio to Fim (0-20 or 0-100) read as Valor.
+CREATE TABLE MencaoInstrumentoAvaliacao (
+    PK_Mencao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_NivelInstrumento INTEGER NOT NULL REFERENCES NivelInstrumento,
+    Valor TEXT NOT NULL,
+    Descricao TEXT NOT NULL,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Positiva INTEGER NOT NULL DEFAULT 0,
+    Inicio TEXT,
+    Fim TEXT,
+    Utilizador TEXT,
+    IP TEXT
+);
+
+-- The teachers' markings of instruments (a test for a class and subject on a day), which the teachers' module
+-- enters; Instrumento is the instrument's name as marked.
+CREATE TABLE MarcacaoInstrumentoAvaliacao (
+    PK_Marcacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    AnoLectivo INTEGER NOT NULL,
+    CodigoInstrumento INTEGER NOT NULL,
+    Instrumento TEXT NOT NULL,
+    FK_Professor INTEGER NOT NULL REFERENCES Professor,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    Disciplina TEXT NOT NULL,
+    Data TEXT
+);
+
+-- The instrument rows of the assessment criteria (Semestres.Criterios): the criteria areas fill this table and add
+-- the columns they need; the instruments' screen only asks whether an instrument is used and renames it here.
+CREATE TABLE InstrumentosCriteriosSemestre (
+    PK_InstrumentoCriterio INTEGER PRIMARY KEY AUTOINCREMENT,
+    AnoLetivo INTEGER NOT NULL,
+    CodigoIntrumento TEXT NOT NULL,
+    Instrumento TEXT NOT NULL
+);
+
+-- The qualitative grades of a school's teaching level (CurriculosService's NotasAvaliacaoQualitativa); a level of
+-- instruments with no mentions starts from these.
+CREATE TABLE IF NOT EXISTS NotaAvaliacaoQualitativa (
+    PK_TipoAvaliacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Valor TEXT NOT NULL,
+    Descricao TEXT NOT NULL,
+    NotaPositiva INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+INSERT INTO NivelInstrumento (Codigo, Descricao, Ordem, NotasZeroVinte, AnoInicio, AnoFim) VALUES
+    (1, 'Pré-Escolar', 1, 0, NULL, NULL),
+    (2, '1.º Ciclo', 2, 0, 1, 4),
+    (3, '2.º Ciclo', 3, 0, 5, 6),
+    (4, '3.º Ciclo', 4, 0, 7, 9),
+    (5, 'Secundário', 5, 1, 10, 12),
+    (46, 'Profissional', 6, 1, NULL, NULL);
+
+-- CEF type 2 and basic vocational courses end in the 3rd cycle; CEF types 5 and 6 and secondary vocational ones
+-- in secondary education.
+INSERT INTO NivelInstrumentoNivelEnsino (FK_NivelInstrumento, FK_NivelEnsino) VALUES
+    (1, 1), (2, 2), (3, 3), (4, 4), (4, 16), (4, 30), (5, 5), (5, 17), (5, 27), (5, 31), (46, 46);

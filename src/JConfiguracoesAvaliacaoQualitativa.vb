@@ -26,7 +26,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         rbtFill = True
         Me.LVNotas.Items.Clear()
         cbx = New List(Of CheckBox)()
-        For Each item In c
+        For Each item As AvaliacaoQualitativa In c
             Me.LVNotas.Items.Add(CreateItem(item))
         Next
 

@@ -35,6 +35,7 @@ Class MenuCursos
 
     Public Sub New()
         InitializeComponent()
+        Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
     End Sub
 
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
