@@ -97,6 +97,7 @@ Public Class CriarEditarInstrumntosDeAvaliacao
             btConfigurar.BackColor = Color.FromArgb(229, 229, 229)
             AddHandler btConfigurar.Click, AddressOf Me.ConfigurarMencoes
             Controls.Add(btConfigurar)
+            btConfigurar.BringToFront()
             btConfigurar.ForceApply()
             howManyGrups += 1
         Next

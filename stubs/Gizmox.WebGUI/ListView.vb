@@ -24,9 +24,12 @@ Namespace Gizmox.WebGUI.Forms
         End Property
 
         Public Sub MoveItem(fromIndex As Integer, toIndex As Integer)
-            Dim it = Items(fromIndex)
-            Items.RemoveAt(fromIndex)
-            Items.Insert(toIndex, it)
+            Dim todos = Items.Cast(Of SWF.ListViewItem).ToList()
+            Dim it = todos(fromIndex)
+            todos.RemoveAt(fromIndex)
+            todos.Insert(toIndex, it)
+            Items.Clear()
+            Items.AddRange(todos.ToArray())
             PlaceControls()
         End Sub
 
@@ -34,9 +37,15 @@ Namespace Gizmox.WebGUI.Forms
             PlaceControls()
             MyBase.Update()
         End Sub
+        Private _placedCount As Integer = -1
         Protected Overrides Sub OnLayout(e As SWF.LayoutEventArgs)
             MyBase.OnLayout(e)
             PlaceControls()
+            ' Items just added get their bounds after this layout: place their controls again once it is done.
+            If IsHandleCreated AndAlso Items.Count <> _placedCount Then
+                _placedCount = Items.Count
+                BeginInvoke(New Action(AddressOf PlaceControls))
+            End If
         End Sub
         Protected Overrides Sub OnColumnWidthChanged(e As SWF.ColumnWidthChangedEventArgs)
             MyBase.OnColumnWidthChanged(e)
