@@ -124,9 +124,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim tbx = TryCast(sender, TextBox)
         Dim m = TryCast(tbx.Tag, AvaliacaoQualitativa)
         Dim newValor As String = tbx.Text
-        ' The edited entry is itself in cc and the match ignores case. A change that only alters
-        ' letter case is therefore rejected and the box is reset to the stored text.
-        If (cc.Where(Function(x) x.Descricao.ToLower() = newValor.ToLower()).Count > 0) Then
+        ' The match ignores case and skips the edited entry. A clash resets the box to the stored text.
+        If (cc.Where(Function(x) x IsNot m AndAlso x.Descricao.ToLower() = newValor.ToLower()).Count > 0) Then
             MyMsg.W("Descrição já em uso")
             tbx.Text = m.Descricao
         Else
@@ -138,8 +137,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim tbx = TryCast(sender, TextBox)
         Dim m = TryCast(tbx.Tag, AvaliacaoQualitativa)
         Dim newValor As String = tbx.Text
-        ' Same check as UpdateDescricao: case-insensitive and including the entry being edited.
-        If (cc.Where(Function(x) x.Valor.ToLower() = newValor.ToLower()).Count > 0) Then
+        ' Same check as UpdateDescricao: case-insensitive and skipping the entry being edited.
+        If (cc.Where(Function(x) x IsNot m AndAlso x.Valor.ToLower() = newValor.ToLower()).Count > 0) Then
             MyMsg.W("Menção já em uso")
             tbx.Text = m.Valor
         Else
@@ -404,8 +403,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim gamas = New List(Of Integer)
 
         ' Ranges include both ends, so 0–10 and 10–20 share 10 and count as intersecting, while
-        ' 0–9 and 10–20 do not. Entries whose start equals their end are skipped here.
-        For Each men In cc.Where(Function(x) x.Inicio <> x.Fim)
+        ' 0–9 and 10–20 do not. Entries whose start equals their end, or with an empty bound, are skipped here.
+        For Each men In cc.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio <> "" AndAlso x.Fim <> "")
             Dim start As Integer = men.Inicio
             Dim [end] As Integer = men.Fim
             For numero = start To [end]
@@ -430,7 +429,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         ' entry adds another message. Erros only tests whether the list is empty.
         Dim gamasCadastradas = New List(Of String)
         Dim gamasValidas = GetGamasValidas()
-        For Each men In cc
+        For Each men In cc.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "")
             Dim start As Integer = men.Inicio
             Dim [end] As Integer = men.Fim
             For numero = start To [end]

@@ -274,4 +274,99 @@ Public Class InstrumentosTests
         FechaJanelas()
     End Sub
 
+    <Fact>
+    Public Sub OsNiveisDoAnoSaoOsDosCursosQueFuncionamNele()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim, Activo) VALUES " &
+            "(1, 16, 'Cozinha', 2025, 2026, 1), (1, 2, 'Básico', 0, 0, 0), (1, 3, 'Antigo', 2020, 2025, 1), (1, 5, 'Futuro', 2027, 0, 1), (1, 46, 'Informática', 0, 0, 1)")
+        Sessao()
+        Dim ecra = Separador()
+        Assert.Equal({"Instrumento", "3.º Ciclo", "Profissional", ""}, ecra.lvInstrumentosDeAvaliacao.Columns.Cast(Of SWF.ColumnHeader).Select(Function(c) c.Text))
+        Assert.Equal({"4", "46"}, BaseDados.Consulta("SELECT DISTINCT Nivel FROM InstrumentoAvaliacaoNivel ORDER BY Nivel").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Sub
+
+    <Fact>
+    Public Sub OsInstrumentosPorOmissaoSoSeCriamNumAnoSemNenhum()
+        Ambiente.Novo()
+        Cursos()
+        Instrumento(2025, "Teste", 2)
+        Sessao()
+        Separador()
+        Separador()
+        Assert.Equal(8, CInt(BaseDados.Escalar("SELECT COUNT(*) FROM InstrumentoAvaliacao WHERE AnoLectivo = 2026")))
+
+        Ambiente.Novo()
+        Cursos()
+        Instrumento(2026, "Questionário", 2)
+        Sessao()
+        Assert.Equal({"Questionário"}, Linhas(Separador()).Select(Function(l) Nome(l).Text))
+    End Sub
+
+    <Fact>
+    Public Sub UmNivelMarcadoGravaLogoEUmaLinhaNovaSemNomeNaoFica()
+        Ambiente.Novo()
+        Cursos()
+        Dim codigo = Instrumento(2026, "Questionário", 2, 5)
+        Sessao()
+        Dim ecra = Separador()
+        Controlo(Of SWF.CheckBox)(Linha(ecra, "Questionário"), 2).Checked = False
+        Assert.Equal("Questionário:2", Guardado(codigo))
+
+        ecra.btnAdicionar.PerformClick()
+        ecra.btnAdicionar.PerformClick()
+        Assert.Equal(1, CInt(BaseDados.Escalar("SELECT COUNT(*) FROM InstrumentoAvaliacao WHERE Nome = ''")))
+        Nome(Linha(ecra, "Questionário")).Text = "Questionário oral"
+        ecra.btnGravar.PerformClick()
+        Assert.Equal({"Questionário oral"}, BaseDados.Consulta("SELECT Nome FROM InstrumentoAvaliacao").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal(1, Linhas(ecra).Count)
+    End Sub
+
+    <Fact>
+    Public Sub UmNivelSemMencoesComecaPelasNotasQualitativasDosSeusCursos()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (FK_Escola, FK_NivelEnsino, Nome) VALUES (1, 4, 'Básico'), (1, 16, 'Cozinha')")
+        Sql("INSERT INTO NotaAvaliacaoQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem, Activo) VALUES " &
+            "(1, 16, 'B', 'Bom', 1, 2, 1), (1, 4, 'I', 'Insuficiente', 0, 1, 1), (1, 4, 'X', 'Antiga', 0, 3, 0), (1, 5, 'S', 'Secundário', 1, 1, 1)")
+        Sessao()
+        Dim j = Mencoes(Separador(), 4)
+        Dim linhas = j.LVNotas.Items.Cast(Of GListViewItem).ToList()
+        Assert.Equal({"I Insuficiente 1 False", "B Bom 2 True"}, linhas.Select(Function(l) $"{Controlo(Of SWF.TextBox)(l, 1).Text} {Controlo(Of SWF.TextBox)(l, 2).Text} {Controlo(Of SWF.TextBox)(l, 3).Text} {Controlo(Of SWF.CheckBox)(l, 4).Checked}"))
+        ' They have no range yet: saving asks for one.
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Contains("-Intervalos vazios", Responde())
+        Controlo(Of SWF.TextBox)(linhas(0), 5).Text = "0" : Controlo(Of SWF.TextBox)(linhas(0), 6).Text = "49"
+        Controlo(Of SWF.TextBox)(linhas(1), 5).Text = "50" : Controlo(Of SWF.TextBox)(linhas(1), 6).Text = "100"
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Equal({"1 I Insuficiente 0 0-49", "2 B Bom 1 50-100"}, GuardadasDoNivel(4))
+        FechaJanelas()
+    End Sub
+
+    <Fact>
+    Public Sub MencoesComErrosNaoSeGravam()
+        Ambiente.Novo()
+        Cursos()
+        Sessao()
+        Dim ecra = Separador()
+        ' The 1st cycle's scale is 0-100, the secondary's 0-20.
+        Dim j = Novas(Mencoes(ecra, 2), {"I", "Insuficiente", "-", "0", "150"})
+        Assert.Equal("Use valores  0 - 100  ", Responde())
+        j = Novas(Mencoes(ecra, 5), {"I", "Insuficiente", "-", "0", "25"})
+        Assert.Equal("Use valores  0 - 20  ", Responde())
+
+        j = Novas(Mencoes(ecra, 5), {"I", "Insuficiente", "-", "0", "10"}, {"S", "Suficiente", "+", "10", "15"}, {"B", "Bom", "+", "16", ""})
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Equal("Para poder aplicar a configuração, verifique e corrija as situações seguintes:" & vbNewLine & "-Intervalos vazios" & vbNewLine &
+                     "-Intervalos que se intersetam." & vbNewLine & "-Os intervalos não estão a ocupar toda a escala.  0 - 20 ", Responde())
+        Dim linhas = j.LVNotas.Items.Cast(Of GListViewItem).ToList()
+        Controlo(Of SWF.TextBox)(linhas(1), 5).Text = "11"
+        Controlo(Of SWF.TextBox)(linhas(2), 6).Text = "20"
+        Controlo(Of SWF.TextBox)(linhas(1), 2).Text = "insuficiente"
+        Assert.Equal("Descrição já em uso", Responde())
+        Assert.Equal("Suficiente", Controlo(Of SWF.TextBox)(linhas(1), 2).Text)
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Empty(Mensagens())
+        Assert.Equal({"1 I Insuficiente 0 0-10", "2 S Suficiente 1 11-15", "3 B Bom 1 16-20"}, GuardadasDoNivel(5))
+        FechaJanelas()
+    End Sub
+
 End Class
