@@ -130,6 +130,13 @@ Namespace InovarServices
                 Return Le("n.AnoInicio <= @p0 AND n.AnoFim >= @p0", idAno)
             End Function
 
+            ''' <summary>The level of the professional courses.</summary>
+            Public Shared ReadOnly Property Profissional As NivelDeEnsino
+                Get
+                    Return Le("n.Codigo = 46").Single()
+                End Get
+            End Property
+
             ''' <summary>The levels whose marks and mentions use the 0-20 scale.</summary>
             Public Shared ReadOnly Property NiveisQueUsamNotasZeroVinte As List(Of NivelDeEnsino)
                 Get
