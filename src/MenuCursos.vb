@@ -38,6 +38,7 @@ Class MenuCursos
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
+        Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
     End Sub
 
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
