@@ -82,7 +82,6 @@ Namespace GUICaracterizacao
             dg.Rows.Insert(i + sentido, linha)
             dg.CurrentCell = dg(dgtDescricao.Index, i + sentido)
             dirtyWarning.IsInEditMode = True
-            btGravar.Enabled = True
         End Sub
 
         Private Sub Grava()

@@ -184,11 +184,26 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.BorderStyle = Border(value)
             End Set
         End Property
+        ' As in the web toolkit, what the user types reaches the program (TextChanged) when he leaves the box or presses Enter.
+        Private _escrito As Boolean
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            If Focused Then _escrito = True Else MyBase.OnTextChanged(e)
+        End Sub
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            Entrega()
+            MyBase.OnLeave(e)
+        End Sub
+        Private Sub Entrega()
+            If Not _escrito Then Return
+            _escrito = False
+            MyBase.OnTextChanged(EventArgs.Empty)
+        End Sub
         ' KeyDown carries this namespace's KeyEventArgs; EnterKeyDown is raised for the Enter key.
         Public Shadows Event KeyDown As KeyEventHandler
         Public Event EnterKeyDown As KeyEventHandler
         Protected Overrides Sub OnKeyDown(e As SWF.KeyEventArgs)
             Dim g As New KeyEventArgs(e.KeyData)
+            If g.KeyCode = SWF.Keys.Enter Then Entrega()
             MyBase.OnKeyDown(g)
             RaiseEvent KeyDown(Me, g)
             If g.KeyCode = SWF.Keys.Enter Then RaiseEvent EnterKeyDown(Me, g)
