@@ -139,3 +139,221 @@ INSERT INTO NivelEnsino (PK_NivelEnsino, Designacao, CEF, Vocacional, Profij, Li
 
 INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PCriar, PEditar, PApagar) VALUES
     ('Servicos', 'Área Administrativa - Cursos', '*', 1, 1, 1);
+
+-- Profissional: the curriculum matrix of the professional courses, their modules and UFCD units, and each
+-- class's modules (hours, state). Area B.
+
+-- A professional course's referential (the UFCD catalogue's reference and area), whether it is organised by
+-- units of competence (UC), and the official course a school's own version was made from.
+CREATE TABLE ProfCurso (
+    FK_Curso INTEGER PRIMARY KEY REFERENCES Curso,
+    CodigoReferencia TEXT NOT NULL DEFAULT '',
+    CodigoArea TEXT NOT NULL DEFAULT '',
+    Area TEXT NOT NULL DEFAULT '',
+    Referencial TEXT NOT NULL DEFAULT '',
+    OfertaUC INTEGER NOT NULL DEFAULT 0,
+    FK_CursoOficial INTEGER REFERENCES Curso
+);
+
+CREATE TABLE ProfComponenteFormacao (
+    PK_ComponenteFormacao INTEGER PRIMARY KEY,
+    Nome TEXT NOT NULL
+);
+
+-- The professional subjects. CodigoInterno marks the official ones (1 to 5); FK_Curso a subject a school named
+-- for its own version of a course.
+CREATE TABLE ProfDisciplina (
+    PK_Disciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nome TEXT NOT NULL,
+    Sigla TEXT NOT NULL DEFAULT '',
+    CodigoInterno TEXT NOT NULL DEFAULT '',
+    FK_Curso INTEGER REFERENCES Curso
+);
+
+-- A course's subjects: component, reference hours (HorasFixas), order; Activo 0 is a subject removed.
+CREATE TABLE ProfMatrizCurricular (
+    PK_MatrizCurricular INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL REFERENCES ProfDisciplina,
+    FK_ComponenteFormacao INTEGER NOT NULL DEFAULT 1 REFERENCES ProfComponenteFormacao,
+    HorasFixas REAL NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+-- The UFCD/UC catalogue (DoTipoUC: a unit of competence), by referential and area.
+CREATE TABLE ProfUFCD (
+    PK_UFCD INTEGER PRIMARY KEY AUTOINCREMENT,
+    Codigo TEXT NOT NULL,
+    Descricao TEXT NOT NULL,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    PontosCredito REAL NOT NULL DEFAULT 0,
+    CodigoReferencia TEXT NOT NULL DEFAULT '',
+    CodigoArea TEXT NOT NULL DEFAULT '',
+    Area TEXT NOT NULL DEFAULT '',
+    Referencial TEXT NOT NULL DEFAULT '',
+    Nivel TEXT NOT NULL DEFAULT '',
+    NivelQNQ TEXT NOT NULL DEFAULT '',
+    Componente TEXT NOT NULL DEFAULT '',
+    Versao TEXT NOT NULL DEFAULT '',
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    CriadaManualmente INTEGER NOT NULL DEFAULT 0,
+    DoTipoUC INTEGER NOT NULL DEFAULT 0
+);
+
+-- The modules and UFCD of the subjects. Origem < 0 is the catalogue's UFCD -Origem. Organizacao 'P' or 'S': a PLNM
+-- module of the schools organised by periods or by semesters.
+CREATE TABLE ProfModulo (
+    PK_Modulo INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Disciplina INTEGER REFERENCES ProfDisciplina,
+    Numero INTEGER NOT NULL DEFAULT 0,
+    Codigo TEXT NOT NULL,
+    Designacao TEXT NOT NULL,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    Origem INTEGER NOT NULL DEFAULT 0,
+    AnoLetivoInicio INTEGER NOT NULL DEFAULT 0,
+    AnoLetivoFim INTEGER NOT NULL DEFAULT 0,
+    Organizacao TEXT,
+    Inativo INTEGER NOT NULL DEFAULT 0
+);
+
+-- A subject's modules in a course, by their number there.
+CREATE TABLE ProfMatrizModulo (
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES ProfMatrizCurricular,
+    FK_Modulo INTEGER NOT NULL REFERENCES ProfModulo,
+    Numero INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_MatrizCurricular, FK_Modulo)
+);
+
+-- The UFCD of a course's referential offered to each subject; EmUso: the subject uses it.
+CREATE TABLE ProfCursoUFCD (
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES ProfMatrizCurricular,
+    FK_UFCD INTEGER NOT NULL REFERENCES ProfUFCD,
+    EmUso INTEGER NOT NULL DEFAULT 0,
+    Versao TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_MatrizCurricular, FK_UFCD)
+);
+
+-- The subjects a class follows (its curricular offer), and each one's modules in the class: order, hours and
+-- lesson periods (tempos), precedence, whether it counts in the subject's average, and the date it was
+-- marked finished.
+CREATE TABLE ProfOfertaCurricular (
+    PK_OfertaCurricular INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES ProfMatrizCurricular,
+    UNIQUE (FK_Turma, FK_MatrizCurricular)
+);
+
+CREATE TABLE ProfDistribuicaoModulo (
+    PK_DistribuicaoModulo INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_OfertaCurricular INTEGER NOT NULL REFERENCES ProfOfertaCurricular,
+    FK_Modulo INTEGER NOT NULL REFERENCES ProfModulo,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Horas REAL NOT NULL DEFAULT 0,
+    Tempos REAL NOT NULL DEFAULT 0,
+    Precedencia INTEGER REFERENCES ProfModulo,
+    UsarParaMedia INTEGER NOT NULL DEFAULT 1,
+    DataConclusao TEXT,
+    UNIQUE (FK_OfertaCurricular, FK_Modulo)
+);
+
+-- Entered by the other modules of the program: the students' modules (with their grade), the lesson summaries
+-- and the teachers given a module.
+CREATE TABLE ProfMatriculaModulo (
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_DistribuicaoModulo INTEGER NOT NULL REFERENCES ProfDistribuicaoModulo,
+    Nota REAL,
+    PRIMARY KEY (FK_Aluno, FK_DistribuicaoModulo)
+);
+
+CREATE TABLE ProfSumario (
+    PK_Sumario INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_DistribuicaoModulo INTEGER NOT NULL REFERENCES ProfDistribuicaoModulo,
+    Data TEXT NOT NULL,
+    Texto TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ProfProfessorModulo (
+    FK_DistribuicaoModulo INTEGER NOT NULL REFERENCES ProfDistribuicaoModulo,
+    FK_Professor INTEGER NOT NULL REFERENCES Professor,
+    PRIMARY KEY (FK_DistribuicaoModulo, FK_Professor)
+);
+
+-- The weights of the work-placement (FCT) modules and of its UFCD in the FCT grade, per class's FCT subject.
+CREATE TABLE ProfPesoFCT (
+    FK_OfertaCurricular INTEGER PRIMARY KEY REFERENCES ProfOfertaCurricular,
+    UsaPeso INTEGER NOT NULL DEFAULT 0,
+    PesoAno1 REAL NOT NULL DEFAULT 0,
+    PesoAno2 REAL NOT NULL DEFAULT 0,
+    PesoAno3 REAL NOT NULL DEFAULT 0,
+    PesoUFCD REAL NOT NULL DEFAULT 0
+);
+
+-- Modules with an extension (physics and chemistry), per school and subject, from a three-year cycle's start.
+CREATE TABLE ProfModuloExtensao (
+    PK_ModuloExtensao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_Disciplina INTEGER NOT NULL REFERENCES ProfDisciplina,
+    FK_Modulo INTEGER NOT NULL REFERENCES ProfModulo,
+    AnoLetivoInicio INTEGER NOT NULL,
+    UNIQUE (FK_Escola, FK_Disciplina, FK_Modulo)
+);
+
+-- The length of a lesson period (tempo letivo) per school year.
+CREATE TABLE ProfTempoLectivo (
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    CodigoMISI TEXT NOT NULL DEFAULT '',
+    AnoLectivo INTEGER NOT NULL,
+    Minutos INTEGER NOT NULL,
+    PRIMARY KEY (FK_Escola, CodigoMISI, AnoLectivo)
+);
+
+-- The version of the UFCD catalogue (1: the catalogue's data).
+CREATE TABLE ProfActualizacao (
+    PK_Actualizacao INTEGER PRIMARY KEY,
+    Versao TEXT NOT NULL
+);
+
+CREATE TABLE ProfLog (
+    PK_Log INTEGER PRIMARY KEY AUTOINCREMENT,
+    Data TEXT NOT NULL,
+    Accao TEXT NOT NULL,
+    IP TEXT NOT NULL DEFAULT '',
+    Descricao TEXT NOT NULL DEFAULT '',
+    DescricaoAnterior TEXT NOT NULL DEFAULT '',
+    Utilizador TEXT NOT NULL DEFAULT '',
+    FK_Registo INTEGER NOT NULL DEFAULT 0
+);
+
+ALTER TABLE ConfiguracaoProfissional ADD COLUMN OrdemNaturalModulos INTEGER NOT NULL DEFAULT 1;
+ALTER TABLE ConfiguracaoProfissional ADD COLUMN CodigoMISI TEXT NOT NULL DEFAULT '';
+
+INSERT INTO ProfComponenteFormacao VALUES (1, 'Sociocultural'), (2, 'Científica'), (3, 'Tecnológica');
+
+INSERT INTO ProfDisciplina (PK_Disciplina, Nome, Sigla, CodigoInterno) VALUES
+    (1, 'Educação Moral e Religiosa', 'EMR', '1'),
+    (2, 'Cidadania e Desenvolvimento', 'CD', '2'),
+    (3, 'Português Língua Não Materna', 'PLNM', '3'),
+    (4, 'Língua Gestual Portuguesa', 'LGP', '4'),
+    (5, 'Língua Portuguesa Escrita como Segunda Língua', 'LPE2L', '5'),
+    (314, 'Física', 'FIS', ''),
+    (316, 'Física e Química', 'FQ', ''),
+    (323, 'Formação em Contexto de Trabalho', 'FCT', ''),
+    (461, 'Matemática', 'MAT', ''),
+    (578, 'Português', 'PORT', ''),
+    (641, 'Química', 'QUI', '');
+
+INSERT INTO ProfActualizacao VALUES (1, '1');
+
+INSERT INTO ProfTempoLectivo (FK_Escola, AnoLectivo, Minutos) VALUES
+    (1, 2023, 45), (1, 2024, 45), (1, 2025, 45), (1, 2026, 45), (1, 2027, 45), (1, 2028, 45);
+
+-- The ways a school year is organised in periods (Tipo: InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao);
+-- Disponivel: the school uses it that year.
+CREATE TABLE Organizacao (
+    PK_Organizacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    AnoLectivo INTEGER NOT NULL REFERENCES AnoLectivo,
+    Designacao TEXT NOT NULL,
+    Tipo INTEGER NOT NULL,
+    Disponivel INTEGER NOT NULL DEFAULT 0
+);

@@ -91,7 +91,7 @@ Public Class JDisciplinaProfissional
         ' combo.
         For Each Item As DataRow In _Ds.Tables(0).Rows
             Dim idMod As Integer = Item.Try("IDModulo", 0)
-            Dim Count As Integer = _Detalhe.Where(Function(x) x.Precedencias = idMod).Count
+            Dim Count As Integer = _Detalhe.Where(Function(x) x.Precedencias.GetValueOrDefault() = idMod).Count
             If (Count = 0) Then
                 If (LpksModsPLNM_NaoMostrar.Contains(idMod)) Then
                     ListModulosToRemove.Add(Item)
@@ -940,7 +940,7 @@ Public Class JDisciplinaProfissional
         Dim appH = ApplicationHelper.GetFromApplication
 
         ' Reads a fresh list from the service, so unsaved grid edits are not reflected.
-        Dim _Detalhe = ServicoModulo.DaListaModulosDisciplinaDisponivel(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idMatrizCurricular, appH.Config_profissional.ConfigOrdemNAturalModulos)
+        Dim _Detalhe = ServicoModulo.DaListaModulosDisciplinaDisponivel(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idMatrizCurricular, appH.Config_profissional.OrdemNaturalModulos)
         Dim _PKCF As Integer = (New CursoService).DaIDComponenteFormacaoPelaMatrizCurricular(idMatrizCurricular)
 
         ListaModulosJaConcluidos.PopulateForm(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, _PKCF, ID_Disciplina, _Detalhe, nomeDisciplina)

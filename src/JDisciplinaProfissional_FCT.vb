@@ -1179,7 +1179,7 @@ Public Class JDisciplinaProfissional_FCT
         Me.Cursor = Cursors.WaitCursor
         Dim FormModulosConcluidos As New JModulosConcluidosProfissional
         Dim appHPros = ApplicationHelper.GetFromApplication
-        Dim LinhasUFCDFCT = ServicoModulo.DaListaModulosDisciplinaDisponivel(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idMatrizCurricular, appHPros.Config_profissional.ConfigOrdemNAturalModulos)
+        Dim LinhasUFCDFCT = ServicoModulo.DaListaModulosDisciplinaDisponivel(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idMatrizCurricular, appHPros.Config_profissional.OrdemNaturalModulos)
         Dim IDComportamento = (New CursoService).DaIDComponenteFormacaoPelaMatrizCurricular(idMatrizCurricular)
         FormModulosConcluidos.PopulateForm(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, IDComportamento, ID_Disciplina, LinhasUFCDFCT, nomeDisciplina)
         FormModulosConcluidos.ShowDialog()

@@ -120,7 +120,7 @@ Public Class JModulosConcluidosProfissional
 
                 ' Eight typed digits become dd-mm-yyyy, e.g. "25122023" becomes "25-12-2023". The
                 ' grey text marks the value as reformatted.
-                Me.DGRegistoModulos.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Left(dataActual, 2) + "-" + Mid(dataActual, 3, 2) + "-" + Right(dataActual, 4)
+                Me.DGRegistoModulos.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Strings.Left(dataActual, 2) + "-" + Mid(dataActual, 3, 2) + "-" + Strings.Right(dataActual, 4)
                 Me.DGRegistoModulos.Rows(e.RowIndex).DefaultCellStyle.ForeColor = Color.DimGray
 
             End If

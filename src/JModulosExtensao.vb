@@ -16,7 +16,7 @@ Public Class JModulosExtensao
 
     Public Overloads Sub PopulateForm(FKDisciplina As Integer, confP As AcessoMenusAlunos.ConfiguracaoDeAcesso, LpksModulosDaDisciplina As List(Of Integer))
         _FKDisciplina = FKDisciplina
-        Dim InstanceID As Integer = 316
+        Dim InstanceID As Integer = FKDisciplina
         _Detalhe = sModulo.GetModulosExtensoes(ApplicationHelper.GetFromApplication.Escola.ID, InstanceID, LpksModulosDaDisciplina)
         BtGravar.Visible = confP.Gravar
         ' Without save permission the grid is read-only and the save button hidden.

@@ -34,12 +34,16 @@ Namespace InovarProfissionalDAL.DAL
         Public Property AnoCurricular123 As Boolean
         Public Property DCPodeMexerAreaAdministrativa As Boolean
         Public Property LogUtilizadorIP As Boolean
+        ''' <summary>A subject's modules are listed by their number (else by their code).</summary>
+        Public Property OrdemNaturalModulos As Boolean = True
+        Public Property CodigoMISI As String = ""
 
         Public Sub New(coluna As String, valor As Object)
-            Dim dt = BaseDados.Consulta("SELECT Fk_Escola, AnoCurricular123, DCPodeMexerAreaAdministrativa, LogUtilizadorIP FROM ConfiguracaoProfissional WHERE " & coluna & " = @p0", valor)
+            Dim dt = BaseDados.Consulta("SELECT Fk_Escola, AnoCurricular123, DCPodeMexerAreaAdministrativa, LogUtilizadorIP, OrdemNaturalModulos, CodigoMISI FROM ConfiguracaoProfissional WHERE " & coluna & " = @p0", valor)
             If dt.Rows.Count = 0 Then Return
             Dim r = dt.Rows(0)
             Fk_Escola = CInt(r(0)) : AnoCurricular123 = CBool(r(1)) : DCPodeMexerAreaAdministrativa = CBool(r(2)) : LogUtilizadorIP = CBool(r(3))
+            OrdemNaturalModulos = CBool(r(4)) : CodigoMISI = CStr(r(5))
         End Sub
 
         ''' <summary>The first curricular year's number: 1, or 10.</summary>

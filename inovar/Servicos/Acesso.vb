@@ -47,6 +47,8 @@ Namespace InovarServices
             Perfil_DirectorTurmaProfissional
             Perfil_DirectorCursoProfissional
             Perfil_INOVAR
+            Perfil_Consulta
+            Perfil_Contabilidade
         End Enum
 
         ''' <summary>What the user may do on one screen.</summary>

@@ -2,7 +2,7 @@ Imports EnsinoBasico.ViewModels
 Imports Gizmox.WebGUI.Common.Resources
 Imports InovarServices
 Imports InovarServices.GLOBAL_.Profissional
-Imports InovarServices.GLOBAL_.Helpers.Sumarios
+Imports Sumarios = InovarServices.GLOBAL_.Helpers.Sumarios
 Imports InovarMais.Core.Web
 Imports InovarMais.Core
 Imports InovarProfissionalDAL
