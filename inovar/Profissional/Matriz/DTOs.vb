@@ -47,14 +47,14 @@ Namespace InovarProfissionalDAL.DALDTOs
                        pkDistribuicaoModulo1 As Integer, pkDistribuicaoModulo2 As Integer, pkDistribuicaoModulo3 As Integer,
                        tempos1Ano As Double, tempos2Ano As Double, tempos3Ano As Double,
                        anoLetivoInicioModulo As Integer, anoLetivoFimModulo As Integer, usarParaMediaDisciplina As Boolean)
-            FK_ModuloCurricular = fkModuloCurricular : Numero = numero : Codigo = codigo : Designacao = designacao
-            Precedencias = precedencias : CargaHoraria = cargaHoraria
-            Ordem1Ano = ordem1Ano : Horas1Ano = horas1Ano : Ordem2Ano = ordem2Ano : Horas2Ano = horas2Ano
-            Ordem3Ano = ordem3Ano : Horas3Ano = horas3Ano : HorasTotal = horasTotal
+            FK_ModuloCurricular = fkModuloCurricular : Me.Numero = numero : Me.Codigo = codigo : Me.Designacao = designacao
+            Me.Precedencias = precedencias : Me.CargaHoraria = cargaHoraria
+            Me.Ordem1Ano = ordem1Ano : Me.Horas1Ano = horas1Ano : Me.Ordem2Ano = ordem2Ano : Me.Horas2Ano = horas2Ano
+            Me.Ordem3Ano = ordem3Ano : Me.Horas3Ano = horas3Ano : Me.HorasTotal = horasTotal
             PK_DistribuicaoModulo1 = pkDistribuicaoModulo1 : PK_DistribuicaoModulo2 = pkDistribuicaoModulo2 : PK_DistribuicaoModulo3 = pkDistribuicaoModulo3
-            _Tempos1Ano = tempos1Ano : _Tempos2Ano = tempos2Ano : _Tempos3Ano = tempos3Ano
-            _AnoLetivoInicioModulo = anoLetivoInicioModulo : _AnoLetivoFimModulo = anoLetivoFimModulo
-            _UsarParaMediaDisciplina = usarParaMediaDisciplina
+            Me._Tempos1Ano = tempos1Ano : Me._Tempos2Ano = tempos2Ano : Me._Tempos3Ano = tempos3Ano
+            Me._AnoLetivoInicioModulo = anoLetivoInicioModulo : Me._AnoLetivoFimModulo = anoLetivoFimModulo
+            Me._UsarParaMediaDisciplina = usarParaMediaDisciplina
         End Sub
     End Class
 
@@ -89,13 +89,13 @@ Namespace InovarProfissionalDAL.DALDTOs
                        nivel As String, nivelQNQ As String, componenteFormacao As String, versao As String,
                        emUso As Boolean, temMatriculaAssociadaOuSumario As Boolean, ordem As Integer, ufcdCriadaManualmente As Boolean,
                        matrizCurricularComHoras As List(Of Integer), doTipoUC As Boolean, pontosCredito As Double)
-            _PKUFCD = pkUFCD : _FKModuloCurricular = fkModuloCurricular : _CodigoUFCD = codigoUFCD : _UFCD = ufcd
-            _CargaHorariaUnidade = cargaHorariaUnidade : _CodigoReferencia = codigoReferencia : _CodigoArea = codigoArea
-            _Area = area : _Referencial = referencial : _Nivel = nivel : _NivelQNQ = nivelQNQ
-            _ComponenteFormacao = componenteFormacao : _Versao = versao : _EmUso = emUso
-            _TemMatriculaAssociadaOuSumario = temMatriculaAssociadaOuSumario : _Ordem = ordem
-            _UfcdCriadaManualmente = ufcdCriadaManualmente : _MatrizCurricularComHoras = matrizCurricularComHoras
-            _DoTipoUC = doTipoUC : _PontosCredito = pontosCredito
+            Me._PKUFCD = pkUFCD : Me._FKModuloCurricular = fkModuloCurricular : Me._CodigoUFCD = codigoUFCD : Me._UFCD = ufcd
+            Me._CargaHorariaUnidade = cargaHorariaUnidade : Me._CodigoReferencia = codigoReferencia : Me._CodigoArea = codigoArea
+            Me._Area = area : Me._Referencial = referencial : Me._Nivel = nivel : Me._NivelQNQ = nivelQNQ
+            Me._ComponenteFormacao = componenteFormacao : Me._Versao = versao : Me._EmUso = emUso
+            Me._TemMatriculaAssociadaOuSumario = temMatriculaAssociadaOuSumario : Me._Ordem = ordem
+            Me._UfcdCriadaManualmente = ufcdCriadaManualmente : Me._MatrizCurricularComHoras = matrizCurricularComHoras
+            Me._DoTipoUC = doTipoUC : Me._PontosCredito = pontosCredito
         End Sub
     End Class
 

@@ -1,0 +1,163 @@
+Imports EnsinoBasico
+Imports SWF = System.Windows.Forms
+Imports InovarProfissionalDAL.DAL
+
+''' <summary>The professional course panel and its modules and UFCD dialogs.</summary>
+Public Class ProfissionalTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' A Dec.-Lei 91/2013 course (school version) with its three classes (2024 to 2026), directed by Ana in its first
+    ''' two years and by Rui in the third; subjects Português (2 modules), Matemática (1), FCT (3 work-placement
+    ''' modules) and the technological Sistemas Operativos; the UFCD catalogue has 0767 in two referentials and 0768.
+    ''' </summary>
+    Private Sub Curso(Optional ofertaUC As Boolean = False)
+        Sql("INSERT INTO Professor (PK_Professor, Nome, Username) VALUES (1, 'Ana Maria Silva', 'ana'), (2, 'Rui Costa', 'rui')")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, DecretoLei) VALUES (4, 1, 46, 'Técnico de Informática', 'Dec.-Lei 91/2013')")
+        Sql("INSERT INTO ProfCurso (FK_Curso, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC) VALUES (4, '481', '481', 'Ciências informáticas', 'Técnico de Informática', @p0)", ofertaUC)
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 4)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 4, 1, 2024, 1, 'TI1'), (11, 1, 4, 1, 2025, 2, 'TI2'), (12, 1, 4, 1, 2026, 3, 'TI3')")
+        Sql("INSERT INTO DiretorCurso (FK_Curso, FK_Professor, AnoLectivo) VALUES (4, 1, 2024), (4, 1, 2025), (4, 2, 2026)")
+        Sql("INSERT INTO ProfDisciplina (PK_Disciplina, Nome, Sigla) VALUES (700, 'Sistemas Operativos', 'SO')")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (1, 4, 578, 1, 320), (2, 4, 461, 2, 300), (3, 4, 323, 3, 600), (4, 4, 700, 3, 200)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao, CargaHoraria) VALUES (1, 578, 1, 'P1', 'Português 1', 40), (2, 578, 2, 'P2', 'Português 2', 40), " &
+            "(3, 461, 1, 'A1', 'Matemática A1', 36), (4, 323, 1, 'FCT1', 'FCT 1', 200), (5, 323, 2, 'FCT2', 'FCT 2', 200), (6, 323, 3, 'FCT3', 'FCT 3', 200)")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (1, 1, 1), (1, 2, 2), (2, 3, 1), (3, 4, 1), (3, 5, 2), (3, 6, 3)")
+        Sql("INSERT INTO ProfUFCD (PK_UFCD, Codigo, Descricao, CargaHoraria, CodigoReferencia, CodigoArea, Area, Nivel, DoTipoUC) VALUES " &
+            "(1, '0767', 'Internet - navegação', 25, '481', '481', 'Ciências informáticas', 'Nível 4', @p0), (2, '0768', 'Redes locais', 50, '481', '481', 'Ciências informáticas', 'Nível 4', @p0), " &
+            "(3, '0767', 'Internet', 25, '341', '341', 'Comércio', 'Nível 4', @p0)", ofertaUC)
+    End Sub
+
+    ''' <summary>What the panel does on a click: each class gets its course's subjects and modules.</summary>
+    Private Sub Ofertas()
+        Dim s As New AuxiliosService
+        s.CreateTurmaNaoExisteNaOfertaCurso(10, 2024, 0)
+        s.CreateTurmaNaoExisteNaOfertaCurso(10, 2025, 11)
+        s.CreateTurmaNaoExisteNaOfertaCurso(11, 2026, 12)
+    End Sub
+
+    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
+        Return DirectCast(f.Controls.Find(nome, True).First(), T)
+    End Function
+
+    Private Shared Sub Clica(f As SWF.Control, nome As String)
+        Dim b = Ctl(Of SWF.Button)(f, nome)
+        Assert.True(b.Visible AndAlso b.Enabled, nome & " não está disponível")
+        b.PerformClick()
+    End Sub
+
+    Private Shared Function Aberta(Of T As SWF.Form)() As T
+        Return SWF.Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>The message box showing this text (it must be there), answered.</summary>
+    Private Shared Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
+        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
+        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message)))
+        m.Press(resposta)
+        Return m.Message
+    End Function
+
+    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
+        Dim t = o.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(o, args)
+    End Sub
+
+    ''' <summary>Types a value into a grid cell, as the user does.</summary>
+    Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
+        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
+        dg.BeginEdit(True)
+        If TypeOf dg.EditingControl Is SWF.ComboBox Then
+            DirectCast(dg.EditingControl, SWF.ComboBox).SelectedValue = valor
+        ElseIf TypeOf dg.EditingControl Is SWF.CheckBox Then
+            DirectCast(dg.EditingControl, SWF.CheckBox).Checked = CBool(valor)
+        ElseIf dg.EditingControl IsNot Nothing Then
+            dg.EditingControl.Text = CStr(valor)
+        Else
+            dg.CurrentCell.Value = valor
+        End If
+        dg.EndEdit()
+    End Sub
+
+    Private Shared Sub Enter(t As SWF.TextBox, texto As String)
+        t.Text = texto
+        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+    End Sub
+
+    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
+        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
+            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
+    End Function
+
+    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
+        Return CStr(If(BaseDados.Escalar(sql, p), ""))
+    End Function
+
+    ''' <summary>The module dialog of a subject of the offer (the FCT one for subject 323).</summary>
+    Private Shared Function Modulos(idDisciplina As Integer, idMatriz As Integer, nome As String) As SWF.Form
+        Dim confp = InovarServices.AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(MenuCursos.MENU_NAME, MenuCursos.NOME_DESCRITIVO)
+        If idDisciplina = 323 Then
+            Dim f As New JDisciplinaProfissional_FCT With {.ID_Disciplina = idDisciplina, .nomeDisciplina = nome, .FK_Turma1 = 10, .FK_Turma2 = 11, .FK_Turma3 = 12, .idMatrizCurricular = idMatriz}
+            f.PopulateForm(confp)
+            f.ShowDialog()
+            Return f
+        End If
+        Dim d As New JDisciplinaProfissional With {.ID_Disciplina = idDisciplina, .nomeDisciplina = nome, .FK_Turma1 = 10, .FK_Turma2 = 11, .FK_Turma3 = 12, .idMatrizCurricular = idMatriz}
+        d.PopulateForm(confp)
+        d.ShowDialog()
+        Return d
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosDeUmaDisciplinaSaoListadosEAsHorasGravadas()
+        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Dim f = Modulos(578, 1, "Português")
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        Assert.Equal({"P1|Português 1|40", "P2|Português 2|40"}, Grelha(f, "DGRegistoModulos", 0, 1, 3))
+        Edita(dg, 0, "dgtOrdem1Ano", 1)
+        Edita(dg, 1, "dgtHoras2Ano", 30)
+        Assert.Equal("54", CStr(dg.Rows(0).Cells("dgtTempos1Ano").Value))
+        Assert.Equal("40", Ctl(Of SWF.Label)(f, "LblTotalHorasPrimeiroAno").Text)
+        Clica(f, "BtGravar")
+
+        ApplicationHelper.Inicia(1) : Sessao()
+        f = Modulos(578, 1, "Português")
+        Assert.Equal({"P1|1|40|54|0|0", "P2|0|0|0|30|40"}, Grelha(f, "DGRegistoModulos", 0, 4, 5, 6, 8, 9))
+    End Sub
+
+    <Fact>
+    Public Sub UmaUFCDEscolhidaPeloCodigoEntraNaFCTEDepoisSai()
+        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Dim f = Modulos(323, 3, "FCT")
+        Clica(f, "btUFCD")
+        Dim j = Aberta(Of JCriarUFCDProfissional)()
+        Enter(Ctl(Of SWF.TextBox)(j, "txtCodigoUFCD"), "0767")
+        Dim escolher = Aberta(Of JCriarUFCDProfissional_Escolher)()
+        Assert.Equal({"0767|Internet - navegação", "0767|Internet"}, Grelha(escolher, "DGUfcd", 0, 1))
+        Invoca(Ctl(Of SWF.DataGridView)(escolher, "DGUfcd"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(0, 0))
+        Assert.Equal("25", Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text)
+        Clica(j, "BtGravar")
+        Mensagem("Atribuir esta UFCD a Formação em Contexto de Trabalho?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal({"FCT1", "FCT2", "FCT3", "0767"}, Grelha(f, "DGRegistoModulos", 0))
+        Assert.Equal("3", Valor("SELECT COUNT(*) FROM ProfDistribuicaoModulo d JOIN ProfModulo m ON m.PK_Modulo = d.FK_Modulo WHERE m.Origem = -1"))
+
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        dg.CurrentCell = dg.Rows(3).Cells(0)
+        Clica(f, "btRemoverUfcdFCT")
+        Mensagem("Remover UFCD assinalada (0767)?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal(3, dg.Rows.Count)
+        Assert.Equal({"FCT1", "FCT2", "FCT3"}, Grelha(Modulos(323, 3, "FCT"), "DGRegistoModulos", 0))
+    End Sub
+
+End Class
