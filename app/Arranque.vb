@@ -6,6 +6,8 @@ Imports InovarMais.Core.Web
 ''' </summary>
 Module Arranque
     Sub Main()
+        ' The program is Portuguese: dates are typed dd-mm-aaaa and decimals with a comma.
+        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
         Dim cfg = ConfigurationManager.AppSettings
         Dim caminho = cfg("BaseDados")
         If Not IO.Path.IsPathRooted(caminho) Then caminho = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, caminho)

@@ -6,6 +6,13 @@ Imports InovarProfissionalDAL.DAL
 Public Class ProfissionalTests
     Implements IDisposable
 
+    Private ReadOnly _cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    ''' <summary>The program runs in Portuguese (dates dd-mm-aaaa, decimal comma), as its start sets.</summary>
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+    End Sub
+
     ''' <summary>
     ''' A Dec.-Lei 91/2013 course (school version) with its three classes (2024 to 2026), directed by Ana in its first
     ''' two years and by Rui in the third; subjects Português (2 modules), Matemática (1), FCT (3 work-placement
@@ -70,18 +77,19 @@ Public Class ProfissionalTests
 
     ''' <summary>Types a value into a grid cell, as the user does.</summary>
     Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
+        If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell Then
+            dg.Rows(linha).Cells(coluna).Value = valor
+            Return
+        End If
         dg.CurrentCell = dg.Rows(linha).Cells(coluna)
         dg.BeginEdit(True)
         If TypeOf dg.EditingControl Is SWF.ComboBox Then
             DirectCast(dg.EditingControl, SWF.ComboBox).SelectedValue = valor
-        ElseIf TypeOf dg.EditingControl Is SWF.CheckBox Then
-            DirectCast(dg.EditingControl, SWF.CheckBox).Checked = CBool(valor)
-        ElseIf dg.EditingControl IsNot Nothing Then
-            dg.EditingControl.Text = CStr(valor)
         Else
-            dg.CurrentCell.Value = valor
+            dg.EditingControl.Text = CStr(valor)
         End If
         dg.EndEdit()
+        Invoca(dg, "OnCellValidated", New SWF.DataGridViewCellEventArgs(dg.CurrentCell.ColumnIndex, linha))
     End Sub
 
     Private Shared Sub Enter(t As SWF.TextBox, texto As String)
@@ -114,6 +122,7 @@ Public Class ProfissionalTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = _cultura
         For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
             f.Close()
         Next
@@ -158,6 +167,86 @@ Public Class ProfissionalTests
         Mensagem("Remover UFCD assinalada (0767)?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Assert.Equal(3, dg.Rows.Count)
         Assert.Equal({"FCT1", "FCT2", "FCT3"}, Grelha(Modulos(323, 3, "FCT"), "DGRegistoModulos", 0))
+    End Sub
+
+    <Fact>
+    Public Sub ADisciplinaDeFCTTemOsPesosDosSeusModulos()
+        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Dim f = Modulos(323, 3, "FCT")
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        Edita(dg, 0, "dgtOrdem1Ano", 1) : Edita(dg, 1, "dgtOrdem2Ano", 1) : Edita(dg, 2, "dgtOrdem3Ano", 1)
+        Ctl(Of SWF.CheckBox)(f, "chkPeso").Checked = True
+        Assert.Equal({"FCT1|200|33,34", "FCT2|200|33,33", "FCT3|200|33,33"}, Grelha(f, "DGRegistoModulos", 0, 13, 14))
+        Edita(dg, 0, "dgtPeso", 50)
+        Clica(f, "BtGravar")
+        Mensagem("A soma dos pesos tem de ser 100%.")
+        Edita(dg, 0, "dgtPeso", "33,34")
+        Clica(f, "BtGravar")
+
+        f = Modulos(323, 3, "FCT")
+        Assert.True(Ctl(Of SWF.CheckBox)(f, "chkPeso").Checked)
+        Assert.Equal({"FCT1|200|33,34", "FCT2|200|33,33", "FCT3|200|33,33"}, Grelha(f, "DGRegistoModulos", 0, 13, 14))
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosConcluidosSaoAssinaladosComADataDeConclusao()
+        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Sql("UPDATE ProfDistribuicaoModulo SET Horas = 40 WHERE FK_Modulo IN (1, 2) AND FK_OfertaCurricular IN (SELECT PK_OfertaCurricular FROM ProfOfertaCurricular WHERE FK_Turma = 10)")
+        Clica(Modulos(578, 1, "Português"), "btModulosConcluidos")
+        Dim j = Aberta(Of JModulosConcluidosProfissional)()
+        Assert.Contains("Português", j.Text)
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos")
+        Edita(dg, 1, "dgtDataConclusao", "30062025")
+        Assert.Equal("30-06-2025", CStr(dg.Rows(1).Cells("dgtDataConclusao").Value))
+        Clica(j, "BtGravar")
+
+        Clica(Modulos(578, 1, "Português"), "btModulosConcluidos")
+        Assert.Equal({"P1|", "P2|30-06-2025"}, Grelha(Aberta(Of JModulosConcluidosProfissional)(), "DGRegistoModulos", 0, 2))
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosComExtensaoSaoAssinaladosDesdeOInicioDoCiclo()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (5, 4, 314, 2, 200)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (7, 314, 1, 'F1', 'Forças'), (8, 314, 2, 'F2', 'Energia')")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (5, 7, 1), (5, 8, 2)")
+        Ofertas()
+        Clica(Modulos(314, 5, "Física"), "btModulosExtensao")
+        Dim j = Aberta(Of JModulosExtensao)()
+        Edita(Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos"), 1, "dgcmbExtensao", True)
+        Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text = "2016"
+        Clica(j, "BtGravar")
+        Mensagem("Ano inválido (só é aplicável a partir de 2017)")
+        Enter(Ctl(Of SWF.TextBox)(j, "txtAnoInicio"), "2024")
+        Assert.Equal("/ 2027", Ctl(Of SWF.Label)(j, "lblTrienio").Text)
+        Clica(j, "BtGravar")
+
+        Clica(Modulos(314, 5, "Física"), "btModulosExtensao")
+        j = Aberta(Of JModulosExtensao)()
+        Assert.Equal({"F1|False", "F2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
+        Assert.Equal("2024", Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text)
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosQueContamParaAMediaDePLNMSaoEscolhidos()
+        Ambiente.Novo() : Curso() : Sessao("Administrador,INOVAR")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (6, 4, 3, 1, 100)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (9, 3, 1, 'PL1', 'PLNM 1'), (10, 3, 2, 'PL2', 'PLNM 2')")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (6, 9, 1), (6, 10, 2)")
+        Ofertas()
+        Dim f = Modulos(3, 6, "PLNM")
+        Invoca(Ctl(Of SWF.LinkLabel)(f, "linkMedia"), "OnClick", EventArgs.Empty)
+        Dim j = Aberta(Of JModulosUsarMediaDiscProfissional)()
+        Assert.Equal({"PL1|True", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
+        Edita(Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos"), 0, "dgtChkMedia", False)
+        Clica(j, "BtGravar")
+
+        Sessao()
+        Invoca(Ctl(Of SWF.LinkLabel)(Modulos(3, 6, "PLNM"), "linkMedia"), "OnClick", EventArgs.Empty)
+        j = Aberta(Of JModulosUsarMediaDiscProfissional)()
+        Assert.Equal({"PL1|False", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
+        Assert.False(Ctl(Of SWF.Button)(j, "BtGravar").Visible)
+        Assert.Equal("Alteração apenas disponível para cursos iniciados antes de 2023/24", Ctl(Of SWF.Label)(j, "lblLegendaBloqueio").Text)
     End Sub
 
 End Class
