@@ -249,4 +249,89 @@ Public Class ProfissionalTests
         Assert.Equal("Alteração apenas disponível para cursos iniciados antes de 2023/24", Ctl(Of SWF.Label)(j, "lblLegendaBloqueio").Text)
     End Sub
 
+    <Fact>
+    Public Sub AAbreviaturaDeUmaDisciplinaEAlterada()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim j As New JEditarDisciplinaProfissional
+        j.FomLoad_Mine(700)
+        j.ShowDialog()
+        Dim sigla = Ctl(Of SWF.TextBox)(j, "txtSigla")
+        Assert.Equal("Sistemas Operativos|SO", Ctl(Of SWF.TextBox)(j, "txtDisciplina").Text & "|" & sigla.Text)
+        sigla.Text = " "
+        Clica(j, "BtGravar")
+        Mensagem("Abreviatura inválida")
+        sigla.Text = "mat"
+        Clica(j, "BtGravar")
+        Mensagem("Já existe a disciplina 'Matemática' com esta abreviatura")
+        sigla.Text = "SOP"
+        Clica(j, "BtGravar")
+        Mensagem("Alterar abreviatura de 'SO' para 'SOP'", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal("SOP", New CursoService().GetInfoDisciplina(700)._SiglaDisciplina)
+    End Sub
+
+    ''' <summary>The Dec.-Lei 91/2013 configuration of the course's classes, its subject Sistemas Operativos chosen.</summary>
+    Private Shared Function Configuracao() As JConfigurarDisciplinaUFCDProfissional
+        Call New CursoUFCDService().CreateUFCDs(4, "1")
+        Dim j As New JConfigurarDisciplinaUFCDProfissional
+        j.PopulateForm(4, "Técnico de Informática", False, 0, New List(Of Integer) From {10, 11, 12})
+        j.ShowDialog()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGDisciplina")
+        dg.CurrentCell = dg.Rows(1).Cells(0)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(0, 1))
+        Return j
+    End Function
+
+    <Fact>
+    Public Sub AsDisciplinasEUFCDDeUmCursoDecLei91SaoConfiguradas()
+        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Dim j = Configuracao()
+        Assert.Equal({"Formação em Contexto de Trabalho", "Sistemas Operativos"}, Grelha(j, "DGDisciplina", 0))
+        Assert.Equal({"0767|False", "0768|False"}, Grelha(j, "DGUfcd", 0, 2))
+        Clica(j, "BtValidar")
+        Mensagem("Não indicou o nome da disciplina")
+        Ctl(Of SWF.TextBox)(j, "txtDisciplina").Text = "Sistemas e Redes"
+        Ctl(Of SWF.TextBox)(j, "txtSigla").Text = "SR"
+        Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text = "0"
+        Clica(j, "BtValidar")
+        Mensagem("Carga Horária inválida")
+        Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text = "150"
+        Edita(Ctl(Of SWF.DataGridView)(j, "DGUfcd"), 1, "dgtUsar", True)
+        Clica(j, "BtValidar")
+        Clica(j, "BtGravar")
+        Mensagem("Atualizar curso?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+
+        ApplicationHelper.Inicia(1) : Sessao()
+        Dim f = Modulos(CInt(Valor("SELECT FK_Disciplina FROM ProfMatrizCurricular WHERE PK_MatrizCurricular = 4")), 4, "Sistemas e Redes")
+        Assert.Equal({"0768|Redes locais|50"}, Grelha(f, "DGRegistoModulos", 0, 1, 3))
+        j = Configuracao()
+        Assert.Equal({"Formação em Contexto de Trabalho", "Sistemas e Redes"}, Grelha(j, "DGDisciplina", 0))
+        Assert.Equal("SR|150", Ctl(Of SWF.TextBox)(j, "txtSigla").Text & "|" & Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text)
+        Assert.Equal({"0767|False", "0768|True"}, Grelha(j, "DGUfcd", 0, 2))
+    End Sub
+
+    <Fact>
+    Public Sub UmaUCECriadaComCodigoDescricaoHorasEPontosDeCredito()
+        Ambiente.Novo() : Curso(ofertaUC:=True) : Sessao() : Ofertas()
+        Dim j = Configuracao()
+        Clica(j, "BtNovaUFCD")
+        Dim c = Aberta(Of JCriarUFCDProfissional)()
+        Assert.True(Ctl(Of SWF.TextBox)(c, "txtPontosCredito").Visible)
+        Ctl(Of SWF.TextBox)(c, "txtDescricaoUFCD").Text = "Linux"
+        Clica(c, "BtGravar")
+        Assert.Equal("Código UC inválido", Mensagem("Código UC inválido"))
+        Ctl(Of SWF.TextBox)(c, "txtCodigoUFCD").Text = "0768"
+        Clica(c, "BtGravar")
+        Mensagem("Já existe uma UC com este código")
+        Ctl(Of SWF.TextBox)(c, "txtCodigoUFCD").Text = "9001"
+        Ctl(Of SWF.TextBox)(c, "txtDescricaoUFCD").Text = "Redes locais"
+        Clica(c, "BtGravar")
+        Mensagem("Já existe uma UC com estas propriedades")
+        Ctl(Of SWF.TextBox)(c, "txtDescricaoUFCD").Text = "Linux"
+        Ctl(Of SWF.TextBox)(c, "txtCargaHoraria").Text = "50"
+        Ctl(Of SWF.TextBox)(c, "txtPontosCredito").Text = "4,5"
+        Clica(c, "BtGravar")
+        Assert.Equal("Linux|50.0|4.5|1|1", Valor("SELECT Descricao || '|' || CargaHoraria || '|' || PontosCredito || '|' || CriadaManualmente || '|' || DoTipoUC FROM ProfUFCD WHERE Codigo = '9001' AND CodigoReferencia = '481'"))
+        Assert.Equal({"0767", "0768", "9001"}, Grelha(Aberta(Of JConfigurarDisciplinaUFCDProfissional)(), "DGUfcd", 0))
+    End Sub
+
 End Class

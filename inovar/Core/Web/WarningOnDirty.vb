@@ -9,7 +9,18 @@ Namespace InovarMais.Core.Web.Extensions.UI
         Private ReadOnly _avisos As New List(Of Tuple(Of System.Windows.Forms.Control, Boolean))
         Private _ativo As Boolean = True
 
+        Private _emEdicao As Boolean
+
+        ''' <summary>The screen has changes to save; setting it shows it on the warning controls.</summary>
         Public Property IsInEditMode As Boolean
+            Get
+                Return _emEdicao
+            End Get
+            Set(value As Boolean)
+                _emEdicao = value
+                MostraEstado()
+            End Set
+        End Property
 
         ''' <summary>The control that warns; with desativaSemAlteracoes it is disabled while nothing changed.</summary>
         Public Sub SetWarningControl(controlo As System.Windows.Forms.Control, Optional desativaSemAlteracoes As Boolean = False)
@@ -28,7 +39,6 @@ Namespace InovarMais.Core.Web.Extensions.UI
 
         Public Sub SetOriginalWarningControlTemplate()
             IsInEditMode = False
-            MostraEstado()
         End Sub
 
         ''' <summary>Watches these controls and every control inside them.</summary>
@@ -67,7 +77,6 @@ Namespace InovarMais.Core.Web.Extensions.UI
         Private Sub Alterou(sender As Object, e As EventArgs)
             If Not _ativo Then Return
             IsInEditMode = True
-            MostraEstado()
         End Sub
 
         Private Sub MostraEstado()
