@@ -357,3 +357,97 @@ CREATE TABLE Organizacao (
     Tipo INTEGER NOT NULL,
     Disponivel INTEGER NOT NULL DEFAULT 0
 );
+
+-- The training contract's clauses of a professional course, per school and the school years it covers.
+CREATE TABLE ProfContratoCurso (
+    PK_ContratoCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    Clausula TEXT NOT NULL,
+    Titulo TEXT NOT NULL,
+    Texto TEXT NOT NULL,
+    AnoLectivoInicio INTEGER NOT NULL,
+    AnoLectivoFim INTEGER NOT NULL
+);
+
+-- The grade intervals of the statistics charts (of an application: AppItem), each a kind of success.
+CREATE TABLE IntervaloNotasEstatistica (
+    PK_IntervaloNotas INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    App TEXT NOT NULL,
+    Inicio INTEGER NOT NULL,
+    Fim INTEGER NOT NULL,
+    TipoSucesso INTEGER NOT NULL
+);
+
+-- The qualitative grades of a teaching level in a school (Valor: the abbreviation), and the grades each level
+-- (Nivel) may be written as (Fantasia: options separated by commas).
+CREATE TABLE NotaQualitativa (
+    PK_TipoAvaliacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Valor TEXT NOT NULL,
+    Descricao TEXT NOT NULL,
+    NotaPositiva INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+CREATE TABLE NotaFantasiaNivel (
+    PK_NotaFantasia INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Nivel TEXT NOT NULL,
+    Fantasia TEXT NOT NULL DEFAULT ''
+);
+
+-- Entered by the other modules of the program: a student's identity, where he lives and was born, and the start
+-- of his enrolment's training contract.
+CREATE TABLE TipoDocIdent (
+    PK_TipoDocIdent INTEGER PRIMARY KEY,
+    Nome TEXT NOT NULL,
+    Abreviatura TEXT NOT NULL
+);
+
+CREATE TABLE NacionalidadeMisi (
+    PK_Nacionalidade INTEGER PRIMARY KEY,
+    Nacionalidade TEXT NOT NULL
+);
+
+CREATE TABLE CodigoPostal (
+    PK_CodigoPostal INTEGER PRIMARY KEY AUTOINCREMENT,
+    Codigo TEXT NOT NULL,
+    Localidade TEXT NOT NULL DEFAULT '',
+    Designacao TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE Concelho (
+    Codigo TEXT PRIMARY KEY,
+    Concelho TEXT NOT NULL
+);
+
+-- Codigo: the parish's code, whose first four digits are its municipality's (Concelho).
+CREATE TABLE Freguesia (
+    PK_Freguesia INTEGER PRIMARY KEY AUTOINCREMENT,
+    Codigo TEXT NOT NULL,
+    Freguesia TEXT NOT NULL,
+    Estrangeiro INTEGER NOT NULL DEFAULT 0
+);
+
+CREATE TABLE AlunoIdentificacao (
+    FK_Aluno INTEGER PRIMARY KEY REFERENCES Aluno,
+    FK_TipoDocIdent INTEGER REFERENCES TipoDocIdent,
+    DocIdent TEXT,
+    ValidadeDocIdent TEXT,
+    NFiscal TEXT NOT NULL DEFAULT '',
+    Nascimento TEXT,
+    FK_Nacionalidade INTEGER REFERENCES NacionalidadeMisi,
+    FK_Naturalidade INTEGER REFERENCES Freguesia,
+    Residencia TEXT NOT NULL DEFAULT '',
+    FK_CodigoPostal INTEGER REFERENCES CodigoPostal
+);
+
+ALTER TABLE Matricula ADD COLUMN DataInicioContrato TEXT;
+
+INSERT INTO TipoDocIdent VALUES (1, 'Bilhete de Identidade', 'BI'), (2, 'Passaporte', 'PAS'), (3, 'Autorização de Residência', 'AR'),
+    (4, 'Cartão de Cidadão', 'CC'), (5, 'Outro', 'OUT');
+INSERT INTO NacionalidadeMisi VALUES (1, 'Portuguesa');

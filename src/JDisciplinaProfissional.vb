@@ -164,7 +164,7 @@ Public Class JDisciplinaProfissional
             btRemoverUfcdFCT.Visible = True
         End If
 
-        Dim Ser As New UtilService
+        Dim Ser As New InovarProfissionalDAL.DAL.UtilService
         Dim AppH = ApplicationHelper.GetFromApplication()
         ' Keyed by school year. The value is in hours per lesson period, since the year labels
         ' multiply it by 60 to show minutes.

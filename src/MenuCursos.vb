@@ -35,6 +35,9 @@ Class MenuCursos
 
     Public Sub New()
         InitializeComponent()
+        ' A professional offer's matrix; the panel fills itself on the course message published after the tabs.
+        Regista(Of SelecaoDisciplinaAdicionarModuloProfissional)("Currículo", Function(c) Not c.IsRegular, Sub(ecra, c)
+                                                                                                          End Sub)
     End Sub
 
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>

@@ -404,7 +404,7 @@ Public Class SelecaoDisciplinaAdicionarModuloProfissional
         If confp.Gravar OrElse dcPode Then
             ' Looks for contracts that cover this course's three years, AnoInicialCurso to
             ' AnoInicialCurso + 2.
-            Dim ListaContratos As List(Of Integer) = ServicoCurso.DaListaContratosCurso(_idCurso, AnoInicialCurso, AnoInicialCurso + 2, IDEscola)
+            Dim ListaContratos As List(Of InovarProfissionalDAL.DALDTOs.DTOContratos) = ServicoCurso.DaListaContratosCurso(_idCurso, AnoInicialCurso, AnoInicialCurso + 2, IDEscola)
 
             If ListaContratos.Count > 0 Then
                 'Já existe nesta escola para ESTE CURSO 

@@ -56,12 +56,12 @@ Namespace InovarMais.Core.Web.Extensions.UI
 
         ''' <summary>The image column shows the delete icon (disabled: the locked one).</summary>
         <Extension()>
-        Public Sub SetBtDeleteTemplate(coluna As SWF.DataGridViewImageColumn, inativo As Boolean)
+        Public Sub SetBtDeleteTemplate(coluna As Gizmox.WebGUI.Forms.DataGridViewImageColumn, inativo As Boolean)
             coluna.Image = InovarAlunos.EmbeddedResources.MyResources.GetIcon(If(inativo, InovarAlunos.EmbeddedResources.MyResourcesIcons.eliminarLock, InovarAlunos.EmbeddedResources.MyResourcesIcons.Eliminar))
         End Sub
 
         <Extension()>
-        Public Sub SetDataSource(coluna As SWF.DataGridViewComboBoxColumn, origem As Object, valor As String, texto As String)
+        Public Sub SetDataSource(coluna As Gizmox.WebGUI.Forms.DataGridViewComboBoxColumn, origem As Object, valor As String, texto As String)
             coluna.DataSource = Nothing
             coluna.Items.Clear()
             coluna.ValueMember = valor

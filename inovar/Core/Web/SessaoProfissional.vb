@@ -98,3 +98,36 @@ Namespace InovarMais.Core.Extensions.Collections
     End Module
 
 End Namespace
+
+Namespace InovarMais.Core.Web
+
+    ''' <summary>Fills lists from tables.</summary>
+    Partial Public Class Gui
+        ''' <summary>A combo's items: the table's rows, showing one column and valued by another.</summary>
+        Public Shared Sub FillCombo(combo As System.Windows.Forms.ListControl, tabela As DataTable, texto As String, valor As String)
+            combo.DataSource = Nothing
+            combo.DisplayMember = texto
+            combo.ValueMember = valor
+            combo.DataSource = tabela
+        End Sub
+
+        Public Shared Sub FillCombo(coluna As Gizmox.WebGUI.Forms.DataGridViewComboBoxColumn, tabela As DataTable, texto As String, valor As String)
+            coluna.DisplayMember = texto
+            coluna.ValueMember = valor
+            coluna.DataSource = tabela
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace InovarMais.Core.Extensions.Data
+
+    Public Module DataTableOrdenacao
+        ''' <summary>The table's rows sorted by a column.</summary>
+        <System.Runtime.CompilerServices.Extension()>
+        Public Function Sort(tabela As DataTable, coluna As String, ascendente As Boolean) As DataView
+            Return New DataView(tabela, "", coluna & If(ascendente, " ASC", " DESC"), DataViewRowState.CurrentRows)
+        End Function
+    End Module
+
+End Namespace

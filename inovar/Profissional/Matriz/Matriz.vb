@@ -134,7 +134,7 @@ Namespace InovarProfissionalDAL.DAL
         End Sub
     End Class
 
-    Public Class TurmaService
+    Partial Public Class TurmaService
         ''' <summary>Whether the teacher directs the class's course in its school year (and course directors may change it).</summary>
         Public Function VerificaDirectorCursoDaTurma(idTurma As Integer, idProfessor As Integer, dcPodeMexerAreaAdministrativa As Boolean) As Boolean
             Return dcPodeMexerAreaAdministrativa AndAlso Inteiro(BaseDados.Escalar(
