@@ -35,12 +35,19 @@ Public Class ProfissionalTests
             "(3, '0767', 'Internet', 25, '341', '341', 'Comércio', 'Nível 4', @p0)", ofertaUC)
     End Sub
 
-    ''' <summary>What the panel does on a click: each class gets its course's subjects and modules.</summary>
-    Private Sub Ofertas()
-        Dim s As New AuxiliosService
-        s.CreateTurmaNaoExisteNaOfertaCurso(10, 2024, 0)
-        s.CreateTurmaNaoExisteNaOfertaCurso(10, 2025, 11)
-        s.CreateTurmaNaoExisteNaOfertaCurso(11, 2026, 12)
+    ''' <summary>The course screen with the professional course selected: its panel.</summary>
+    Private Shared Function Painel() As SelecaoDisciplinaAdicionarModuloProfissional
+        Dim ecra = Mostra(New MenuCursos())
+        ecra.dgCursos.CurrentCell = ecra.dgCursos.Rows(0).Cells(0)
+        Return ecra.tabSeparadores.TabPages(0).Controls.OfType(Of SelecaoDisciplinaAdicionarModuloProfissional)().Single()
+    End Function
+
+    ''' <summary>Clicks (or double-clicks) a subject's cell on the panel's matrix.</summary>
+    Private Shared Sub Celula(p As SelecaoDisciplinaAdicionarModuloProfissional, disciplina As String, coluna As String, Optional duplo As Boolean = False)
+        Dim dg = Ctl(Of SWF.DataGridView)(p, "DGSeleccaoDisciplinaAdicionarModulo")
+        Dim linha = dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells("dgtDisciplina").Value) = disciplina)
+        dg.CurrentCell = linha.Cells(coluna)
+        Invoca(dg, If(duplo, "OnCellDoubleClick", "OnCellClick"), New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha.Index))
     End Sub
 
     Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
@@ -106,19 +113,10 @@ Public Class ProfissionalTests
         Return CStr(If(BaseDados.Escalar(sql, p), ""))
     End Function
 
-    ''' <summary>The module dialog of a subject of the offer (the FCT one for subject 323).</summary>
-    Private Shared Function Modulos(idDisciplina As Integer, idMatriz As Integer, nome As String) As SWF.Form
-        Dim confp = InovarServices.AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(MenuCursos.MENU_NAME, MenuCursos.NOME_DESCRITIVO)
-        If idDisciplina = 323 Then
-            Dim f As New JDisciplinaProfissional_FCT With {.ID_Disciplina = idDisciplina, .nomeDisciplina = nome, .FK_Turma1 = 10, .FK_Turma2 = 11, .FK_Turma3 = 12, .idMatrizCurricular = idMatriz}
-            f.PopulateForm(confp)
-            f.ShowDialog()
-            Return f
-        End If
-        Dim d As New JDisciplinaProfissional With {.ID_Disciplina = idDisciplina, .nomeDisciplina = nome, .FK_Turma1 = 10, .FK_Turma2 = 11, .FK_Turma3 = 12, .idMatrizCurricular = idMatriz}
-        d.PopulateForm(confp)
-        d.ShowDialog()
-        Return d
+    ''' <summary>A subject's modules, opened from the panel's "+" (the FCT dialog for subject 323).</summary>
+    Private Shared Function Modulos(disciplina As String) As SWF.Form
+        Celula(Painel(), disciplina, "DGVBModulos")
+        Return SWF.Application.OpenForms.Cast(Of SWF.Form).Last(Function(f) TypeOf f Is JDisciplinaProfissional OrElse TypeOf f Is JDisciplinaProfissional_FCT)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -129,9 +127,37 @@ Public Class ProfissionalTests
     End Sub
 
     <Fact>
+    Public Sub OPainelMostraAMatrizDoCursoComOsDiretoresEAsCargas()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("INSERT INTO ProfMatrizCurricular (FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (4, 1, 1, 0)")
+        Dim p = Painel()
+        Assert.Equal("Técnico de Informática|Ana Silva | Rui Costa", Ctl(Of SWF.Label)(p, "LblNomeCurso").Text & "|" & Ctl(Of SWF.TextBox)(p, "txtDirectorCurso").Text)
+        Dim dg = Ctl(Of SWF.DataGridView)(p, "DGSeleccaoDisciplinaAdicionarModulo")
+        Assert.Equal("24/25 25/26 26/27", String.Join(" ", {4, 5, 6}.Select(Function(c) dg.Columns(c).HeaderText)))
+        Assert.Equal({"Português|320", "Matemática|300", "Formação em Contexto de Trabalho|600", "Sistemas Operativos|200"}, Grelha(p, "DGSeleccaoDisciplinaAdicionarModulo", 1, 3))
+
+        Celula(p, "Matemática", "dgtHoras", duplo:=True)
+        Dim j = Aberta(Of JCargaCurricularProfissional)()
+        Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text = "0"
+        Clica(j, "BtGravar")
+        Mensagem("Carga horária inválida")
+        Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text = "350"
+        Clica(j, "BtGravar")
+        Assert.Equal("350", CStr(dg.CurrentRow.Cells("dgtHoras").Value))
+
+        Celula(p, "Português", "DGVBModulos")
+        Dim f = Aberta(Of JDisciplinaProfissional)()
+        Edita(Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos"), 0, "dgtOrdem1Ano", 1)
+        Edita(Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos"), 1, "dgtOrdem3Ano", 1)
+        Clica(f, "BtGravar")
+        Assert.Equal("Português|320|40|0|40|80", Grelha(p, "DGSeleccaoDisciplinaAdicionarModulo", 1, 3, 4, 5, 6, 7)(0))
+        Assert.Equal("Matemática|350", Grelha(Painel(), "DGSeleccaoDisciplinaAdicionarModulo", 1, 3)(1))
+    End Sub
+
+    <Fact>
     Public Sub OsModulosDeUmaDisciplinaSaoListadosEAsHorasGravadas()
-        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
-        Dim f = Modulos(578, 1, "Português")
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Português")
         Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
         Assert.Equal({"P1|Português 1|40", "P2|Português 2|40"}, Grelha(f, "DGRegistoModulos", 0, 1, 3))
         Edita(dg, 0, "dgtOrdem1Ano", 1)
@@ -141,14 +167,14 @@ Public Class ProfissionalTests
         Clica(f, "BtGravar")
 
         ApplicationHelper.Inicia(1) : Sessao()
-        f = Modulos(578, 1, "Português")
+        f = Modulos("Português")
         Assert.Equal({"P1|1|40|54|0|0", "P2|0|0|0|30|40"}, Grelha(f, "DGRegistoModulos", 0, 4, 5, 6, 8, 9))
     End Sub
 
     <Fact>
     Public Sub UmaUFCDEscolhidaPeloCodigoEntraNaFCTEDepoisSai()
-        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
-        Dim f = Modulos(323, 3, "FCT")
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Formação em Contexto de Trabalho")
         Clica(f, "btUFCD")
         Dim j = Aberta(Of JCriarUFCDProfissional)()
         Enter(Ctl(Of SWF.TextBox)(j, "txtCodigoUFCD"), "0767")
@@ -166,13 +192,13 @@ Public Class ProfissionalTests
         Clica(f, "btRemoverUfcdFCT")
         Mensagem("Remover UFCD assinalada (0767)?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Assert.Equal(3, dg.Rows.Count)
-        Assert.Equal({"FCT1", "FCT2", "FCT3"}, Grelha(Modulos(323, 3, "FCT"), "DGRegistoModulos", 0))
+        Assert.Equal({"FCT1", "FCT2", "FCT3"}, Grelha(Modulos("Formação em Contexto de Trabalho"), "DGRegistoModulos", 0))
     End Sub
 
     <Fact>
     Public Sub ADisciplinaDeFCTTemOsPesosDosSeusModulos()
-        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
-        Dim f = Modulos(323, 3, "FCT")
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Formação em Contexto de Trabalho")
         Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
         Edita(dg, 0, "dgtOrdem1Ano", 1) : Edita(dg, 1, "dgtOrdem2Ano", 1) : Edita(dg, 2, "dgtOrdem3Ano", 1)
         Ctl(Of SWF.CheckBox)(f, "chkPeso").Checked = True
@@ -183,16 +209,17 @@ Public Class ProfissionalTests
         Edita(dg, 0, "dgtPeso", "33,34")
         Clica(f, "BtGravar")
 
-        f = Modulos(323, 3, "FCT")
+        f = Modulos("Formação em Contexto de Trabalho")
         Assert.True(Ctl(Of SWF.CheckBox)(f, "chkPeso").Checked)
         Assert.Equal({"FCT1|200|33,34", "FCT2|200|33,33", "FCT3|200|33,33"}, Grelha(f, "DGRegistoModulos", 0, 13, 14))
     End Sub
 
     <Fact>
     Public Sub OsModulosConcluidosSaoAssinaladosComADataDeConclusao()
-        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Português")
         Sql("UPDATE ProfDistribuicaoModulo SET Horas = 40 WHERE FK_Modulo IN (1, 2) AND FK_OfertaCurricular IN (SELECT PK_OfertaCurricular FROM ProfOfertaCurricular WHERE FK_Turma = 10)")
-        Clica(Modulos(578, 1, "Português"), "btModulosConcluidos")
+        Clica(f, "btModulosConcluidos")
         Dim j = Aberta(Of JModulosConcluidosProfissional)()
         Assert.Contains("Português", j.Text)
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos")
@@ -200,7 +227,7 @@ Public Class ProfissionalTests
         Assert.Equal("30-06-2025", CStr(dg.Rows(1).Cells("dgtDataConclusao").Value))
         Clica(j, "BtGravar")
 
-        Clica(Modulos(578, 1, "Português"), "btModulosConcluidos")
+        Clica(Modulos("Português"), "btModulosConcluidos")
         Assert.Equal({"P1|", "P2|30-06-2025"}, Grelha(Aberta(Of JModulosConcluidosProfissional)(), "DGRegistoModulos", 0, 2))
     End Sub
 
@@ -210,8 +237,7 @@ Public Class ProfissionalTests
         Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (5, 4, 314, 2, 200)")
         Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (7, 314, 1, 'F1', 'Forças'), (8, 314, 2, 'F2', 'Energia')")
         Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (5, 7, 1), (5, 8, 2)")
-        Ofertas()
-        Clica(Modulos(314, 5, "Física"), "btModulosExtensao")
+        Clica(Modulos("Física"), "btModulosExtensao")
         Dim j = Aberta(Of JModulosExtensao)()
         Edita(Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos"), 1, "dgcmbExtensao", True)
         Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text = "2016"
@@ -221,7 +247,7 @@ Public Class ProfissionalTests
         Assert.Equal("/ 2027", Ctl(Of SWF.Label)(j, "lblTrienio").Text)
         Clica(j, "BtGravar")
 
-        Clica(Modulos(314, 5, "Física"), "btModulosExtensao")
+        Clica(Modulos("Física"), "btModulosExtensao")
         j = Aberta(Of JModulosExtensao)()
         Assert.Equal({"F1|False", "F2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
         Assert.Equal("2024", Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text)
@@ -233,8 +259,7 @@ Public Class ProfissionalTests
         Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (6, 4, 3, 1, 100)")
         Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (9, 3, 1, 'PL1', 'PLNM 1'), (10, 3, 2, 'PL2', 'PLNM 2')")
         Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (6, 9, 1), (6, 10, 2)")
-        Ofertas()
-        Dim f = Modulos(3, 6, "PLNM")
+        Dim f = Modulos("Português Língua Não Materna")
         Invoca(Ctl(Of SWF.LinkLabel)(f, "linkMedia"), "OnClick", EventArgs.Empty)
         Dim j = Aberta(Of JModulosUsarMediaDiscProfissional)()
         Assert.Equal({"PL1|True", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
@@ -242,7 +267,7 @@ Public Class ProfissionalTests
         Clica(j, "BtGravar")
 
         Sessao()
-        Invoca(Ctl(Of SWF.LinkLabel)(Modulos(3, 6, "PLNM"), "linkMedia"), "OnClick", EventArgs.Empty)
+        Invoca(Ctl(Of SWF.LinkLabel)(Modulos("Português Língua Não Materna"), "linkMedia"), "OnClick", EventArgs.Empty)
         j = Aberta(Of JModulosUsarMediaDiscProfissional)()
         Assert.Equal({"PL1|False", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
         Assert.False(Ctl(Of SWF.Button)(j, "BtGravar").Visible)
@@ -252,9 +277,8 @@ Public Class ProfissionalTests
     <Fact>
     Public Sub AAbreviaturaDeUmaDisciplinaEAlterada()
         Ambiente.Novo() : Curso() : Sessao()
-        Dim j As New JEditarDisciplinaProfissional
-        j.FomLoad_Mine(700)
-        j.ShowDialog()
+        Celula(Painel(), "Sistemas Operativos", "dgtDisciplina", duplo:=True)
+        Dim j = Aberta(Of JEditarDisciplinaProfissional)()
         Dim sigla = Ctl(Of SWF.TextBox)(j, "txtSigla")
         Assert.Equal("Sistemas Operativos|SO", Ctl(Of SWF.TextBox)(j, "txtDisciplina").Text & "|" & sigla.Text)
         sigla.Text = " "
@@ -271,10 +295,8 @@ Public Class ProfissionalTests
 
     ''' <summary>The Dec.-Lei 91/2013 configuration of the course's classes, its subject Sistemas Operativos chosen.</summary>
     Private Shared Function Configuracao() As JConfigurarDisciplinaUFCDProfissional
-        Call New CursoUFCDService().CreateUFCDs(4, "1")
-        Dim j As New JConfigurarDisciplinaUFCDProfissional
-        j.PopulateForm(4, "Técnico de Informática", False, 0, New List(Of Integer) From {10, 11, 12})
-        j.ShowDialog()
+        Clica(Painel(), "btConfigurarDisciplinasUFCDs")
+        Dim j = Aberta(Of JConfigurarDisciplinaUFCDProfissional)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGDisciplina")
         dg.CurrentCell = dg.Rows(1).Cells(0)
         Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(0, 1))
@@ -283,7 +305,7 @@ Public Class ProfissionalTests
 
     <Fact>
     Public Sub AsDisciplinasEUFCDDeUmCursoDecLei91SaoConfiguradas()
-        Ambiente.Novo() : Curso() : Sessao() : Ofertas()
+        Ambiente.Novo() : Curso() : Sessao()
         Dim j = Configuracao()
         Assert.Equal({"Formação em Contexto de Trabalho", "Sistemas Operativos"}, Grelha(j, "DGDisciplina", 0))
         Assert.Equal({"0767|False", "0768|False"}, Grelha(j, "DGUfcd", 0, 2))
@@ -301,7 +323,7 @@ Public Class ProfissionalTests
         Mensagem("Atualizar curso?", Gizmox.WebGUI.Forms.DialogResult.Yes)
 
         ApplicationHelper.Inicia(1) : Sessao()
-        Dim f = Modulos(CInt(Valor("SELECT FK_Disciplina FROM ProfMatrizCurricular WHERE PK_MatrizCurricular = 4")), 4, "Sistemas e Redes")
+        Dim f = Modulos("Sistemas e Redes")
         Assert.Equal({"0768|Redes locais|50"}, Grelha(f, "DGRegistoModulos", 0, 1, 3))
         j = Configuracao()
         Assert.Equal({"Formação em Contexto de Trabalho", "Sistemas e Redes"}, Grelha(j, "DGDisciplina", 0))
@@ -311,7 +333,7 @@ Public Class ProfissionalTests
 
     <Fact>
     Public Sub UmaUCECriadaComCodigoDescricaoHorasEPontosDeCredito()
-        Ambiente.Novo() : Curso(ofertaUC:=True) : Sessao() : Ofertas()
+        Ambiente.Novo() : Curso(ofertaUC:=True) : Sessao()
         Dim j = Configuracao()
         Clica(j, "BtNovaUFCD")
         Dim c = Aberta(Of JCriarUFCDProfissional)()
