@@ -87,7 +87,7 @@ Public Class JCriarUFCDProfissional
             Exit Sub
         End If
 
-        FillDadosUFCD(psl(0))
+        FillDadosUFCD(psl.FirstOrDefault())
     End Sub
 
     Private Sub FillDadosUFCD(ByVal dtoEsc As DTOLinhaUFCD)

@@ -84,17 +84,13 @@ Public Class ProfissionalTests
 
     ''' <summary>Types a value into a grid cell, as the user does.</summary>
     Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
-        If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell Then
+        If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell OrElse TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewComboBoxCell Then
             dg.Rows(linha).Cells(coluna).Value = valor
             Return
         End If
         dg.CurrentCell = dg.Rows(linha).Cells(coluna)
         dg.BeginEdit(True)
-        If TypeOf dg.EditingControl Is SWF.ComboBox Then
-            DirectCast(dg.EditingControl, SWF.ComboBox).SelectedValue = valor
-        Else
-            dg.EditingControl.Text = CStr(valor)
-        End If
+        dg.EditingControl.Text = CStr(valor)
         dg.EndEdit()
         Invoca(dg, "OnCellValidated", New SWF.DataGridViewCellEventArgs(dg.CurrentCell.ColumnIndex, linha))
     End Sub
@@ -354,6 +350,92 @@ Public Class ProfissionalTests
         Clica(c, "BtGravar")
         Assert.Equal("Linux|50.0|4.5|1|1", Valor("SELECT Descricao || '|' || CargaHoraria || '|' || PontosCredito || '|' || CriadaManualmente || '|' || DoTipoUC FROM ProfUFCD WHERE Codigo = '9001' AND CodigoReferencia = '481'"))
         Assert.Equal({"0767", "0768", "9001"}, Grelha(Aberta(Of JConfigurarDisciplinaUFCDProfissional)(), "DGUfcd", 0))
+    End Sub
+
+    <Fact>
+    Public Sub UmModuloNaoPrecedeASiProprioEUmCodigoDesconhecidoNaoEscolheUFCD()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Português")
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        Edita(dg, 0, "cmbPrecedencia", 1)
+        Clica(f, "BtGravar")
+        Mensagem("Existem precedências inválidas.")
+
+        f = Modulos("Formação em Contexto de Trabalho")
+        Clica(f, "btUFCD")
+        Dim j = Aberta(Of JCriarUFCDProfissional)()
+        Enter(Ctl(Of SWF.TextBox)(j, "txtCodigoUFCD"), "1234")
+        Assert.Equal("", Ctl(Of SWF.TextBox)(j, "txtDescricaoUFCD").Text)
+        Clica(j, "BtGravar")
+        Assert.Contains("Carga Horária inválida", Mensagem("Descrição UFCD inválida"))
+        Assert.Equal(3, Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ApagarAsHorasDeUmAnoApagaAsNotasComConfirmacaoMasNaoComProfessores()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Português")
+        Sql("UPDATE ProfDistribuicaoModulo SET Horas = 40 WHERE FK_OfertaCurricular IN (SELECT PK_OfertaCurricular FROM ProfOfertaCurricular WHERE FK_Turma = 10)")
+        Matricula(10, 2)
+        Dim pk = Valor("SELECT d.PK_DistribuicaoModulo FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular WHERE o.FK_Turma = 10 AND d.FK_Modulo = 1")
+        Sql("INSERT INTO ProfMatriculaModulo (FK_Aluno, FK_DistribuicaoModulo, Nota) SELECT FK_Aluno, @p0, 14 FROM Matricula WHERE FK_Turma = 10", pk)
+        f.Close()
+        f = Modulos("Português")
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        Edita(dg, 0, "dgtOrdem1Ano", 0)
+        Clica(f, "BtGravar")
+        Assert.Contains("1 / 2", Mensagem("Já existem alunos com notas ao módulo do 1º ano", Gizmox.WebGUI.Forms.DialogResult.Yes))
+        Assert.Equal("0.0|0", Valor("SELECT (SELECT Horas FROM ProfDistribuicaoModulo WHERE PK_DistribuicaoModulo = @p0) || '|' || (SELECT COUNT(*) FROM ProfMatriculaModulo WHERE FK_DistribuicaoModulo = @p0)", pk))
+
+        Sql("INSERT INTO ProfProfessorModulo (FK_DistribuicaoModulo, FK_Professor) SELECT PK_DistribuicaoModulo, 1 FROM ProfDistribuicaoModulo WHERE Horas > 0")
+        f = Modulos("Português")
+        Edita(Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos"), 1, "dgtOrdem1Ano", 0)
+        Clica(f, "BtGravar")
+        Mensagem("Já existem professores associados ao(s) módulo(s) do 1º ano.")
+        Assert.Equal("40", Valor("SELECT MAX(Horas) FROM ProfDistribuicaoModulo"))
+    End Sub
+
+    <Fact>
+    Public Sub UmaUFCDComNotasNaoSaiDaFCT()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim f = Modulos("Formação em Contexto de Trabalho")
+        Dim idModulo = New ModuloService().CreateNewModulo(3, "0767", "Internet - navegação", 25, -1, "admin", 2024, False, 0)
+        Call New CursoUFCDService().InsertUFCComoModulo(3, idModulo, 3, New List(Of Integer) From {10, 11, 12}, "admin")
+        Matricula(11, 1)
+        Sql("INSERT INTO ProfMatriculaModulo (FK_Aluno, FK_DistribuicaoModulo, Nota) SELECT 1, PK_DistribuicaoModulo, 12 FROM ProfDistribuicaoModulo WHERE FK_Modulo = @p0 AND FK_OfertaCurricular IN (SELECT PK_OfertaCurricular FROM ProfOfertaCurricular WHERE FK_Turma = 11)", idModulo)
+        f.Close()
+        f = Modulos("Formação em Contexto de Trabalho")
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos")
+        dg.CurrentCell = dg.Rows(3).Cells(0)
+        Clica(f, "btRemoverUfcdFCT")
+        Mensagem("Existem alunos com notas.")
+        Assert.Equal(4, Modulos("Formação em Contexto de Trabalho").Controls.Find("DGRegistoModulos", True).Cast(Of SWF.DataGridView).Single().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OsPesosDaFCTSomamSempreCem()
+        For Each h In {({200, 200, 200, 0}), ({100, 100, 0, 50}), ({7, 5, 3, 11}), ({0, 0, 40, 0})}
+            Dim t = ModuloServiceNew.GeneratePesoModuloFCT_FCT_UFCD(h(0), h(1), h(2), h(3))
+            Assert.Equal(100D, t.Item1 + t.Item2 + t.Item3 + t.Item4)
+        Next
+        Assert.Equal(Tuple.Create(40D, 40D, 0D, 20), ModuloServiceNew.GeneratePesoModuloFCT_FCT_UFCD(100, 100, 0, 50))
+        Assert.Equal(Tuple.Create(0D, 0D, 0D, 0), ModuloServiceNew.GeneratePesoModuloFCT_FCT_UFCD(0, 0, 0, 0))
+    End Sub
+
+    <Fact>
+    Public Sub UmaTurmaRecebeAsDisciplinasEOsModulosEmVigorDoSeuCurso()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("UPDATE ProfModulo SET AnoLetivoFim = 2024 WHERE PK_Modulo = 2")
+        Dim c As New CursoServiceNew
+        Assert.False(c.CheckTurmaExisteNaOfertaCurricular(11, 578, 0))
+        Call New AuxiliosService().CreateTurmaNaoExisteNaOfertaCurso(10, 2025, 11)
+        Call New AuxiliosService().CreateTurmaNaoExisteNaOfertaCurso(10, 2025, 11)
+        Assert.True(c.CheckTurmaExisteNaOfertaCurricular(11, 578, 0))
+        Assert.True(c.CheckTurmaExisteNaOfertaCurricular(0, 578, 0))
+        Assert.Equal("4|5", Valor("SELECT COUNT(DISTINCT o.PK_OfertaCurricular) || '|' || COUNT(d.PK_DistribuicaoModulo) FROM ProfOfertaCurricular o LEFT JOIN ProfDistribuicaoModulo d ON d.FK_OfertaCurricular = o.PK_OfertaCurricular WHERE o.FK_Turma = 11"))
+        Sql("DELETE FROM ProfDistribuicaoModulo WHERE FK_Modulo = 1")
+        Assert.True(c.CheckTurmaExisteNaOfertaCurricular(11, 578, 0))
+        Assert.False(c.CheckTurmaExisteNaOfertaCurricular(11, 461, 0))
     End Sub
 
 End Class
