@@ -77,7 +77,7 @@ Namespace InovarProfissionalDAL.DAL
         End Function
 
         Public Function TryGetValue(valor As Object, valorPorOmissao As Integer) As Integer
-            Return If(valor Is Nothing OrElse TypeOf valor Is DBNull, valorPorOmissao, CInt(valor))
+            Return New InovarServices.GLOBAL_.UtilService().TryGetValue(valor, valorPorOmissao)
         End Function
     End Class
 

@@ -62,6 +62,12 @@ Namespace InovarProfissionalDAL.DAL
             BaseDados.Executa("INSERT OR IGNORE INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (@p0, @p1, @p2)", idMatriz, idModulo, numero)
         End Sub
 
+        ''' <summary>A subject's module in each class that has it: the row's key, hours and class.</summary>
+        Public Function LinhasDoModulo(idMatriz As Integer, idModulo As Integer) As List(Of DataRow)
+            Return BaseDados.Consulta("SELECT d.PK_DistribuicaoModulo, d.Horas, o.FK_Turma FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular " &
+                                      "WHERE o.FK_MatrizCurricular = @p0 AND d.FK_Modulo = @p1", idMatriz, idModulo).Rows.Cast(Of DataRow).ToList()
+        End Function
+
         ''' <summary>The highest module number of a course's subject.</summary>
         Public Function UltimoNumero(idMatriz As Integer) As Integer
             Return Inteiro(BaseDados.Escalar("SELECT MAX(Numero) FROM ProfMatrizModulo WHERE FK_MatrizCurricular = @p0", idMatriz))

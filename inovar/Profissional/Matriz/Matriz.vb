@@ -125,8 +125,7 @@ Namespace InovarProfissionalDAL.DAL
             Next
             If substituir Then
                 For Each m In ModuloService.ModulosPortugues(Not programa2016)
-                    Dim pks = BaseDados.Consulta("SELECT d.PK_DistribuicaoModulo FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular " &
-                                                 "WHERE o.FK_MatrizCurricular = @p0 AND d.FK_Modulo = @p1", matriz, m).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
+                    Dim pks = LinhasDoModulo(matriz, m).Select(Function(r) CInt(r(0))).ToList()
                     If pks.All(Function(pk) Registos(pk) = "") Then ApagaDistribuicoes(pks)
                 Next
             End If
@@ -223,8 +222,8 @@ Namespace InovarServices.GLOBAL_.Profissional
 
         ''' <summary>Whether the course (or, for course 0, the class's course) is organised by units of competence.</summary>
         Public Function CheckCursoDoTipoUC(idCurso As Integer, Optional idTurma As Integer = 0) As Boolean
-            If idCurso = 0 Then idCurso = CInt(If(InovarDal.BaseDados.Escalar("SELECT FK_Curso FROM Turma WHERE PK_Turma = @p0", idTurma), 0))
-            Return CInt(If(InovarDal.BaseDados.Escalar("SELECT OfertaUC FROM ProfCurso WHERE FK_Curso = @p0", idCurso), 0)) <> 0
+            If idCurso = 0 Then idCurso = InovarProfissionalDAL.DAL.ProfDados.CursoDaTurma(idTurma)
+            Return InovarProfissionalDAL.DAL.ProfDados.Inteiro(InovarDal.BaseDados.Escalar("SELECT OfertaUC FROM ProfCurso WHERE FK_Curso = @p0", idCurso)) <> 0
         End Function
     End Class
 

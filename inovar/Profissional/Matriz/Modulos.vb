@@ -142,9 +142,9 @@ Namespace InovarProfissionalDAL.DAL
 
         ''' <summary>
         ''' The weights of a class's FCT subject: its work-placement modules (not UFCD) by number are years 1 to 3.
-        ''' Weights never saved are 0, or with porOmissao those the hours give.
+        ''' Weights never saved are 0 (and saved so with gravaSeNaoExiste).
         ''' </summary>
-        Public Function GetPesosModulosFCT(idOfertaCurricular As Integer, porOmissao As Boolean) As DTOModuloFCTPeso
+        Public Function GetPesosModulosFCT(idOfertaCurricular As Integer, gravaSeNaoExiste As Boolean) As DTOModuloFCTPeso
             Dim res As New DTOModuloFCTPeso With {._FKOfertaCurricular = idOfertaCurricular}
             Dim fct = BaseDados.Consulta(
                 "SELECT mo.PK_Modulo FROM ProfOfertaCurricular o JOIN ProfMatrizModulo mm ON mm.FK_MatrizCurricular = o.FK_MatrizCurricular JOIN ProfModulo mo ON mo.PK_Modulo = mm.FK_Modulo " &
@@ -156,16 +156,8 @@ Namespace InovarProfissionalDAL.DAL
             If p.Rows.Count > 0 Then
                 Dim r = p.Rows(0)
                 res._UsaConfiguracaoPorPeso = CBool(r(0)) : res._PesoFCTAno1 = Real(r(1)) : res._PesoFCTAno2 = Real(r(2)) : res._PesoFCTAno3 = Real(r(3)) : res._PesoUFCD = Real(r(4))
-            ElseIf porOmissao Then
-                ' The hours of each module of the subject in the offer's classes.
-                Dim horas = BaseDados.Consulta(
-                    "SELECT d.FK_Modulo, SUM(d.Horas) FROM ProfOfertaCurricular x JOIN Turma t ON t.PK_Turma = x.FK_Turma JOIN Turma t2 ON t2.FK_OfertaCurso = t.FK_OfertaCurso " &
-                    "JOIN ProfOfertaCurricular o ON o.FK_Turma = t2.PK_Turma AND o.FK_MatrizCurricular = x.FK_MatrizCurricular JOIN ProfDistribuicaoModulo d ON d.FK_OfertaCurricular = o.PK_OfertaCurricular " &
-                    "WHERE x.PK_OfertaCurricular = @p0 GROUP BY d.FK_Modulo", idOfertaCurricular).Rows.Cast(Of DataRow).ToDictionary(Function(r) CInt(r(0)), Function(r) Real(r(1)))
-                Dim h = Function(id As Integer) If(horas.ContainsKey(id), horas(id), 0)
-                Dim t = GeneratePesoModuloFCT_FCT_UFCD(CInt(h(res._FKModuloAno1)), CInt(h(res._FKModuloAno2)), CInt(h(res._FKModuloAno3)),
-                                                       CInt(horas.Where(Function(x) Not fct.Contains(x.Key)).Sum(Function(x) x.Value)))
-                res._PesoFCTAno1 = t.Item1 : res._PesoFCTAno2 = t.Item2 : res._PesoFCTAno3 = t.Item3 : res._PesoUFCD = t.Item4
+            ElseIf gravaSeNaoExiste Then
+                SavePesosModulosFCT(res, "")
             End If
             Return res
         End Function

@@ -90,8 +90,7 @@ Namespace InovarProfissionalDAL.DAL
 
         ''' <summary>The rows of a subject's module in the classes.</summary>
         Private Shared Function LinhasNasTurmas(idMatriz As Integer, idModulo As Integer, turmas As List(Of Integer)) As List(Of DataRow)
-            Return BaseDados.Consulta("SELECT d.PK_DistribuicaoModulo, d.Horas, o.FK_Turma FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular " &
-                                      "WHERE o.FK_MatrizCurricular = @p0 AND d.FK_Modulo = @p1", idMatriz, idModulo).Rows.Cast(Of DataRow).Where(Function(r) turmas.Contains(CInt(r(2)))).ToList()
+            Return LinhasDoModulo(idMatriz, idModulo).Where(Function(r) turmas.Contains(CInt(r(2)))).ToList()
         End Function
 
         ''' <summary>
@@ -157,8 +156,7 @@ Namespace InovarProfissionalDAL.DAL
                         Distribuicao(OfertaCurricular(t, idMatriz), modulo)
                     Next
                 ElseIf modulo <> 0 Then
-                    Dim linhas = BaseDados.Consulta("SELECT d.PK_DistribuicaoModulo, d.Horas FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular " &
-                                                    "WHERE o.FK_MatrizCurricular = @p0 AND d.FK_Modulo = @p1", idMatriz, modulo).Rows.Cast(Of DataRow).ToList()
+                    Dim linhas = LinhasDoModulo(idMatriz, modulo)
                     If linhas.All(Function(r) Real(r(1)) = 0 AndAlso Registos(CInt(r(0))) = "") Then
                         ApagaDistribuicoes(linhas.Select(Function(r) CInt(r(0))))
                         BaseDados.Executa("DELETE FROM ProfMatrizModulo WHERE FK_MatrizCurricular = @p0 AND FK_Modulo = @p1", idMatriz, modulo)

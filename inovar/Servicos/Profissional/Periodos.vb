@@ -41,13 +41,7 @@ Namespace InovarMais.Core.Extensions.Data
         ''' <summary>A column's value, or the default when it is empty or doesn't convert.</summary>
         <System.Runtime.CompilerServices.Extension()>
         Public Function [Try](Of T)(linha As DataRow, coluna As String, valorPorOmissao As T) As T
-            Dim v = linha(coluna)
-            If v Is Nothing OrElse TypeOf v Is DBNull Then Return valorPorOmissao
-            Try
-                Return CType(Convert.ChangeType(v, GetType(T)), T)
-            Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is FormatException
-                Return valorPorOmissao
-            End Try
+            Return New InovarServices.GLOBAL_.UtilService().TryGetValue(linha(coluna), valorPorOmissao)
         End Function
     End Module
 
