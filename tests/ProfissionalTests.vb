@@ -328,6 +328,27 @@ Public Class ProfissionalTests
     End Sub
 
     <Fact>
+    Public Sub UmCursoDecLei91OficialDaOrigemAoCursoDaEscolaComAsSuasTurmas()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("UPDATE Curso SET CursoOficial = 1 WHERE PK_Curso = 4")
+        Call New CursoUFCDService().CreateUFCDs(4, "1")
+        Dim j As New JConfigurarDisciplinaUFCDProfissional
+        j.PopulateForm(4, "Técnico de Informática", True, 2026, New List(Of Integer))
+        j.ShowDialog()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGDisciplina")
+        dg.CurrentCell = dg.Rows(1).Cells(0)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(0, 1))
+        Ctl(Of SWF.TextBox)(j, "txtDisciplina").Text = "Redes"
+        Edita(Ctl(Of SWF.DataGridView)(j, "DGUfcd"), 0, "dgtUsar", True)
+        Clica(j, "BtValidar")
+        Clica(j, "BtGravar")
+        Mensagem("Criar curso?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal("0|4|TI1,TI2,TI3", Valor("SELECT c.CursoOficial || '|' || p.FK_CursoOficial || '|' || (SELECT GROUP_CONCAT(Nome) FROM (SELECT Nome FROM Turma WHERE FK_Curso = c.PK_Curso AND AnoLectivo >= 2026 ORDER BY Ano)) FROM Curso c JOIN ProfCurso p ON p.FK_Curso = c.PK_Curso WHERE c.PK_Curso <> 4"))
+        Assert.Equal("Português,Matemática,Formação em Contexto de Trabalho,Redes", Valor("SELECT GROUP_CONCAT(d.Nome) FROM ProfMatrizCurricular m JOIN ProfDisciplina d ON d.PK_Disciplina = m.FK_Disciplina WHERE m.FK_Curso <> 4"))
+        Assert.Equal("3", Valor("SELECT COUNT(*) FROM ProfDistribuicaoModulo d JOIN ProfModulo m ON m.PK_Modulo = d.FK_Modulo WHERE m.Origem = -1"))
+    End Sub
+
+    <Fact>
     Public Sub UmaUCECriadaComCodigoDescricaoHorasEPontosDeCredito()
         Ambiente.Novo() : Curso(ofertaUC:=True) : Sessao()
         Dim j = Configuracao()

@@ -166,8 +166,8 @@ Namespace InovarProfissionalDAL.DAL
         End Sub
 
         ''' <summary>
-        ''' Makes the school's own version of an official Dec.-Lei 91/2013 course: its subjects (the technological ones
-        ''' the school configured, with their UFCD in use) and their modules. Returns the new course.
+        ''' Makes the school's own version of an official Dec.-Lei 91/2013 course: its subjects with their modules, those
+        ''' the school configured as it named them, with their UFCD in use. Returns the new course.
         ''' </summary>
         Public Function CreateCursoDecLei91_2013(idCursoBase As Integer, disciplinas As List(Of DTOConfigCursoDisciplinaUFCD), idEscola As Integer, utilizador As String) As Integer
             Dim idCurso = BaseDados.Insere(
@@ -176,12 +176,10 @@ Namespace InovarProfissionalDAL.DAL
             BaseDados.Executa("INSERT INTO ProfCurso (FK_Curso, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, FK_CursoOficial) " &
                               "SELECT @p1, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, @p0 FROM ProfCurso WHERE FK_Curso = @p0", idCursoBase, idCurso)
             For Each m As DataRow In BaseDados.Consulta("SELECT PK_MatrizCurricular, FK_Disciplina, FK_ComponenteFormacao, HorasFixas, Ordem FROM ProfMatrizCurricular WHERE FK_Curso = @p0 AND Activo = 1", idCursoBase).Rows
-                Dim dto = disciplinas.FirstOrDefault(Function(x) x._FKMatrizCurricular = CInt(m(0)))
-                Dim tecnologica = CInt(m(2)) = 3
-                If tecnologica AndAlso (dto Is Nothing OrElse Trim(dto._NomeNovaDisciplina) = "") Then Continue For
+                Dim dto = disciplinas.FirstOrDefault(Function(x) x._FKMatrizCurricular = CInt(m(0)) AndAlso Trim(x._NomeNovaDisciplina) <> "")
                 Dim idMatriz = BaseDados.Insere("INSERT INTO ProfMatrizCurricular (FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas, Ordem) VALUES (@p0, @p1, @p2, @p3, @p4)",
                                                 idCurso, m(1), m(2), m(3), m(4))
-                If tecnologica Then
+                If dto IsNot Nothing Then
                     GravaDisciplina(idCurso, idMatriz, dto, New List(Of Integer), utilizador)
                 Else
                     BaseDados.Executa("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) SELECT @p1, FK_Modulo, Numero FROM ProfMatrizModulo WHERE FK_MatrizCurricular = @p0", m(0), idMatriz)
