@@ -35,6 +35,8 @@ Class MenuCursos
 
     Public Sub New()
         InitializeComponent()
+        ' The panels of the kinds of course fill themselves on the course message published after the tabs.
+        Regista(Of SelecaoDisciplinaAdicionarModuloProfissional)("Currículo", Function(c) Not c.IsRegular, Nothing)
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
@@ -44,7 +46,7 @@ Class MenuCursos
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
     Private Sub Regista(Of T As {System.Windows.Forms.Control, New})(texto As String, serve As Func(Of MenuCursosVM.Curso, Boolean), mostra As Action(Of T, MenuCursosVM.Curso))
         separadores.Add(New Separador With {.Texto = texto, .Cria = Function() New T, .Serve = serve,
-                                            .Mostra = Sub(ecra, curso) mostra(DirectCast(ecra, T), curso)})
+                                            .Mostra = If(mostra Is Nothing, Nothing, Sub(ecra, curso) mostra(DirectCast(ecra, T), curso))})
     End Sub
 
     Private Sub MenuCursos_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -325,7 +325,7 @@ Public Class InstrumentosTests
     Public Sub UmNivelSemMencoesComecaPelasNotasQualitativasDosSeusCursos()
         Ambiente.Novo()
         Sql("INSERT INTO Curso (FK_Escola, FK_NivelEnsino, Nome) VALUES (1, 4, 'Básico'), (1, 16, 'Cozinha')")
-        Sql("INSERT INTO NotaAvaliacaoQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem, Activo) VALUES " &
+        Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem, Activo) VALUES " &
             "(1, 16, 'B', 'Bom', 1, 2, 1), (1, 4, 'I', 'Insuficiente', 0, 1, 1), (1, 4, 'X', 'Antiga', 0, 3, 0), (1, 5, 'S', 'Secundário', 1, 1, 1)")
         Sessao()
         Dim j = Mencoes(Separador(), 4)

@@ -185,9 +185,13 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
         ' As in the web toolkit, what the user types reaches the program (TextChanged) when he leaves the box or presses Enter.
-        Private _escrito As Boolean
+        Private _escrito, _teclado As Boolean
         Protected Overrides Sub OnTextChanged(e As EventArgs)
-            If Focused Then _escrito = True Else MyBase.OnTextChanged(e)
+            If _teclado AndAlso Focused Then _escrito = True Else MyBase.OnTextChanged(e)
+        End Sub
+        Protected Overrides Sub OnKeyUp(e As SWF.KeyEventArgs)
+            _teclado = False
+            MyBase.OnKeyUp(e)
         End Sub
         Protected Overrides Sub OnLeave(e As EventArgs)
             Entrega()
@@ -212,6 +216,7 @@ Namespace Gizmox.WebGUI.Forms
         ' Keys that would leave a text the validator rejects are dropped.
         Public Property Validator As TextBoxValidation
         Protected Overrides Sub OnKeyPress(e As SWF.KeyPressEventArgs)
+            _teclado = True
             MyBase.OnKeyPress(e)
             If Validator Is Nothing OrElse e.Handled OrElse Char.IsControl(e.KeyChar) Then Return
             Dim t = Text.Remove(SelectionStart, SelectionLength).Insert(SelectionStart, e.KeyChar)

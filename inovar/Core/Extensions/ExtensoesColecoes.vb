@@ -2,7 +2,7 @@ Imports System.Runtime.CompilerServices
 
 Namespace InovarMais.Core.Extensions.Collections
 
-    Public Module EnumerableExtensions
+    Partial Public Module EnumerableExtensions
         <Extension()>
         Public Sub ForEach(Of T)(l As IEnumerable(Of T), accao As Action(Of T))
             For Each x In l.ToList()
