@@ -554,3 +554,61 @@ ALTER TABLE Matricula ADD COLUMN DataInicioContrato TEXT;
 INSERT INTO TipoDocIdent VALUES (1, 'Bilhete de Identidade', 'BI'), (2, 'Passaporte', 'PAS'), (3, 'Autorização de Residência', 'AR'),
     (4, 'Cartão de Cidadão', 'CC'), (5, 'Outro', 'OUT');
 INSERT INTO NacionalidadeMisi VALUES (1, 'Portuguesa');
+
+-- Planificação dos cursos profissionais (issue 7, area F): the planning scenarios of the course offers, and the
+-- calendar they are planned on (the classes' terms, holidays, work-placement periods), which the other modules of the
+-- program enter.
+
+-- A course offer's planning scenario, by its three classes (0 where a year has no class).
+CREATE TABLE ProfPlanificacaoCurso (
+    PK_PlanificacaoCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Turma1 INTEGER NOT NULL DEFAULT 0,
+    FK_Turma2 INTEGER NOT NULL DEFAULT 0,
+    FK_Turma3 INTEGER NOT NULL DEFAULT 0,
+    Nome TEXT NOT NULL,
+    DataAlteracao TEXT NOT NULL
+);
+
+-- A scenario's hours of a subject's module (of the course's matrix) per year (1 to 3) and term (1 to 3); Ordem: its
+-- place among the subject's modules.
+CREATE TABLE ProfPlanificacaoCursoHora (
+    PK_PlanificacaoCursoHora INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_PlanificacaoCurso INTEGER NOT NULL REFERENCES ProfPlanificacaoCurso ON DELETE CASCADE,
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES ProfMatrizCurricular,
+    FK_Modulo INTEGER NOT NULL REFERENCES ProfModulo,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Horas1Ano1P REAL NOT NULL DEFAULT 0,
+    Horas1Ano2P REAL NOT NULL DEFAULT 0,
+    Horas1Ano3P REAL NOT NULL DEFAULT 0,
+    Horas2Ano1P REAL NOT NULL DEFAULT 0,
+    Horas2Ano2P REAL NOT NULL DEFAULT 0,
+    Horas2Ano3P REAL NOT NULL DEFAULT 0,
+    Horas3Ano1P REAL NOT NULL DEFAULT 0,
+    Horas3Ano2P REAL NOT NULL DEFAULT 0,
+    Horas3Ano3P REAL NOT NULL DEFAULT 0
+);
+
+-- A class's terms (dates aaaa-mm-dd): a kind of the classes' extra data (InovarServices.DadosExtraTurmaProfissionalService).
+CREATE TABLE ConfigTurmaAvaliacao (
+    FK_Turma INTEGER PRIMARY KEY REFERENCES Turma,
+    Inicio1P TEXT,
+    Fim1P TEXT,
+    Inicio2P TEXT,
+    Fim2P TEXT,
+    Inicio3P TEXT,
+    Fim3P TEXT
+);
+
+-- The school's holidays (aaaa-mm-dd).
+CREATE TABLE Feriado (
+    Data TEXT PRIMARY KEY,
+    Descricao TEXT NOT NULL DEFAULT ''
+);
+
+-- A class's work-placement (FCT) periods (aaaa-mm-dd; empty: not set yet).
+CREATE TABLE ProfPeriodoFCT (
+    PK_PeriodoFCT INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    Inicio TEXT,
+    Fim TEXT
+);

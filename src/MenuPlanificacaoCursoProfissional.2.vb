@@ -294,7 +294,7 @@ Partial Public Class MenuPlanificacaoCursoProfissional
 
             ' For a new plan, only subjects whose matrix is in LpksMatrizNovas get a panel.
             If PKPlanificacao = 0 Then
-                ListaModulos = sModulo.GetListaModulosParaPlanificacaoCurso(curso.PK_Turma1, curso.PK_Turma2, curso.PK_Turma3, regD.Fk_Disciplina, regD.IDMatrizCurricular, myApp.Config_profissional.ConfigOrdemNAturalModulos)
+                ListaModulos = sModulo.GetListaModulosParaPlanificacaoCurso(curso.PK_Turma1, curso.PK_Turma2, curso.PK_Turma3, regD.Fk_Disciplina, regD.IDMatrizCurricular, myApp.Config_profissional.OrdemNaturalModulos)
                 If Not LpksMatrizNovas.Contains(regD.IDMatrizCurricular) Then Continue For
             Else
                 ' For a saved plan, subjects with saved hours use them. Subjects without saved
@@ -306,7 +306,7 @@ Partial Public Class MenuPlanificacaoCursoProfissional
                     If Not LpksMatrizNovas.Contains(regD.IDMatrizCurricular) Then
                         Continue For
                     Else
-                        ListaModulos = sModulo.GetListaModulosParaPlanificacaoCurso(curso.PK_Turma1, curso.PK_Turma2, curso.PK_Turma3, regD.Fk_Disciplina, regD.IDMatrizCurricular, myApp.Config_profissional.ConfigOrdemNAturalModulos)
+                        ListaModulos = sModulo.GetListaModulosParaPlanificacaoCurso(curso.PK_Turma1, curso.PK_Turma2, curso.PK_Turma3, regD.Fk_Disciplina, regD.IDMatrizCurricular, myApp.Config_profissional.OrdemNaturalModulos)
                     End If
                 End If
             End If

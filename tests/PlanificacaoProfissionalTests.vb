@@ -1,0 +1,170 @@
+Imports EnsinoBasico
+Imports SWF = System.Windows.Forms
+Imports DR = Gizmox.WebGUI.Forms.DialogResult
+
+''' <summary>The professional courses' planning (scenarios of module hours per year and term), opened from the main window.</summary>
+Public Class PlanificacaoProfissionalTests
+    Implements IDisposable
+
+    Private ReadOnly _cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = _cultura
+        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Técnico de Informática, its classes TI1 to TI3 (2024 to 2026) with their terms; subjects Português (modules P1, P2
+    ''' of 40 hours), Matemática (A1, 36), Sistemas Operativos (SO1, 50) and EMR (the program's own subject); holidays of
+    ''' 2024/25 and 2026/27; TI2 has a work placement from 4 May to 19 June 2026, TI3 one not yet dated.
+    ''' </summary>
+    Private Sub Curso()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (4, 1, 46, 'Técnico de Informática')")
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 4)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 4, 1, 2024, 1, 'TI1'), (11, 1, 4, 1, 2025, 2, 'TI2'), (12, 1, 4, 1, 2026, 3, 'TI3')")
+        Sql("INSERT INTO ProfDisciplina (PK_Disciplina, Nome, Sigla) VALUES (700, 'Sistemas Operativos', 'SO')")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas) VALUES (1, 4, 578, 1, 320), (2, 4, 461, 2, 300), (4, 4, 700, 3, 200), (5, 4, 1, 1, 0)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao, CargaHoraria) VALUES (1, 578, 1, 'P1', 'Português 1', 40), (2, 578, 2, 'P2', 'Português 2', 40), " &
+            "(3, 461, 1, 'A1', 'Matemática A1', 36), (7, 700, 1, 'SO1', 'Sistemas 1', 50), (8, 1, 1, 'EMR1', 'EMR 1', 20)")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (1, 1, 1), (1, 2, 2), (2, 3, 1), (4, 7, 1), (5, 8, 1)")
+        Sql("INSERT INTO ConfigTurmaAvaliacao VALUES (10, '2024-09-16', '2024-12-17', '2025-01-06', '2025-04-04', '2025-04-22', '2025-06-20'), " &
+            "(11, '2025-09-15', '2025-12-16', '2026-01-05', '2026-03-27', '2026-04-13', '2026-06-19'), (12, '2026-09-14', '2026-12-18', '2027-01-04', '2027-03-19', '2027-04-05', '2027-06-18')")
+        Sql("INSERT INTO Feriado VALUES ('2024-10-05', 'Implantação da República'), ('2024-11-01', 'Todos os Santos'), ('2024-12-01', 'Restauração'), ('2024-12-08', 'Imaculada Conceição'), " &
+            "('2025-04-25', 'Liberdade'), ('2025-05-01', 'Trabalhador'), ('2025-06-10', 'Dia de Portugal'), ('2025-06-19', 'Corpo de Deus'), ('2026-10-05', 'República'), ('2026-12-01', 'Restauração'), ('2026-12-08', 'Imaculada')")
+        Sql("INSERT INTO ProfPeriodoFCT (FK_Turma, Inicio, Fim) VALUES (11, '2026-05-04', '2026-06-19'), (12, NULL, NULL)")
+    End Sub
+
+    ''' <summary>A scenario of the course saved with SQL: Português with P1 in year 1 (20 + 20 hours in terms 1 and 2).</summary>
+    Private Sub CenarioA()
+        Sql("INSERT INTO ProfPlanificacaoCurso (PK_PlanificacaoCurso, FK_Turma1, FK_Turma2, FK_Turma3, Nome, DataAlteracao) VALUES (1, 10, 11, 12, 'Cenário A', '2026-10-01 09:30:00')")
+        Sql("INSERT INTO ProfPlanificacaoCursoHora (FK_PlanificacaoCurso, FK_MatrizCurricular, FK_Modulo, Ordem, Horas1Ano1P, Horas1Ano2P) VALUES (1, 1, 1, 1, 20, 20), (1, 1, 2, 2, 0, 0)")
+    End Sub
+
+    ''' <summary>The planning, opened from the main window's menu.</summary>
+    Private Shared Function Ecra() As MenuPlanificacaoCursoProfissional
+        Dim principal As New Inovar.App.JanelaPrincipal()
+        principal.Show()
+        principal.MainMenuStrip.Items.Cast(Of SWF.ToolStripItem).Single(Function(i) i.Text = "Planificação dos cursos profissionais").PerformClick()
+        SWF.Application.DoEvents()
+        Return Aberta(Of SWF.Form)().Controls.OfType(Of MenuPlanificacaoCursoProfissional)().Single()
+    End Function
+
+    ''' <summary>The planning with the course picked (and the scenario, when named).</summary>
+    Private Shared Function Curso(e As MenuPlanificacaoCursoProfissional, Optional nomeCenario As String = Nothing) As MenuPlanificacaoCursoProfissional
+        Dim dg = Ctl(Of SWF.DataGridView)(e, "DGSeleccaoCursoCurriculo")
+        dg.CurrentCell = dg.Rows(0).Cells(0)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(0, 0))
+        If nomeCenario IsNot Nothing Then Cenario(e, nomeCenario)
+        Return e
+    End Function
+
+    Private Shared Sub Cenario(e As MenuPlanificacaoCursoProfissional, nome As String)
+        Dim cmb = Ctl(Of SWF.ComboBox)(e, "cmbPlanificacao")
+        cmb.SelectedIndex = Enumerable.Range(0, cmb.Items.Count).Single(Function(i) cmb.GetItemText(cmb.Items(i)) = nome)
+    End Sub
+
+    ''' <summary>Ticks these subjects in the open subject picker and confirms.</summary>
+    Private Shared Sub Escolhe(ParamArray disciplinas As String())
+        Dim j = Aberta(Of JEscolherDisciplinas)()
+        For Each r As SWF.DataGridViewRow In Ctl(Of SWF.DataGridView)(j, "DGDisciplinas").Rows
+            If disciplinas.Contains(CStr(r.Cells("dgtDisciplina").Value)) Then r.Cells("dgtUsar").Value = True
+        Next
+        Clica(j, "BtOK")
+    End Sub
+
+    Private Shared Function Disciplinas(e As MenuPlanificacaoCursoProfissional) As List(Of String)
+        Return Ctl(Of SWF.FlowLayoutPanel)(e, "flpListaDisciplinas").Controls.OfType(Of ListaDisciplina).Select(Function(l) Ctl(Of SWF.Label)(l, "lblNomeDisciplina").Text.Trim()).ToList()
+    End Function
+
+    ''' <summary>Opens a subject's module hours (JConfigHoras) from its strip.</summary>
+    Private Shared Function Horas(e As MenuPlanificacaoCursoProfissional, disciplina As String) As JConfigHoras
+        Dim l = Ctl(Of SWF.FlowLayoutPanel)(e, "flpListaDisciplinas").Controls.OfType(Of ListaDisciplina).Single(Function(x) Ctl(Of SWF.Label)(x, "lblNomeDisciplina").Text.Trim() = disciplina)
+        Clica(l, "btEditar")
+        Return Aberta(Of JConfigHoras)()
+    End Function
+
+    ''' <summary>Clicks a module's term cell (an empty module gets its reference hours there).</summary>
+    Private Shared Sub ClicaCelula(j As JConfigHoras, linha As Integer, coluna As String)
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGModulos")
+        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
+    End Sub
+
+    Private Shared Sub Escreve(j As JConfigHoras, linha As Integer, coluna As String, valor As Object)
+        Ctl(Of SWF.DataGridView)(j, "DGModulos").Rows(linha).Cells(coluna).Value = valor
+    End Sub
+
+    ''' <summary>Saves the scenario from the screen under the name typed.</summary>
+    Private Shared Sub Grava(e As MenuPlanificacaoCursoProfissional, nome As String)
+        Clica(e, "BtGravarCenario")
+        Dim j = Aberta(Of JNomePlanificacao)()
+        Ctl(Of SWF.TextBox)(j, "txtNome").Text = nome
+        Clica(j, "BtGravar")
+    End Sub
+
+    Private Shared Function Caixas(e As SWF.Control, sufixo As String) As String
+        Return String.Join(" ", From a In {1, 2, 3} From p In {1, 2, 3} Select Ctl(Of SWF.TextBox)(e, "txt" & p & "PAno" & a & sufixo).Text)
+    End Function
+
+    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
+        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
+            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
+    End Function
+
+    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
+        Return DirectCast(f.Controls.Find(nome, True).First(), T)
+    End Function
+
+    Private Shared Sub Clica(f As SWF.Control, nome As String)
+        Dim b = Ctl(Of SWF.Button)(f, nome)
+        Assert.True(b.Visible AndAlso b.Enabled, nome & " não está disponível")
+        b.PerformClick()
+    End Sub
+
+    Private Shared Function Aberta(Of T As SWF.Form)() As T
+        Return SWF.Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    Private Shared Function Mensagem(texto As String, Optional resposta As DR = DR.OK) As String
+        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
+        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message)))
+        m.Press(resposta)
+        Return m.Message
+    End Function
+
+    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
+        Dim t = o.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(o, args)
+    End Sub
+
+    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
+        Return CStr(If(BaseDados.Escalar(sql, p), ""))
+    End Function
+
+    <Fact>
+    Public Sub EscolhidoUmCursoVeemSeAsSuasDisciplinasEAsHorasPrevistasPorPeriodo()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Curso(Ecra())
+        Assert.Equal({"Técnico de Informática - TI3 (2024/2027)"}, Grelha(e, "DGSeleccaoCursoCurriculo", 0))
+        Assert.Equal({"Português", "Matemática", "Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 1))
+        Escolhe("Português", "Matemática")
+        Assert.Equal({"Português", "Matemática"}, Disciplinas(e))
+        Dim j = Horas(e, "Matemática")
+        ClicaCelula(j, 0, "dgt1PAno1")
+        Clica(j, "BtOK")
+        Assert.Equal("462 455 280 469 420 105 469 385 385", Caixas(e, "Prev"))
+        Assert.Equal("426 455 280 469 420 105 469 385 385", Caixas(e, "Falta"))
+    End Sub
+
+End Class
