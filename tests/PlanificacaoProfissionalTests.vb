@@ -14,6 +14,11 @@ Public Class PlanificacaoProfissionalTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Threading.Thread.CurrentThread.CurrentCulture = _cultura
+        Fecha()
+    End Sub
+
+    ''' <summary>Closes every window, as leaving the program does.</summary>
+    Private Shared Sub Fecha()
         For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
             f.Close()
         Next
@@ -26,6 +31,7 @@ Public Class PlanificacaoProfissionalTests
     ''' </summary>
     Private Sub Curso()
         Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (4, 1, 46, 'Técnico de Informática')")
+        Sql("INSERT INTO ProfCurso (FK_Curso) VALUES (4)")
         Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 4)")
         Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 4, 1, 2024, 1, 'TI1'), (11, 1, 4, 1, 2025, 2, 'TI2'), (12, 1, 4, 1, 2026, 3, 'TI3')")
         Sql("INSERT INTO ProfDisciplina (PK_Disciplina, Nome, Sigla) VALUES (700, 'Sistemas Operativos', 'SO')")
@@ -165,6 +171,144 @@ Public Class PlanificacaoProfissionalTests
         Clica(j, "BtOK")
         Assert.Equal("462 455 280 469 420 105 469 385 385", Caixas(e, "Prev"))
         Assert.Equal("426 455 280 469 420 105 469 385 385", Caixas(e, "Falta"))
+    End Sub
+
+    <Fact>
+    Public Sub AsDisciplinasEmFaltaSaoAcrescentadasAoCenario()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Dim e = Curso(Ecra(), "Cenário A")
+        Assert.Equal({"Português"}, Disciplinas(e))
+        Clica(e, "btDisciplinas")
+        Assert.Equal({"False|Matemática", "False|Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
+        Escolhe("Matemática")
+        Assert.Equal({"Português", "Matemática"}, Disciplinas(e))
+        ' A subject just added stays ticked, so confirming again keeps it.
+        Clica(e, "btDisciplinas")
+        Assert.Equal({"True|Matemática", "False|Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
+        Escolhe("Sistemas Operativos")
+        Assert.Equal({"Português", "Matemática", "Sistemas Operativos"}, Disciplinas(e))
+    End Sub
+
+    <Fact>
+    Public Sub AsHorasDosModulosRepartemSePorAnosEPeriodos()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Curso(Ecra())
+        Escolhe("Português")
+        Dim j = Horas(e, "Português")
+        Assert.Equal({"P1|Português 1|40", "P2|Português 2|40"}, Grelha(j, "DGModulos", 0, 2, 3))
+        ClicaCelula(j, 0, "dgt1PAno1")
+        Escreve(j, 1, "dgt1PAno2", 25) : Escreve(j, 1, "dgt2PAno2", 15)
+        ClicaCelula(j, 1, "dgt3PAno2")
+        Clica(j, "BtOK")
+        Assert.Equal({"Português|40|0|0|25|15|0|0|0|0"}, Grelha(e, "DGDisciplinas", 0, 1, 2, 3, 4, 5, 6, 7, 8, 9))
+        Assert.Equal("» (P2) Português 2 (15 H)", Ctl(Of SWF.DataGridView)(e, "DGDisciplinas").Rows(0).Cells("dgt2PAno2").ToolTipText)
+        Assert.Equal("40 0 0 25 15 0 0 0 0", Caixas(e, ""))
+        j = Horas(e, "Português")
+        Assert.Equal({"P1|1(10)|40|0|0", "P2|2(11)|0|25|15"}, Grelha(j, "DGModulos", 0, 1, 4, 7, 8))
+    End Sub
+
+    <Fact>
+    Public Sub OCenarioGravaSeComNomeReabreSeRenomeiaSeEAvisaAntesDeSobreporOutro()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Curso(Ecra())
+        Escolhe("Português")
+        Dim j = Horas(e, "Português")
+        ClicaCelula(j, 0, "dgt2PAno1")
+        Clica(j, "BtOK")
+        Grava(e, "Cenário A")
+        Assert.False(Ctl(Of SWF.ComboBox)(e, "cmbPlanificacao").Visible)
+
+        ' The program is started again.
+        Fecha() : ApplicationHelper.Inicia(1) : Sessao()
+        e = Curso(Ecra(), "Cenário A")
+        Assert.Equal({"Português|0|40|0"}, Grelha(e, "DGDisciplinas", 0, 1, 2, 3))
+        Assert.Matches("^Última alteração em \d\d-\d\d-\d{4} \d\d:\d\d$", Ctl(Of SWF.Label)(e, "lblLog").Text)
+
+        ' Another name saves it under that name too; the same name in other letters renames it.
+        Grava(e, "Cenário B")
+        Curso(e, "Cenário A")
+        Grava(e, "CENÁRIO A")
+        Curso(e)
+        Assert.Equal({"<Nova Planificação>", "CENÁRIO A", "Cenário B"}, Ctl(Of SWF.ComboBox)(e, "cmbPlanificacao").Items.Cast(Of Object).Select(Function(x) Ctl(Of SWF.ComboBox)(e, "cmbPlanificacao").GetItemText(x)))
+
+        Cenario(e, "Cenário B")
+        j = Horas(e, "Português")
+        Escreve(j, 1, "dgt3PAno3", 40)
+        Clica(j, "BtOK")
+        Grava(e, "cenário a ")
+        Mensagem("Já existe um cenário de planificação gravado com este nome para esta oferta curricular.", DR.Yes)
+        Assert.Equal("2", Valor("SELECT COUNT(*) FROM ProfPlanificacaoCurso"))
+        Assert.Equal("40|40", Valor("SELECT group_concat(CAST(h.Horas1Ano2P + h.Horas3Ano3P AS INTEGER), '|') FROM ProfPlanificacaoCursoHora h JOIN ProfPlanificacaoCurso p ON p.PK_PlanificacaoCurso = h.FK_PlanificacaoCurso WHERE p.Nome = 'cenário a '"))
+    End Sub
+
+    <Fact>
+    Public Sub OCenarioAplicaSeACargaHorariaOficialDoCurso()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Dim e = Curso(Ecra(), "Cenário A")
+        Clica(e, "btAplicarCargaHoraria")
+        Mensagem("Atualizar carga horária do curso selecionado 'Técnico de Informática (2024/2027)' com base no cenário 'Cenário A?'", DR.Yes)
+        Assert.False(Ctl(Of SWF.FlowLayoutPanel)(e, "flpListaDisciplinas").Visible)
+        Assert.Equal("1|40|54", Valor("SELECT d.Ordem || '|' || CAST(d.Horas AS INTEGER) || '|' || CAST(d.Tempos AS INTEGER) FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular WHERE o.FK_Turma = 10 AND d.FK_Modulo = 1"))
+
+        Dim cursos = Mostra(New MenuCursos())
+        cursos.dgCursos.CurrentCell = cursos.dgCursos.Rows(0).Cells(0)
+        Dim painel = cursos.tabSeparadores.TabPages(0).Controls.OfType(Of SelecaoDisciplinaAdicionarModuloProfissional)().Single()
+        Assert.Equal("Português|320|40|0|0|40", Grelha(painel, "DGSeleccaoDisciplinaAdicionarModulo", 1, 3, 4, 5, 6, 7)(0))
+    End Sub
+
+    <Fact>
+    Public Sub OCenarioApagaSe()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Dim e = Curso(Ecra(), "Cenário A")
+        Clica(e, "btApagarCenario")
+        Mensagem("Apagar o cenário 'Cenário A'?", DR.Yes)
+        Assert.Equal("0|0", Valor("SELECT (SELECT COUNT(*) FROM ProfPlanificacaoCurso) || '|' || (SELECT COUNT(*) FROM ProfPlanificacaoCursoHora)"))
+        Curso(e)
+        Assert.Equal(1, Ctl(Of SWF.ComboBox)(e, "cmbPlanificacao").Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ORegistoCompletoMostraSeEExportaSeParaXlsxComAsMesmasLinhas()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Dim e = Curso(Ecra(), "Cenário A")
+        Clica(e, "btRegistoCompleto")
+        Dim j = Aberta(Of JPlanificacaoCompleta)()
+        Assert.Equal("PLANIFICAÇÃO COM DISCIPLINAS E MÓDULOS - Técnico de Informática - TI3 (2024/2027)", j.Text)
+        Dim linhas = {"Português|20|1,52|20|1,54|0|0", "    » Português 1|20|--|20|--|0|--", "    » Português 2|0|--|0|--|0|--"}
+        Assert.Equal({linhas(0)}, Grelha(j, "DGDisciplinas", 0, 1, 2, 3, 4, 5, 6))
+        Assert.Equal("1,52", Ctl(Of SWF.TextBox)(j, "txtHS1PAno1").Text)
+        Ctl(Of SWF.CheckBox)(j, "chkSemModulos").Checked = False
+        Assert.Equal(linhas, Grelha(j, "DGDisciplinas", 0, 1, 2, 3, 4, 5, 6))
+
+        Clica(j, "btExcel")
+        Mensagem("Apresentar disciplina e módulo em colunas separadas?", DR.No)
+        Dim caminho = Mensagem("O ficheiro foi gravado em ").Substring("O ficheiro foi gravado em ".Length)
+        Assert.EndsWith("PlaneamentoCronogramaCurso_Técnico de Informática - TI3 (2024_2027)_Cenário A.xlsx", caminho)
+        Using f = IO.File.OpenRead(caminho)
+            Dim dt = i9.ExcelManager.Extensions.ExportFirstSheetToDataTable(f, False)
+            Assert.Equal("Técnico de Informática - TI3 (2024/2027) - Cenário A", CStr(dt.Rows(0)(0)))
+            Assert.Equal("Disciplina/Módulo|Horas_1Ano_1P|Horas_Semanais_1Ano_1P", String.Join("|", dt.Rows(1).ItemArray.Take(3)))
+            Assert.Equal(linhas.Select(Function(l) l.Replace("--", "0")), dt.Rows.Cast(Of DataRow).Skip(2).Select(Function(r) String.Join("|", r.ItemArray.Take(7))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OEcraAvisaDeCenarioInvalidoEDeFaltaDeDados()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Dim e = Ecra()
+        Clica(e, "BtGravarCenario")
+        Mensagem("Não existem dados para gravar")
+        Curso(e)
+        Clica(e, "btDisciplinas")
+        Mensagem("Cenário de planificação inválido")
+        Clica(e, "btAplicarCargaHoraria")
+        Mensagem("Ainda não gravou este cenário de planificação")
+        Cenario(e, "Cenário A")
+        Clica(e, "BtGravarCenario")
+        Dim j = Aberta(Of JNomePlanificacao)()
+        Ctl(Of SWF.TextBox)(j, "txtNome").Text = " "
+        Clica(j, "BtGravar")
+        Mensagem("Nome inválido")
     End Sub
 
 End Class

@@ -23,12 +23,15 @@ Namespace InovarMais.Core.Web
         End Sub
     End Class
 
-    ''' <summary>Saves the files handed to the user into the folder of the setting "PastaFicheiros" (else the temporary folder).</summary>
+    ''' <summary>
+    ''' Saves the files handed to the user into the folder of the setting "PastaFicheiros" (else the temporary folder); a
+    ''' character a file name can't hold (the "/" of a school year) becomes "_".
+    ''' </summary>
     Public Module Ficheiros
         Public Function SendFile(conteudo As Byte(), nome As String, tipo As InovarMais.Core.Shared.DownloadContentType) As String
             Dim pasta = If(System.Configuration.ConfigurationManager.AppSettings("PastaFicheiros"), IO.Path.GetTempPath())
             IO.Directory.CreateDirectory(pasta)
-            Dim caminho = IO.Path.Combine(pasta, nome)
+            Dim caminho = IO.Path.Combine(pasta, String.Concat(nome.Select(Function(c) If(IO.Path.GetInvalidFileNameChars().Contains(c), "_"c, c))))
             IO.File.WriteAllBytes(caminho, conteudo)
             MyMsg.W("O ficheiro foi gravado em " & caminho, "Ficheiro")
             Return caminho
