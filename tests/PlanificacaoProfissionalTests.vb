@@ -311,4 +311,56 @@ Public Class PlanificacaoProfissionalTests
         Mensagem("Nome inválido")
     End Sub
 
+    <Fact>
+    Public Sub AsHorasPrevistasSaoOsDiasUteisDoPeriodoSemFeriadosNemFCT()
+        Ambiente.Novo() : Curso()
+        Dim feriados = InovarServices.GLOBAL_.FeriadosService.DevolveFeriadosAnoLetivo(2026)
+        Assert.Equal({"05-10-2026", "01-12-2026", "08-12-2026"}, feriados.Keys.Select(Function(d) d.ToString("dd-MM-yyyy")))
+        Dim fct = InovarServices.GLOBAL_.Profissional.ProfissionalPeriodosFCTService.DaPeriodosFCTDaTurma(12).Values.Single()
+        Assert.Equal(New Date(1900, 1, 1), fct.Item1)
+        ' A week with a holiday (Monday) and a day of work placement (Thursday); a term not set; one that ends before it starts.
+        Dim datas = {New Date(2026, 10, 5), New Date(2026, 10, 11), New Date(1900, 1, 1), New Date(1900, 1, 1), New Date(2027, 4, 9), New Date(2027, 4, 5)}.ToList()
+        Dim horas = New InovarProfissionalDAL.DAL.AnoLectivoService().GetTotalHorasPrevistasAnoLetivoEPeriodo(datas, {New Date(2026, 10, 8)}.ToList(), feriados)
+        Assert.Equal(Tuple.Create(21.0, 0.0, 0.0), horas)
+        ' A class whose terms were never entered has its calendar's defaults: no hours.
+        Dim config = DirectCast(New InovarServices.DadosExtraTurmaProfissionalService(), InovarServices.IDadosExtraTurmaService).Get(Of InovarDal.DataStructRegular.ConfigTurmaAvaliacao)(99)
+        Assert.Equal(New Date(1900, 1, 1), config.Fim3P)
+    End Sub
+
+    <Fact>
+    Public Sub UmCenarioEncontraSePeloNomeNaSuaOfertaEGravadoSobreOutroFicaSoComAsSuasHoras()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        Sql("INSERT INTO ProfPlanificacaoCurso (PK_PlanificacaoCurso, FK_Turma1, FK_Turma2, FK_Turma3, Nome, DataAlteracao) VALUES (2, 10, 11, 12, 'Cenário B', '2026-10-01 09:30:00'), (3, 20, 21, 22, 'Outra', '2026-10-01 09:30:00')")
+        Sql("INSERT INTO ProfPlanificacaoCursoHora (FK_PlanificacaoCurso, FK_MatrizCurricular, FK_Modulo, Horas3Ano3P) VALUES (2, 2, 3, 36)")
+        Dim s As New InovarProfissionalDAL.DAL.CursoServiceNew()
+        Assert.Equal({1, 2, 0}, {" CENÁRIO a", "cenário b", "Outra"}.Select(Function(n) s.GetPKPlanificacaoCurso(10, 11, 12, n)))
+        ' A's hours saved over B: B keeps only them, A is left as it was.
+        Dim horas = s.GetPlanificacaoCursoHoras(1)
+        horas(1)(1)._Horas2Ano1P = 40
+        s.SavePlanificacaoCurso(2, 10, 11, 12, "Cenário B", horas, False)
+        Assert.Equal({"1|20|0", "2|0|40"}, s.GetPlanificacaoCursoHoras(2)(1).Select(Function(m) m._FKModulo & "|" & m._Horas1Ano1P & "|" & m._Horas2Ano1P))
+        Assert.False(s.GetPlanificacaoCursoHoras(2).ContainsKey(2))
+        Assert.Equal({"1|20|0", "2|0|0"}, s.GetPlanificacaoCursoHoras(1)(1).Select(Function(m) m._FKModulo & "|" & m._Horas1Ano1P & "|" & m._Horas2Ano1P))
+    End Sub
+
+    <Fact>
+    Public Sub AplicarNaoTiraAsHorasAUmModuloComNotasEDaAosAlunosOsModulosQueGanhamHoras()
+        Ambiente.Novo() : Curso() : CenarioA() : Sessao()
+        ' TI1 has P1 with 30 hours, graded, and P2 without hours; the scenario moves P1 to year 2 and gives P2 40 hours in year 1.
+        Matricula(10, 2)
+        Sql("INSERT INTO ProfOfertaCurricular (PK_OfertaCurricular, FK_Turma, FK_MatrizCurricular) VALUES (1, 10, 1)")
+        Sql("INSERT INTO ProfDistribuicaoModulo (PK_DistribuicaoModulo, FK_OfertaCurricular, FK_Modulo, Ordem, Horas, Tempos) VALUES (1, 1, 1, 1, 30, 40), (2, 1, 2, 0, 0, 0)")
+        Sql("INSERT INTO ProfMatriculaModulo (FK_Aluno, FK_DistribuicaoModulo, Nota) VALUES (1, 1, 14), (2, 1, NULL)")
+        Sql("UPDATE ProfPlanificacaoCursoHora SET Horas1Ano1P = 0, Horas1Ano2P = 0, Horas2Ano1P = 35 WHERE FK_Modulo = 1")
+        Sql("UPDATE ProfPlanificacaoCursoHora SET Horas1Ano3P = 40 WHERE FK_Modulo = 2")
+        Dim e = Curso(Ecra(), "Cenário A")
+        Clica(e, "btAplicarCargaHoraria")
+        Mensagem("Atualizar carga horária", DR.Yes)
+        Mensagem("Português - P1 Português 1 (1º ano): Existem alunos com notas. A carga horária não foi alterada.")
+        Dim linhas = "SELECT o.FK_Turma || '|' || d.FK_Modulo || '|' || d.Ordem || '|' || CAST(d.Horas AS INTEGER) || '|' || CAST(d.Tempos AS INTEGER) FROM ProfDistribuicaoModulo d " &
+                     "JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular WHERE d.Horas > 0 ORDER BY o.FK_Turma, d.FK_Modulo"
+        Assert.Equal({"10|1|1|30|40", "10|2|2|40|54", "11|1|1|35|47"}, BaseDados.Consulta(linhas).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal("1,2", Valor("SELECT group_concat(FK_Aluno) FROM ProfMatriculaModulo WHERE FK_DistribuicaoModulo = 2"))
+    End Sub
+
 End Class
