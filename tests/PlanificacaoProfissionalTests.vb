@@ -290,6 +290,7 @@ Public Class PlanificacaoProfissionalTests
             Assert.Equal("Disciplina/Módulo|Horas_1Ano_1P|Horas_Semanais_1Ano_1P", String.Join("|", dt.Rows(1).ItemArray.Take(3)))
             Assert.Equal(linhas.Select(Function(l) l.Replace("--", "0")), dt.Rows.Cast(Of DataRow).Skip(2).Select(Function(r) String.Join("|", r.ItemArray.Take(7))))
         End Using
+        IO.File.Delete(caminho)
     End Sub
 
     <Fact>
