@@ -23,15 +23,6 @@ Namespace InovarProfissionalDAL.DALDTOs
         Public Property _Horas3Ano1P As Double
         Public Property _Horas3Ano2P As Double
         Public Property _Horas3Ano3P As Double
-
-        ''' <summary>The hours planned in a year (1 to 3): its three terms.</summary>
-        Public Function HorasDoAno(ano As Integer) As Double
-            Select Case ano
-                Case 1 : Return _Horas1Ano1P + _Horas1Ano2P + _Horas1Ano3P
-                Case 2 : Return _Horas2Ano1P + _Horas2Ano2P + _Horas2Ano3P
-                Case Else : Return _Horas3Ano1P + _Horas3Ano2P + _Horas3Ano3P
-            End Select
-        End Function
     End Class
 
     ''' <summary>A record of a list: its key and its text.</summary>
@@ -133,6 +124,15 @@ Namespace InovarProfissionalDAL.DAL
             Call New LogService().SaveLog("GRAVOU PLANIFICACAO CURSO", "", nome, anterior, Nothing, UtilizadorLog(logUtilizadorIP), idPlanificacao)
         End Sub
 
+        ''' <summary>The hours a module is planned in a year (1 to 3): its three terms.</summary>
+        Private Shared Function HorasDoAno(m As DTOModuloDisciplinaConfigAnoPeriodo, ano As Integer) As Double
+            Select Case ano
+                Case 1 : Return m._Horas1Ano1P + m._Horas1Ano2P + m._Horas1Ano3P
+                Case 2 : Return m._Horas2Ano1P + m._Horas2Ano2P + m._Horas2Ano3P
+                Case Else : Return m._Horas3Ano1P + m._Horas3Ano2P + m._Horas3Ano3P
+            End Select
+        End Function
+
         ''' <summary>Removes the scenario and its hours.</summary>
         Public Sub DeletePlanificacaoCurso(idPlanificacao As Integer, logUtilizadorIP As Boolean)
             Dim nome = Texto(BaseDados.Escalar("SELECT Nome FROM ProfPlanificacaoCurso WHERE PK_PlanificacaoCurso = @p0", idPlanificacao))
@@ -163,7 +163,7 @@ Namespace InovarProfissionalDAL.DAL
                     If turma = 0 Then Continue For
                     Dim oferta = 0
                     For Each m In disciplina.Value
-                        Dim h = m.HorasDoAno(ano)
+                        Dim h = HorasDoAno(m, ano)
                         Dim linha = BaseDados.Consulta("SELECT d.PK_DistribuicaoModulo, d.Horas, d.Ordem FROM ProfDistribuicaoModulo d JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular " &
                                                        "WHERE o.FK_Turma = @p0 AND o.FK_MatrizCurricular = @p1 AND d.FK_Modulo = @p2", turma, disciplina.Key, m._FKModulo)
                         If h = 0 Then
@@ -207,7 +207,7 @@ Namespace InovarProfissionalDAL.DAL
     ''' <summary>The school years' calendar as the professional courses use it.</summary>
     Public Class AnoLectivoService
         ''' <summary>The hours of a school day: 35 a week.</summary>
-        Public Const HorasPorDia As Double = 7
+        Private Const HorasPorDia As Double = 7
 
         ''' <summary>
         ''' The hours that can be taught in each of the year's three terms: the term's weekdays (from its start to its end,
