@@ -88,7 +88,27 @@ Namespace Gizmox.WebGUI.Forms
         Public Shadows Event CellBeginEdit As DataGridViewCellCancelEventHandler
         Public Shadows Event CellValidating As DataGridViewCellValidatingEventHandler
         Public Shadows Event EditingControlShowing As DataGridViewEditingControlShowingEventHandler
+        ' As in the toolkit, a click on a check box cell is told once the box has changed: WinForms (Mono) tells the
+        ' click before it changes the box, so a mouse click on such a cell is told when the mouse is released.
+        Private _rato As Boolean, _cliqueCaixa As SWF.DataGridViewCellEventArgs
+        Protected Overrides Sub OnMouseDown(e As SWF.MouseEventArgs)
+            _rato = True
+            MyBase.OnMouseDown(e)
+        End Sub
+        Protected Overrides Sub OnMouseUp(e As SWF.MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            _rato = False
+            Dim c = _cliqueCaixa
+            _cliqueCaixa = Nothing
+            If c Is Nothing Then Return
+            If IsCurrentCellInEditMode Then EndEdit()
+            OnCellClick(c)
+        End Sub
         Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
+            If _rato AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Rows(e.RowIndex).Cells(e.ColumnIndex) Is SWF.DataGridViewCheckBoxCell Then
+                _cliqueCaixa = e
+                Return
+            End If
             Dim g As New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)
             MyBase.OnCellClick(g)
             RaiseEvent CellClick(Me, g)

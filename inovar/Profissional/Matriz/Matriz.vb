@@ -192,9 +192,9 @@ Namespace InovarProfissionalDAL.DAL
 
         Public Property Fk_ProfessorDirectorCursoHasValue As Boolean
 
-        ''' <summary>Records (or, with no value, removes) the director of the class's course in its school year.</summary>
+        ''' <summary>Records (or, with no value or teacher 0, removes) the director of the class's course in its school year.</summary>
         Public Sub Save()
-            If Fk_ProfessorDirectorCursoHasValue Then
+            If Fk_ProfessorDirectorCursoHasValue AndAlso _director <> 0 Then
                 BaseDados.Executa("INSERT OR REPLACE INTO DiretorCurso (FK_Curso, FK_Professor, AnoLectivo) VALUES (@p0, @p1, @p2)", FK_Curso, _director, AnoLectivo)
             Else
                 BaseDados.Executa("DELETE FROM DiretorCurso WHERE FK_Curso = @p0 AND AnoLectivo = @p1", FK_Curso, AnoLectivo)
