@@ -554,3 +554,110 @@ ALTER TABLE Matricula ADD COLUMN DataInicioContrato TEXT;
 INSERT INTO TipoDocIdent VALUES (1, 'Bilhete de Identidade', 'BI'), (2, 'Passaporte', 'PAS'), (3, 'Autorização de Residência', 'AR'),
     (4, 'Cartão de Cidadão', 'CC'), (5, 'Outro', 'OUT');
 INSERT INTO NacionalidadeMisi VALUES (1, 'Portuguesa');
+
+-- MISI e IGeFE (issue 6): the subjects' correspondence to MISI's subjects (the ministry's export), per class and for
+-- the professional subjects, the students' MISI parameters, the classes' ME contract type, arts course and
+-- vocational training area, and the CEF courses' training contracts.
+
+-- MISI's subjects (Profissional: of the professional courses), as the ministry lists them.
+CREATE TABLE MISIDisciplina (
+    CodDisc TEXT PRIMARY KEY,
+    Disciplina TEXT NOT NULL,
+    Profissional INTEGER NOT NULL DEFAULT 0
+);
+
+-- A class's subjects (entered with its curriculum) and each one's MISI code (0: none), parameter and export flag.
+-- FK_GrupoOpcaoDisciplinar: 22 first foreign language, 24 second.
+CREATE TABLE MISIDisciplinaTurma (
+    PK_DisciplinaTurmaMISI INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    FK_Disciplina INTEGER NOT NULL,
+    FK_MatrizCurricular INTEGER NOT NULL DEFAULT 0,
+    NomeExtenso TEXT NOT NULL,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    Cod_Misi INTEGER NOT NULL DEFAULT 0,
+    Parametro TEXT NOT NULL DEFAULT '',
+    Exportar INTEGER NOT NULL DEFAULT 1
+);
+
+-- A student's MISI parameter in a class's subject, and the IGeFE subject it is exported as (JSON).
+CREATE TABLE MISIDisciplinaTurmaAluno (
+    PK_DisciplinaTurmaMISIAluno INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_DisciplinaTurmaMISI INTEGER NOT NULL REFERENCES MISIDisciplinaTurma,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    Parametro TEXT NOT NULL DEFAULT '',
+    DisciplinaIgefe TEXT NOT NULL DEFAULT '',
+    Utilizador TEXT NOT NULL DEFAULT '',
+    UNIQUE (FK_DisciplinaTurmaMISI, FK_Aluno)
+);
+
+-- The ministry's contract types (ME) of private schools, and each class's students' one.
+CREATE TABLE MISITipoContratoME (
+    ID INTEGER PRIMARY KEY,
+    Descricao TEXT NOT NULL,
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+CREATE TABLE MISIContratoMEAluno (
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    FK_TipoContratoME INTEGER NOT NULL REFERENCES MISITipoContratoME,
+    Utilizador TEXT NOT NULL DEFAULT '',
+    IP TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_Aluno, FK_Turma)
+);
+
+-- MISI's arts courses (by the school years they run, 0: open), and a class's one (Apagado: removed).
+CREATE TABLE MISICursoArtistico (
+    CodCurso INTEGER PRIMARY KEY,
+    Curso TEXT NOT NULL,
+    AnoLectivoInicio INTEGER NOT NULL DEFAULT 0,
+    AnoLectivoFim INTEGER NOT NULL DEFAULT 0
+);
+
+CREATE TABLE MISICursoArtisticoTurma (
+    FK_Turma INTEGER PRIMARY KEY REFERENCES Turma,
+    CodCurso INTEGER NOT NULL REFERENCES MISICursoArtistico,
+    Apagado INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT NOT NULL DEFAULT '',
+    IP TEXT NOT NULL DEFAULT ''
+);
+
+-- The training areas of the secondary vocational courses, and a class's one.
+CREATE TABLE AreaFormacaoVocSec (
+    PK_Area INTEGER PRIMARY KEY,
+    Area TEXT NOT NULL
+);
+
+CREATE TABLE TurmaAreaFormacaoVocSec (
+    FK_Turma INTEGER PRIMARY KEY REFERENCES Turma,
+    FK_Area INTEGER NOT NULL,
+    Utilizador TEXT NOT NULL DEFAULT ''
+);
+
+-- A professional subject's MISI code ('0': none) and parameter; PassouAPoderMexer: the school may change it.
+CREATE TABLE ProfDisciplinaMISI (
+    FK_Disciplina INTEGER PRIMARY KEY REFERENCES ProfDisciplina,
+    Cod_ME TEXT NOT NULL DEFAULT '0',
+    Parametro TEXT NOT NULL DEFAULT '',
+    PassouAPoderMexer INTEGER NOT NULL DEFAULT 0
+);
+
+-- A professional class's student's MISI parameter in a subject of the class.
+CREATE TABLE ProfMISIAluno (
+    PK_MISIAluno INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_OfertaCurricular INTEGER NOT NULL REFERENCES ProfOfertaCurricular,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    Parametro TEXT NOT NULL DEFAULT '',
+    Utilizador TEXT NOT NULL DEFAULT '',
+    UNIQUE (FK_OfertaCurricular, FK_Aluno)
+);
+
+-- The training contract's clauses of a CEF course.
+CREATE TABLE CursoContratoFormacao (
+    PK_CursoContratoFormacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    Clausula TEXT NOT NULL,
+    Titulo TEXT NOT NULL,
+    Texto TEXT NOT NULL
+);

@@ -52,7 +52,7 @@ Public Class JEditarContratoCurso
         ' Save does nothing while the edit panel is hidden.
         If pnlNovoContrato.Visible Then
             ' A blank or whitespace-only field stops the save with its message.
-            If BadDataOn(New Dictionary(Of String, Boolean) From {
+            If Utils.BadDataOn(New Dictionary(Of String, Boolean) From {
                 {"Cláusula inválida.", Trim(txtClausula.Text) = ""},
                 {"Título inválido.", Trim(txtTitulo.Text) = ""},
                 {"Contrato inválido.", Trim(txtContrato.Text) = ""}

@@ -227,7 +227,7 @@ Public Class JEditarContratoCursoProfissional
 
 		Dim StreamReportList As List(Of Stream) = New List(Of Stream)
 
-		Dim svtu As New TurmaService
+		Dim svtu As New InovarProfissionalDAL.DAL.TurmaService
 
 		For Each al In svtu.DaListaAlunosTurma(IDTurmaImpressao)
 			Dim report As Stream = ImprimeMapa022(al.FK_Aluno)

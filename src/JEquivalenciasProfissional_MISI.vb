@@ -46,10 +46,10 @@ Public Class JEquivalenciasProfissional_MISI
 
     Private Sub ComboTipoContratoME()
 
-        Dim services As New UtilService
+        Dim services As New GLOBAL_.UtilService
         Dim Dtipos As New DataTable
         Dtipos = services.DaListaValoresContratoME(True)
-        FillCombo(cmbTipoContrato, Dtipos, "Descricao", "ID")
+        Gui.FillCombo(cmbTipoContrato, Dtipos, "Descricao", "ID")
         ' No contract type is preselected. VerificaTipoContratoME later sets the class's stored
         ' value.
         cmbTipoContrato.SelectedItem = Nothing
@@ -78,7 +78,7 @@ Public Class JEquivalenciasProfissional_MISI
         End If
 
         _dtDisciplinasMISI.AcceptChanges()
-        FillCombo(dgcmbDisciplinasMISI, _dtDisciplinasMISI, "Disciplina", "CodME")
+        Gui.FillCombo(dgcmbDisciplinasMISI, _dtDisciplinasMISI, "Disciplina", "CodME")
     End Sub
 
     Private Sub PreencheCursosArtisticosMISI()
@@ -234,7 +234,7 @@ Public Class JEquivalenciasProfissional_MISI
         Next
         dtTurmas.AcceptChanges()
 
-        FillCombo(cmbTurma, dtTurmas, "Turma", "ID")
+        Gui.FillCombo(cmbTurma, dtTurmas, "Turma", "ID")
         cmbTurma.SelectedItem = Nothing
     End Sub
 
@@ -290,7 +290,7 @@ Public Class JEquivalenciasProfissional_MISI
         If TemVocacional Then
             PAVocSec.Visible = True
             PreencheComboAreasVocSec()
-            Dim AreaFormacaoVocSec As Integer = New UtilService().GetAreaFormacaoVocSecundario(idTurma)
+            Dim AreaFormacaoVocSec As Integer = New GLOBAL_.UtilService().GetAreaFormacaoVocSecundario(idTurma)
             cmbVocSec.SelectedValue = AreaFormacaoVocSec
         End If
 

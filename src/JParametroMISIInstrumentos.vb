@@ -7,6 +7,7 @@ Imports InovarServices.GLOBAL_
 Imports InovarServices.DALDTOs
 Imports IgefeLIB.Models
 Imports ServiceStack.Text
+Imports ServiceStack
 
 Public Class JParametroMISIInstrumentos
     Inherits FormBase

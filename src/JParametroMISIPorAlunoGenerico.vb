@@ -94,7 +94,7 @@ Public Class JParametroMISIPorAlunoGenerico
             Exit Sub
         End If
 
-        sMisi.GravaListaAlunosDisciplinasMISI(FkTurmaDisciplinaMISI, tListaUpdate, UtilService.BuildBySubSonic(GetFromSession.User.Nome, Extensions.UI.General.GetCallerIP(Me)))
+        sMisi.GravaListaAlunosDisciplinasMISI(FkTurmaDisciplinaMISI, tListaUpdate, UtilService.BuildBySubSonic(SessionHelper.GetFromSession.User.Nome, Extensions.UI.General.GetCallerIP(Me)))
         Cursor = Cursors.Default
         ' Raised before DisposeHandlers, which would otherwise remove the listeners first.
         RaiseEvent Gravou(tParametro)

@@ -31,7 +31,7 @@ Public Class JPesquisar
             Dim selVal As Object = DG.Item(0, e.RowIndex).Value
 
             If Not OnSelectedValueChanged Is Nothing Then
-                OnSelectedValueChanged(selVal)
+                OnSelectedValueChanged.Invoke(selVal)
             End If
 
             Me.Close()

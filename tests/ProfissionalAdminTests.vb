@@ -336,4 +336,89 @@ Public Class ProfissionalAdminTests
                      {1, 21, 100, 101, 1990, 2000, 2100, 2024}.Select(Function(n) u.PorExtenso2(n)))
     End Sub
 
+    <Fact>
+    Public Sub UmCodigoMISIEscolhidoNumaTurmaPassaAsOutrasTurmasDoAnoEOsAlunosTemOSeuParametro()
+        Ambiente.Novo() : Sessao()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (7, 1, 5, 'Ciências e Tecnologias')")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (20, 1, 7, 2026, 10, 'A'), (21, 1, 7, 2026, 10, 'B')")
+        Sql("INSERT INTO MISIDisciplina (CodDisc, Disciplina) VALUES ('22101', 'Português'), ('22213', 'Inglês')")
+        Sql("INSERT INTO MISIDisciplinaTurma (FK_Turma, FK_Disciplina, NomeExtenso, FK_GrupoOpcaoDisciplinar) VALUES (20, 1, 'Português', 0), (20, 2, 'Inglês', 22), (21, 1, 'Português', 0), (21, 2, 'Inglês', 22)")
+        Matricula(20, 2)
+        Dim j As New JEquivalenciasProfissional_MISI With {.ListaTurmas = New Dictionary(Of Integer, String) From {{20, "10.º A"}, {21, "10.º B"}}, .VeioDasTurmas = True, .MostraTodasAsDisciplinas = True}
+        j.PopulateForm() : j.ShowDialog()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEquivalenciasMISI")
+        Assert.Equal({"Português|0", "Inglês (LE1)|0"}, Grelha(j, "DGEquivalenciasMISI", 0, 1))
+        CliqueCelula(dg, 0, "colPesquisaDisciplinaMISI")
+        Dim p = Aberta(Of JPesquisar)()
+        Dim caixa = Procura(Of SWF.TextBox)(p)
+        caixa.Text = "portugues"
+        Invoca(caixa, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+        Dim visivel = Ctl(Of SWF.DataGridView)(p, "DG").Rows.Cast(Of SWF.DataGridViewRow).Single(Function(r) r.Visible)
+        Invoca(Ctl(Of SWF.DataGridView)(p, "DG"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(1, visivel.Index))
+        Assert.Equal("Português (22101)", dg.Rows(0).Cells("dgcmbDisciplinasMISI").FormattedValue)
+        Clica(j, "btGravar")
+        Mensagem("Pretente aplicar a mesma correspondência destas disciplinas às restantes turmas" & vbNewLine & vbNewLine & " » Português", MB.Yes)
+        Assert.Equal("22101|22101|0|0", Valor("SELECT group_concat(Cod_Misi, '|') FROM (SELECT Cod_Misi FROM MISIDisciplinaTurma ORDER BY FK_Disciplina, FK_Turma)"))
+
+        Ctl(Of SWF.ComboBox)(j, "cmbTurma").SelectedValue = 20
+        Invoca(dg, "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(dg.Columns("dgtParametro").Index, 0))
+        Dim a = Aberta(Of JParametroMISIPorAlunoGenerico)()
+        Edita(Ctl(Of SWF.DataGridView)(a, "DGAlunos"), 0, "dgtParametro", "Geral")
+        Clica(a, "BtGravar")
+        Assert.Equal("Geral", dg.Rows(0).Cells("dgtParametro").Value)
+        Assert.Equal("Geral|Geral", Valor("SELECT group_concat(Parametro, '|') FROM MISIDisciplinaTurmaAluno"))
+    End Sub
+
+    <Fact>
+    Public Sub AsDisciplinasProfissionaisTemOCodigoMISIEOsAlunosDeCadaTurmaOSeuParametro()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("INSERT INTO MISIDisciplina (CodDisc, Disciplina, Profissional) VALUES ('22101', 'Português', 1), ('39901', 'Formação em Contexto de Trabalho', 1)")
+        Sql("INSERT INTO ProfDisciplinaMISI (FK_Disciplina, Cod_ME) VALUES (578, '22101')")
+        Sql("INSERT INTO ProfOfertaCurricular (PK_OfertaCurricular, FK_Turma, FK_MatrizCurricular) VALUES (1, 12, 1)")
+        Matricula(12, 1)
+        Dim j As New JEquivalenciasProfissional_MISIMesmoDoProfissional With {.MostraTodasAsDisciplinas = True}
+        j.PopulateForm() : j.ShowDialog()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEquivalenciasMISI")
+        Assert.Equal({"Formação em Contexto de Trabalho|0", "Português|22101"}, Grelha(j, "DGEquivalenciasMISI", 0, 1))
+        dg.CurrentCell = dg.Rows(1).Cells("dgtParametro")
+        Invoca(dg, "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(dg.Columns("dgtParametro").Index, 1))
+        Dim a = Aberta(Of JParametroMISIPorAlunoProfissional)()
+        Ctl(Of SWF.ComboBox)(a, "cmbTurma").SelectedIndex = 0
+        Edita(Ctl(Of SWF.DataGridView)(a, "DGAlunos"), 0, "dgtParametro", "Geral")
+        Clica(a, "BtGravar")
+        a.Close()
+        Assert.Equal("Geral", dg.Rows(1).Cells("dgtParametro").Value)
+        Edita(dg, 0, "dgcmbDisciplinasMISI", "39901")
+        Clica(j, "btGravar")
+        Assert.Equal("1 Geral|323 39901 |578 22101 Geral", Valor("SELECT group_concat(x, '|') FROM (SELECT FK_Disciplina || ' ' || Cod_ME || ' ' || Parametro AS x FROM ProfDisciplinaMISI UNION ALL SELECT FK_Aluno || ' ' || Parametro FROM ProfMISIAluno ORDER BY 1)"))
+    End Sub
+
+    <Fact>
+    Public Sub OInstrumentoDeCadaAlunoEADisciplinaDoIGeFEEmQueEExportadoSaoGravados()
+        Ambiente.Novo() : Sessao()
+        Dim catalogo = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "igefe-disciplinas.csv")
+        IO.File.WriteAllText(catalogo, "codigo;descricao;ano;modalidade;tipo" & vbLf & "900;Instrumento - Piano;10;Artes;Secundário" & vbLf & "901;Instrumento - Violino;10;Artes;Secundário" & vbLf)
+        Try
+            Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (7, 1, 5, 'Instrumento')")
+            Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (20, 1, 7, 2026, 10, 'A')")
+            Sql("INSERT INTO MISIDisciplinaTurma (PK_DisciplinaTurmaMISI, FK_Turma, FK_Disciplina, NomeExtenso, Cod_Misi) VALUES (5, 20, 1, 'Instrumento', 21201)")
+            Matricula(20, 1)
+            Dim j As New JParametroMISIInstrumentos With {.FkTurmaDisciplinaMISI = 5, .FkTurma = 20, .FkDisciplina = 1, .NomeDisciplina = "Instrumento"}
+            j.PopulateForm() : j.ShowDialog()
+            Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAlunos")
+            Edita(dg, 0, "dgcmbParametro", "Violino")
+            CliqueCelula(dg, 0, "dgtIgefe")
+            Dim i = Aberta(Of JDisciplinaIgefe)()
+            Assert.Equal({"|", "|Disciplina por módulos", "901|Instrumento - Violino / 10 / Artes / Secundário"}, Grelha(i, "DG", 0, 1))
+            Invoca(Ctl(Of SWF.DataGridView)(i, "DG"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(0, 2))
+            Clica(j, "BtGravar")
+
+            j = New JParametroMISIInstrumentos With {.FkTurmaDisciplinaMISI = 5, .FkTurma = 20, .FkDisciplina = 1}
+            j.PopulateForm() : j.ShowDialog()
+            Assert.Equal({"Aluno 1|Violino|Instrumento - Violino (901)"}, Grelha(j, "DGAlunos", 1, 2, 3))
+        Finally
+            IO.File.Delete(catalogo)
+        End Try
+    End Sub
+
 End Class

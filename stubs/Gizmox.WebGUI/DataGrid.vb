@@ -177,6 +177,25 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewRow
         Inherits SWF.DataGridViewRow
         Implements DataGridViewBand
+        ' As in the toolkit, a row of a grid bound to a list may be hidden while it is the current one: WinForms refuses
+        ' that, so the current position moves first to another row still shown (with none, the row stays shown).
+        Public Overrides Property Visible As Boolean
+            Get
+                Return MyBase.Visible
+            End Get
+            Set(value As Boolean)
+                Dim dg = DataGridView
+                If Not value AndAlso dg IsNot Nothing AndAlso dg.DataSource IsNot Nothing AndAlso Index >= 0 AndAlso dg.BindingContext IsNot Nothing Then
+                    Dim cm = TryCast(dg.BindingContext(dg.DataSource, dg.DataMember), SWF.CurrencyManager)
+                    If cm IsNot Nothing AndAlso cm.Position = Index Then
+                        Dim outra = dg.Rows.Cast(Of SWF.DataGridViewRow).FirstOrDefault(Function(r) r.Index <> Index AndAlso r.Visible)
+                        If outra Is Nothing Then Return
+                        cm.Position = outra.Index
+                    End If
+                End If
+                MyBase.Visible = value
+            End Set
+        End Property
         Private Property ITag As Object Implements DataGridViewBand.Tag
             Get
                 Return Tag
