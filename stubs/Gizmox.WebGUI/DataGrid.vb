@@ -88,7 +88,27 @@ Namespace Gizmox.WebGUI.Forms
         Public Shadows Event CellBeginEdit As DataGridViewCellCancelEventHandler
         Public Shadows Event CellValidating As DataGridViewCellValidatingEventHandler
         Public Shadows Event EditingControlShowing As DataGridViewEditingControlShowingEventHandler
+        ' As in the toolkit, a click on a check box cell is told once the box has changed: WinForms (Mono) tells the
+        ' click before it changes the box, so a mouse click on such a cell is told when the mouse is released.
+        Private _rato As Boolean, _cliqueCaixa As SWF.DataGridViewCellEventArgs
+        Protected Overrides Sub OnMouseDown(e As SWF.MouseEventArgs)
+            _rato = True
+            MyBase.OnMouseDown(e)
+        End Sub
+        Protected Overrides Sub OnMouseUp(e As SWF.MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            _rato = False
+            Dim c = _cliqueCaixa
+            _cliqueCaixa = Nothing
+            If c Is Nothing Then Return
+            If IsCurrentCellInEditMode Then EndEdit()
+            OnCellClick(c)
+        End Sub
         Protected Overrides Sub OnCellClick(e As SWF.DataGridViewCellEventArgs)
+            If _rato AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Rows(e.RowIndex).Cells(e.ColumnIndex) Is SWF.DataGridViewCheckBoxCell Then
+                _cliqueCaixa = e
+                Return
+            End If
             Dim g As New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)
             MyBase.OnCellClick(g)
             RaiseEvent CellClick(Me, g)
@@ -157,6 +177,25 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewRow
         Inherits SWF.DataGridViewRow
         Implements DataGridViewBand
+        ' As in the toolkit, a row of a grid bound to a list may be hidden while it is the current one: WinForms refuses
+        ' that, so the current position moves first to another row still shown (with none, the row stays shown).
+        Public Overrides Property Visible As Boolean
+            Get
+                Return MyBase.Visible
+            End Get
+            Set(value As Boolean)
+                Dim dg = DataGridView
+                If Not value AndAlso dg IsNot Nothing AndAlso dg.DataSource IsNot Nothing AndAlso Index >= 0 AndAlso dg.BindingContext IsNot Nothing Then
+                    Dim cm = TryCast(dg.BindingContext(dg.DataSource, dg.DataMember), SWF.CurrencyManager)
+                    If cm IsNot Nothing AndAlso cm.Position = Index Then
+                        Dim outra = dg.Rows.Cast(Of SWF.DataGridViewRow).FirstOrDefault(Function(r) r.Index <> Index AndAlso r.Visible)
+                        If outra Is Nothing Then Return
+                        cm.Position = outra.Index
+                    End If
+                End If
+                MyBase.Visible = value
+            End Set
+        End Property
         Private Property ITag As Object Implements DataGridViewBand.Tag
             Get
                 Return Tag
