@@ -139,3 +139,273 @@ INSERT INTO NivelEnsino (PK_NivelEnsino, Designacao, CEF, Vocacional, Profij, Li
 
 INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PCriar, PEditar, PApagar) VALUES
     ('Servicos', 'Área Administrativa - Cursos', '*', 1, 1, 1);
+
+-- area A: subjects, the courses' curricular matrices, CEF modules/UFCDs, components and grade scales
+
+-- The years of study of each teaching level ("10.º Ano", a CEF course's "1.º Ano", ...); Ano is its number
+-- within the level (a class's Turma.Ano).
+CREATE TABLE NomeAnoEscolar (
+    PK_NomeAnoEscolar INTEGER PRIMARY KEY,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Ano INTEGER NOT NULL,
+    Designacao TEXT NOT NULL,
+    NomeAbreviadoParaTurma TEXT NOT NULL
+);
+
+-- Option groups of a subject in a matrix (a foreign language's place, ...); 0 in a matrix is no group.
+CREATE TABLE GrupoOpcaoDisciplinar (
+    PK_GrupoOpcaoDisciplinar INTEGER PRIMARY KEY,
+    Designacao TEXT NOT NULL
+);
+
+-- Subjects: official ones (Oficial = 1) and those a school created (FK_Escola).
+CREATE TABLE Disciplina (
+    PK_Disciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    NomeExtenso TEXT NOT NULL,
+    NomeReduzido TEXT NOT NULL DEFAULT '',
+    Sigla TEXT NOT NULL DEFAULT '',
+    Oficial INTEGER NOT NULL DEFAULT 0,
+    FK_Escola INTEGER REFERENCES Escola
+);
+
+-- Assessment types a subject can be assessed by.
+CREATE TABLE TipoAvaliacao (
+    PK_TipoAvaliacao INTEGER PRIMARY KEY,
+    Valor TEXT NOT NULL
+);
+
+-- Official courses (the ministry's curricula) from which a school's course is created, and their matrices.
+CREATE TABLE CursoOficial (
+    PK_CursoOficial INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Nome TEXT NOT NULL,
+    DecretoLei TEXT NOT NULL DEFAULT '',
+    SaidaProfissional TEXT NOT NULL DEFAULT '',
+    Codigo_Interno INTEGER NOT NULL DEFAULT 0,
+    CursoComUC INTEGER NOT NULL DEFAULT 0,
+    UsaUFCDs INTEGER NOT NULL DEFAULT 0,
+    AnoLectivoInicio INTEGER NOT NULL DEFAULT 0,
+    AnoLectivoFim INTEGER NOT NULL DEFAULT 0,
+    Acores INTEGER NOT NULL DEFAULT 0
+);
+
+CREATE TABLE MatrizCursoOficial (
+    PK_MatrizCursoOficial INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_CursoOficial INTEGER NOT NULL REFERENCES CursoOficial,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Categoria TEXT NOT NULL DEFAULT '',
+    SubCategoria TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE DistribuicaoCursoOficial (
+    FK_MatrizCursoOficial INTEGER NOT NULL REFERENCES MatrizCursoOficial,
+    FK_NomeAnoEscolar INTEGER NOT NULL REFERENCES NomeAnoEscolar,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_MatrizCursoOficial, FK_NomeAnoEscolar)
+);
+
+-- A school's course as a curriculum: the official course it was created from, whether it is organised by UC,
+-- whether its subjects are split in UFCDs/modules (CEF), and whether its director may edit it.
+CREATE TABLE CursoCurriculo (
+    FK_Curso INTEGER PRIMARY KEY REFERENCES Curso,
+    FK_CursoOficial INTEGER REFERENCES CursoOficial,
+    CursoComUC INTEGER NOT NULL DEFAULT 0,
+    UsaUFCDs INTEGER NOT NULL DEFAULT 0,
+    DiretorPodeEditar INTEGER NOT NULL DEFAULT 0
+);
+
+-- The course's curricular matrix: its subjects (a subject may come once per option group) ...
+CREATE TABLE MatrizCurricular (
+    PK_MatrizCurricular INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Activo INTEGER NOT NULL DEFAULT 1,
+    NomeReduzido TEXT NOT NULL DEFAULT '',
+    Sigla TEXT NOT NULL DEFAULT '',
+    MostraDisciplinaNaPauta INTEGER NOT NULL DEFAULT 1,
+    MostraEmRegistosAvaliacao INTEGER NOT NULL DEFAULT 1,
+    AEC INTEGER NOT NULL DEFAULT 0,
+    FK_TipoAvaliacao INTEGER NOT NULL DEFAULT 0,
+    Categoria TEXT NOT NULL DEFAULT '',
+    SubCategoria TEXT NOT NULL DEFAULT '',
+    CargaHorariaTotal REAL NOT NULL DEFAULT 0,
+    UNIQUE (FK_Curso, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
+);
+
+-- ... and each subject's distribution per year of study: its hours (a degree course's subject also its
+-- semester, ECTS, type, characteristics and assessment type).
+CREATE TABLE DistribuicaoCurricular (
+    PK_DistribuicaoCurricular INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES MatrizCurricular ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL REFERENCES NomeAnoEscolar,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    FK_TipoAvaliacao INTEGER NOT NULL DEFAULT 0,
+    Semestre INTEGER NOT NULL DEFAULT 0,
+    ECTS REAL NOT NULL DEFAULT 0,
+    Tipo TEXT NOT NULL DEFAULT '',
+    Caracteristicas TEXT NOT NULL DEFAULT '',
+    UNIQUE (FK_MatrizCurricular, FK_NomeAnoEscolar)
+);
+
+-- Whether a matrix subject counts for a student's approval in a school year.
+CREATE TABLE ExcluirAvaliacao (
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES MatrizCurricular ON DELETE CASCADE,
+    AnoLectivo INTEGER NOT NULL,
+    Excluir INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_MatrizCurricular, AnoLectivo)
+);
+
+-- The modules / UFCD / UC of a CEF or vocational subject, with their hours per year of study.
+CREATE TABLE MatrizModuloVocacional (
+    PK_MatrizModuloVocacional INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES MatrizCurricular ON DELETE CASCADE,
+    Cod TEXT NOT NULL DEFAULT '',
+    Numero INTEGER NOT NULL DEFAULT 0,
+    Descricao TEXT NOT NULL DEFAULT '',
+    OrdemModulo INTEGER NOT NULL DEFAULT 0,
+    DoTipoUC INTEGER NOT NULL DEFAULT 0,
+    PontosUC REAL NOT NULL DEFAULT 0
+);
+
+CREATE TABLE DistribuicaoModulo (
+    PK_DistribuicaoModulo INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_MatrizModuloVocacional INTEGER NOT NULL REFERENCES MatrizModuloVocacional ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL REFERENCES NomeAnoEscolar,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    UNIQUE (FK_MatrizModuloVocacional, FK_NomeAnoEscolar)
+);
+
+-- Students' grades and absences in modules, per year of study (entered by the assessment module).
+CREATE TABLE AvaliacaoModulo (
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_MatrizModuloVocacional INTEGER NOT NULL REFERENCES MatrizModuloVocacional,
+    FK_NomeAnoEscolar INTEGER NOT NULL REFERENCES NomeAnoEscolar,
+    Nota TEXT,
+    Faltas INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_Aluno, FK_MatrizModuloVocacional, FK_NomeAnoEscolar)
+);
+
+-- The catalogue of training units (UFCD; UC = 1 for units of competence) a CEF subject takes as modules.
+CREATE TABLE CatalogoUFCD (
+    Codigo TEXT NOT NULL,
+    Nome TEXT NOT NULL,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    PontosDeCredito REAL NOT NULL DEFAULT 0,
+    UC INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (Codigo, UC)
+);
+
+-- The default modules of a CEF subject by level order (2: Tipo 2, 3: 10.º ano, 4: 11.º ano); ContemHoras2Ano
+-- marks the list of the components whose hours go on into the second year.
+CREATE TABLE ModuloCEFPorOmissao (
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    OrdemNivel INTEGER NOT NULL,
+    ContemHoras2Ano INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Codigo TEXT NOT NULL,
+    Nome TEXT NOT NULL,
+    Carga REAL NOT NULL DEFAULT 0
+);
+
+-- The sub-categories of the CEF components (ComponenteCEF) per course code (0: every course).
+CREATE TABLE SubCategoriaCEF (
+    Codigo_Interno INTEGER NOT NULL DEFAULT 0,
+    Componente INTEGER NOT NULL,
+    Designacao TEXT NOT NULL
+);
+
+-- Minutes of a lesson period at a school, per level and year where they differ (NULL: any).
+CREATE TABLE TempoLectivo (
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER REFERENCES NivelEnsino,
+    AnoLectivo INTEGER,
+    Minutos INTEGER NOT NULL
+);
+
+-- A level's qualitative grades, its lettered grade items (alíneas) per school year and its level grades'
+-- alternative options (notas de fantasia).
+CREATE TABLE NotaQualitativa (
+    PK_NotaQualitativa INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Valor TEXT NOT NULL,
+    Descricao TEXT NOT NULL DEFAULT '',
+    NotaPositiva INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+CREATE TABLE NotaAlinea (
+    PK_NotaAlinea INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    AnoLectivo INTEGER NOT NULL,
+    Valor TEXT NOT NULL,
+    Descricao TEXT NOT NULL DEFAULT '',
+    Activo INTEGER NOT NULL DEFAULT 1
+);
+
+-- Alíneas given to students (entered by the assessment module): an alínea in use can't be removed.
+CREATE TABLE AlineaAluno (
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_NotaAlinea INTEGER NOT NULL REFERENCES NotaAlinea,
+    FK_MatrizCurricular INTEGER NOT NULL REFERENCES MatrizCurricular,
+    PRIMARY KEY (FK_Aluno, FK_NotaAlinea, FK_MatrizCurricular)
+);
+
+CREATE TABLE NotaFantasia (
+    PK_NotaFantasia INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Nivel INTEGER NOT NULL,
+    Fantasia TEXT NOT NULL DEFAULT '',
+    UNIQUE (FK_NivelEnsino, Nivel)
+);
+
+-- A class's subjects, taken from its course's matrix, with their hours; and its students' enrolment in them.
+CREATE TABLE TurmaDisciplina (
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
+);
+
+CREATE TABLE MatriculaDisciplina (
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_Turma INTEGER NOT NULL REFERENCES Turma,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_Aluno, FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
+);
+
+-- Who changed what in the curricula, and from where.
+CREATE TABLE LogCurriculo (
+    PK_LogCurriculo INTEGER PRIMARY KEY AUTOINCREMENT,
+    Data TEXT NOT NULL DEFAULT (datetime('now')),
+    Utilizador TEXT NOT NULL DEFAULT '',
+    IP TEXT NOT NULL DEFAULT '',
+    Accao TEXT NOT NULL
+);
+
+INSERT INTO NomeAnoEscolar (PK_NomeAnoEscolar, FK_NivelEnsino, Ano, Designacao, NomeAbreviadoParaTurma) VALUES
+    (4, 1, 0, 'Pré-Escolar', 'PE'),
+    (5, 2, 1, '1.º Ano', '1.º'), (6, 2, 2, '2.º Ano', '2.º'), (7, 2, 3, '3.º Ano', '3.º'), (8, 2, 4, '4.º Ano', '4.º'),
+    (9, 3, 5, '5.º Ano', '5.º'), (10, 3, 6, '6.º Ano', '6.º'),
+    (11, 4, 7, '7.º Ano', '7.º'), (12, 4, 8, '8.º Ano', '8.º'), (13, 4, 9, '9.º Ano', '9.º'),
+    (14, 5, 10, '10.º Ano', '10.º'), (15, 5, 11, '11.º Ano', '11.º'), (16, 5, 12, '12.º Ano', '12.º'),
+    (21, 16, 1, '1.º Ano', 'CEF 1.º'), (22, 16, 2, '2.º Ano', 'CEF 2.º'),
+    (23, 17, 1, '10.º Ano', 'CEF 10.º'),
+    (47, 27, 1, '11.º Ano', 'CEF 11.º'),
+    (24, 30, 1, '1.º Ano', 'Voc 1.º'), (25, 30, 2, '2.º Ano', 'Voc 2.º'),
+    (26, 31, 1, '1.º Ano', 'Voc 1.º'), (27, 31, 2, '2.º Ano', 'Voc 2.º'), (28, 31, 3, '3.º Ano', 'Voc 3.º'),
+    (40, 43, 1, '1.º Ano', 'Lic 1.º'), (41, 43, 2, '2.º Ano', 'Lic 2.º'), (42, 43, 3, '3.º Ano', 'Lic 3.º');
+
+INSERT INTO TipoAvaliacao (PK_TipoAvaliacao, Valor) VALUES
+    (1, 'Níveis (1 a 5)'), (2, 'Quantitativa (0 a 20 valores)'), (3, 'Qualitativa'), (4, 'Alíneas'),
+    (5, 'Apto / Não apto'), (6, 'Quantitativa (0 a 10 valores)');
+
+INSERT INTO TempoLectivo (FK_Escola, FK_NivelEnsino, AnoLectivo, Minutos) VALUES (1, NULL, NULL, 50);

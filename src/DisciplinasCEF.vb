@@ -659,7 +659,7 @@ Public Class DisciplinasCEF
         Cursor = Cursors.Default
     End Sub
 
-    Public ReadOnly Property Identity As String
+    Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoCEF.ClicouNoCurso).Identity
         Get
             Return Me.SessionId
         End Get

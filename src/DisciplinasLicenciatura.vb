@@ -24,7 +24,7 @@ Public Class DisciplinasLicenciatura
     ''' <summary>
     '''     Implements de Ihandle para fazer acesso via bus
     ''' </summary>
-    Public Shadows ReadOnly Property Identity As String Implements Bus.IHandle.Identity
+    Public Shadows ReadOnly Property Identity As String Implements IHandle(Of Msg.MenuCursoLicenciatura.ClicouNoCurso).Identity
         Get
             Return MyBase.SessionId
         End Get

@@ -519,7 +519,7 @@ Public Class DisciplinasVocacional
         dirtyWarning.IsInEditMode = True
     End Sub
 
-    Public ReadOnly Property Identity As String
+    Public ReadOnly Property Identity As String Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoVocacional.ClicouNoCurso).Identity
         Get
             Return SessionId
         End Get

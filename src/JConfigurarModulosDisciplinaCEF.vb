@@ -353,7 +353,7 @@ Class JConfigurarModulosDisciplinaCEF
         Dim m As DTOModulo = dg.CurrentTag(Of DTOModulo)()
         If m IsNot Nothing Then
             Dim uc = If(m.DoTipoUC, "UC", "UFCD")
-            Dim ms As New MatriculaService()
+            Dim ms As New Vocacional.MatriculaService()
             ' Grades are checked before absences, so the message shown names the first reason
             ' found.
             If ms.ListarSeModuloTemNotas(m.Pk_MatrizModuloVocacional) Then
@@ -456,7 +456,7 @@ Class JConfigurarModulosDisciplinaCEF
 
     Private Sub btRemoveModulos_Click(sender As Object, e As EventArgs) Handles btRemoveModulos.Click
         If _modulos.Any Then
-            Dim _matriculaService As New MatriculaService
+            Dim _matriculaService As New Vocacional.MatriculaService
             Dim l As New List(Of Integer)
 
             ' Every row is checked before anything is deleted, so one module with grades or

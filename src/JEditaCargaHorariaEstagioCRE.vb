@@ -56,7 +56,7 @@ Partial Friend Class JEditaCargaHorariaEstagioCRE
 
         Dim distribs = {Tuple.Create(Utils.CInteger(txtHoras1.Tag), Utils.CDouble(txtHoras1.Text)),
                         Tuple.Create(Utils.CInteger(txtHoras2.Tag), Utils.CDouble(txtHoras2.Text)),
-                        Tuple.Create(Utils.CInteger(txtHoras3.Tag), Utils.CDouble(txtHoras3.Text))}
+                        Tuple.Create(Utils.CInteger(txtHoras3.Tag), Utils.CDouble(txtHoras3.Text))}.ToList()
         ' Entries whose Tag converts to 0 have no distribution loaded for that year, so only the
         ' years filled in by PopulateForm are saved.
         distribs.RemoveAll(Function(x) x.Item1 = 0)

@@ -35,12 +35,18 @@ Class MenuCursos
 
     Public Sub New()
         InitializeComponent()
+        Regista(Of DisciplinasCEF)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.CEF), Nothing)
+        Regista(Of DisciplinasVocacional)("Currículo", Function(c) c.IsRegular AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
+        Regista(Of DisciplinasLicenciatura)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.ENSINO_SUPERIOR) AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso Not vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
     End Sub
 
-    ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
+    ''' <summary>
+    ''' Registers a screen for the courses it serves; mostra populates it for the selected course (Nothing for a
+    ''' panel, which the bus tells of the course).
+    ''' </summary>
     Private Sub Regista(Of T As {System.Windows.Forms.Control, New})(texto As String, serve As Func(Of MenuCursosVM.Curso, Boolean), mostra As Action(Of T, MenuCursosVM.Curso))
         separadores.Add(New Separador With {.Texto = texto, .Cria = Function() New T, .Serve = serve,
-                                            .Mostra = Sub(ecra, curso) mostra(DirectCast(ecra, T), curso)})
+                                            .Mostra = Sub(ecra, curso) mostra?.Invoke(DirectCast(ecra, T), curso)})
     End Sub
 
     Private Sub MenuCursos_Load(sender As Object, e As EventArgs) Handles MyBase.Load

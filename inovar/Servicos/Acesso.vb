@@ -85,10 +85,14 @@ Namespace InovarServices
         Public Property IDCurso As Integer
         Public Property IDDiretorDeCurso As Integer
 
+        Public Class CursoComDiretor
+            Inherits DiretoresDeCurso
+        End Class
+
         ''' <summary>The courses of a school that have a director in a school year, with their director.</summary>
-        Public Shared Function GetCursosComDiretor(anoLectivo As Integer, idEscola As Integer) As List(Of DiretoresDeCurso)
+        Public Shared Function GetCursosComDiretor(anoLectivo As Integer, idEscola As Integer) As List(Of CursoComDiretor)
             Dim dt = BaseDados.Consulta("SELECT d.FK_Curso, d.FK_Professor FROM DiretorCurso d JOIN Curso c ON c.PK_Curso = d.FK_Curso WHERE d.AnoLectivo = @p0 AND c.FK_Escola = @p1", anoLectivo, idEscola)
-            Return dt.Rows.Cast(Of DataRow).Select(Function(r) New DiretoresDeCurso With {.IDCurso = CInt(r(0)), .IDDiretorDeCurso = CInt(r(1))}).ToList()
+            Return dt.Rows.Cast(Of DataRow).Select(Function(r) New CursoComDiretor With {.IDCurso = CInt(r(0)), .IDDiretorDeCurso = CInt(r(1))}).ToList()
         End Function
     End Class
 

@@ -56,12 +56,12 @@ Namespace InovarMais.Core.Web.Extensions.UI
 
         ''' <summary>The image column shows the delete icon (disabled: the locked one).</summary>
         <Extension()>
-        Public Sub SetBtDeleteTemplate(coluna As SWF.DataGridViewImageColumn, inativo As Boolean)
+        Public Sub SetBtDeleteTemplate(coluna As Gizmox.WebGUI.Forms.DataGridViewImageColumn, inativo As Boolean)
             coluna.Image = InovarAlunos.EmbeddedResources.MyResources.GetIcon(If(inativo, InovarAlunos.EmbeddedResources.MyResourcesIcons.eliminarLock, InovarAlunos.EmbeddedResources.MyResourcesIcons.Eliminar))
         End Sub
 
         <Extension()>
-        Public Sub SetDataSource(coluna As SWF.DataGridViewComboBoxColumn, origem As Object, valor As String, texto As String)
+        Public Sub SetDataSource(coluna As Gizmox.WebGUI.Forms.DataGridViewComboBoxColumn, origem As Object, valor As String, texto As String)
             coluna.DataSource = Nothing
             coluna.Items.Clear()
             coluna.ValueMember = valor
@@ -84,8 +84,10 @@ Namespace InovarMais.Core.Web.Extensions.UI
             Return DirectCast(lista, SWF.ListBox).SelectedItem
         End Function
 
+        ''' <summary>The selected item's value (its ValueMember field), or the item itself in a list bound to none.</summary>
         <Extension()>
         Public Function GetSelectedItem(lista As SWF.ListControl) As Object
+            If Seleccionado(lista) IsNot Nothing AndAlso lista.ValueMember <> "" Then Return lista.SelectedValue
             Return Seleccionado(lista)
         End Function
 
