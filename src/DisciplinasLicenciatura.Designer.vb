@@ -49,6 +49,7 @@ Partial Class DisciplinasLicenciatura
         'dg
         '
         Me.dg.AllowDrag = False
+        Me.dg.AllowUserToAddRows = False
         Me.dg.ColumnHeadersHeightSizeMode = Gizmox.WebGUI.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dg.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.dgtDisciplina, Me.dgtTipo, Me.dgtCarac, Me.dgtHoras, Me.dgtAno, Me.dgtSemestre, Me.dgtECTS, Me.dgtcmbAvaliacao, DataGridViewTextBoxColumn1})
         Me.dg.Dock = Gizmox.WebGUI.Forms.DockStyle.Top

@@ -158,7 +158,7 @@ Public Class JGravarOpcoesDisciplinasCursos
     End Sub
 
     Private Sub JGravarOpcoesDisciplinasCursos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        dirtyWarning.SetWarningControl(btnSave, True)
+        dirtyWarning.SetWarningControl(btnSave, False)
         dirtyWarning.SetControlsToHandlerWhenDirty(rbtnOpDois, rbtnOpTres)
     End Sub
 End Class

@@ -54,9 +54,13 @@ Friend Module Ecras
     Public Sub Escreve(dg As SWF.DataGridView, coluna As String, linha As Integer, valor As Object)
         Dim c = dg.Columns(coluna).Index
         dg.CurrentCell = dg(c, linha)
-        dg.BeginEdit(False)
-        dg(c, linha).Value = valor
-        dg.EndEdit()
+        If TypeOf dg(c, linha) Is SWF.DataGridViewTextBoxCell AndAlso dg.BeginEdit(False) AndAlso dg.EditingControl IsNot Nothing Then
+            dg.EditingControl.Text = CStr(valor)
+            dg.EndEdit()
+        Else
+            dg(c, linha).Value = valor
+            GetType(SWF.DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dg, {New Gizmox.WebGUI.Forms.DataGridViewCellEventArgs(c, linha)})
+        End If
         SWF.Application.DoEvents()
     End Sub
 
@@ -125,6 +129,291 @@ Public Class CurriculosTests
                      Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtTempos_Ano1", "dgtHoras_Ano2", "dgtTempos_Ano2", "dgtTotalHoras").Select(Function(s) s.Replace(",", ".")))
         Assert.Equal("206", Ctl(Of SWF.Label)(painel, "lblHorasAno1").Text)
         Assert.Equal("50 m/tempo", Ctl(Of SWF.Label)(painel, "lblMinutosPorTempo").Text)
+    End Sub
+
+    ''' <summary>Ticks the subject of that name in the subjects dialog's list (a click: it is selected too).</summary>
+    Private Sub Marca(lista As SWF.CheckedListBox, nome As String)
+        For i = 0 To lista.Items.Count - 1
+            If lista.GetItemText(lista.Items(i)) = nome Then
+                lista.SelectedIndex = i
+                lista.SetItemChecked(i, True)
+            End If
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub UmCursoCEFRecebeDisciplinasExistentesENovas()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim painel = PainelCEF()
+        Clica(painel, "btNovaDisciplina")
+        Dim j = Janela(Of JInsereDisciplinas)()
+        Dim lista = Ctl(Of SWF.CheckedListBox)(j, "lstDisciplinas")
+        Assert.Equal({"Inglês", "Oficina de Artes"}, lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)))
+
+        Clica(j, "btnAddDisciplina")
+        Dim nova = Janela(Of JInsereNovaDisciplina)()
+        Ctl(Of SWF.TextBox)(nova, "txtNomeExtenso").Text = "Gastronomia Regional"
+        Ctl(Of SWF.TextBox)(nova, "txtNomeReduzido").Text = "GastReg"
+        Ctl(Of SWF.TextBox)(nova, "txtSigla").Text = "GR"
+        Clica(nova, "BtGravar")
+        Marca(lista, "Inglês")
+        Marca(lista, "Gastronomia Regional")
+        Ctl(Of SWF.ComboBox)(j, "cmbCategoria").Text = "Tecnológica"
+        Clica(j, "BtGravar")
+
+        Assert.False(Aberta(Of JInsereDisciplinas)())
+        Dim dg = Ctl(Of SWF.DataGridView)(painel, "dg")
+        Assert.Equal({"Português", "Matemática", "Cozinha e Pastelaria", "Gastronomia Regional", "Inglês"}, Linhas(dg, "dgtDisciplinas"))
+        Assert.Equal({"Tecnológica|0|0", "Tecnológica|0|0"}, BaseDados.Consulta("SELECT m.Categoria, COUNT(dc.PK_DistribuicaoCurricular) - 2, SUM(dc.CargaHoraria) FROM MatrizCurricular m JOIN DistribuicaoCurricular dc ON dc.FK_MatrizCurricular = m.PK_MatrizCurricular " &
+                                                                          "WHERE m.FK_Disciplina IN (4, 6) GROUP BY m.PK_MatrizCurricular").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
+    End Sub
+
+    <Fact>
+    Public Sub AOrdemEAsMarcasDaPautaSaoGravadasNoCurso()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(PainelCEF(), "dg")
+        Escreve(dg, "dgtOrdem", 0, "5")
+        Escreve(dg, "dgtchkMostraDisciplina", 1, False)
+        Escreve(dg, "dgtHoras_Ano1", 1, "66")
+        Clica(dg.Parent, "btGravar")
+        Dim opcoes = Janela(Of JGravarOpcoesDisciplinasCursos)()
+        Assert.True(Ctl(Of SWF.RadioButton)(opcoes, "rbtnOpUm").Checked)
+        Clica(opcoes, "btnSave")
+
+        Assert.False(Aberta(Of JGravarOpcoesDisciplinasCursos)())
+        Dim dg2 = Ctl(Of SWF.DataGridView)(PainelCEF(), "dg")
+        Assert.Equal({"Matemática|2|False|66", "Cozinha e Pastelaria|3|True|50", "Português|5|True|96"}, Linhas(dg2, "dgtDisciplinas", "dgtOrdem", "dgtchkMostraDisciplina", "dgtHoras_Ano1"))
+    End Sub
+
+    <Fact>
+    Public Sub AOrdemDoCursoOficialERepostaPeloMenuDeContexto()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(PainelCEF(), "dg")
+        Dim item = dg.ContextMenu.MenuItems.Cast(Of SWF.MenuItem).Single()
+        Assert.Equal("Retificar Ordenação", item.Text)
+        item.PerformClick()
+        Assert.Equal({"Matemática|1", "Cozinha e Pastelaria|2", "Português|3"}, Linhas(dg, "dgtDisciplinas", "dgtOrdem"))
+    End Sub
+
+    <Fact>
+    Public Sub AsUFCDsDeUmaDisciplinaSaoAcrescentadasERetiradasComAsSuasHoras()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO CatalogoUFCD (Codigo, Nome, CargaHoraria, PontosDeCredito) VALUES ('8261', 'Técnicas base de cozinha', 25, 2.25), ('8262', 'Pastelaria', 50, 4.5)")
+        Sessao()
+        Dim painel = PainelCEF()
+        Dim dg = Ctl(Of SWF.DataGridView)(painel, "dg")
+        ClicaCelula(dg, "dgtEditModulos", 2)
+        Dim popup = Janela(Of MyPopUp)()
+        Assert.Equal("Registo de UFCD/Módulos", popup.Text)
+        Dim modulos = Ctl(Of SWF.DataGridView)(popup, "dg")
+        Assert.Equal({"8260|Higiene e segurança|50|25"}, Linhas(modulos, "dgtNumero", "dgtModulo", "dgtHoras1Ano", "dgtHoras2Ano"))
+
+        Clica(popup, "btnAdd")
+        Dim escolhe = Janela(Of JEscolheUFCD_MISI)()
+        Ctl(Of SWF.TextBox)(escolhe, "txtPesquisa").Text = "8261"
+        Clica(escolhe, "btnPesquisa")
+        Clica(escolhe, "btnConfirmar")
+        escolhe.Close()
+        Escreve(modulos, "dgtHoras1Ano", 1, "25")
+        Clica(popup, "BtGravar")
+        Assert.Equal({"Dados guardados."}, Mensagens())
+        FechaMensagens()
+        Assert.Equal("Cozinha e Pastelaria|75|25|100", Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtTotalHoras")(2))
+
+        modulos.CurrentCell = modulos(0, modulos.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells("dgtNumero").Value) = "8260").Index)
+        Clica(popup, "btnDel")
+        Assert.Equal({"Eliminar UFCD?"}, Mensagens())
+        Responde()
+        popup.Close()
+        SWF.Application.DoEvents()
+        Assert.Equal("Cozinha e Pastelaria|25|0|25", Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtTotalHoras")(2))
+        Assert.Equal({"8261|25|0"}, BaseDados.Consulta("SELECT m.Cod, d.CargaHoraria, d2.CargaHoraria FROM MatrizModuloVocacional m JOIN DistribuicaoModulo d ON d.FK_MatrizModuloVocacional = m.PK_MatrizModuloVocacional AND d.FK_NomeAnoEscolar = 21 " &
+                                                       "JOIN DistribuicaoModulo d2 ON d2.FK_MatrizModuloVocacional = m.PK_MatrizModuloVocacional AND d2.FK_NomeAnoEscolar = 22").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
+    End Sub
+
+    <Fact>
+    Public Sub OTotalDeHorasDeUmaDisciplinaSemModulosEAlterado()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(PainelCEF(), "dg")
+        ClicaCelula(dg, "dgtTotalHoras", 0, duplo:=True)
+        Dim j = Janela(Of JAlteraTotalHoras)()
+        Assert.Equal("Português", Ctl(Of SWF.Label)(j, "lbldiscp").Text)
+        Ctl(Of SWF.TextBox)(j, "txtcarga").Text = "200"
+        Clica(j, "BtGravar")
+        Assert.Equal("Português|200", Linhas(dg, "dgtDisciplinas", "dgtTotalHoras")(0))
+        Assert.Equal("Português|200", Linhas(Ctl(Of SWF.DataGridView)(PainelCEF(), "dg"), "dgtDisciplinas", "dgtTotalHoras")(0))
+    End Sub
+
+    ''' <summary>
+    ''' The vocational course 'Informática' (level 31, years 26 to 28) with Português (Formação Geral, 40 + 40 + 0 h),
+    ''' Programação (Formação Vocacional) whose module M1 has 30 h in the first year, and a training placement (EF)
+    ''' of 0 h; Inglês may still be added.
+    ''' </summary>
+    Private Sub CursoVocacional()
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Português', 1), (2, 'Programação', 1), (3, 'Estágio Formativo', 1), (4, 'Inglês', 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (2, 1, 31, 'Informática', 2025, 2027)")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem, Categoria) VALUES (20, 2, 1, 1, 'Formação Geral'), (21, 2, 2, 2, 'Formação Vocacional'), (22, 2, 3, 3, 'Estágio Formativo (EF)')")
+        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (20, 26, 40), (20, 27, 40), (20, 28, 0), (21, 26, 0), (21, 27, 0), (21, 28, 0), (22, 26, 0), (22, 27, 0), (22, 28, 0)")
+        Sql("INSERT INTO MatrizModuloVocacional (PK_MatrizModuloVocacional, FK_MatrizCurricular, Numero, Descricao, OrdemModulo) VALUES (200, 21, 1, 'Algoritmia', 1)")
+        Sql("INSERT INTO DistribuicaoModulo (FK_MatrizModuloVocacional, FK_NomeAnoEscolar, CargaHoraria) VALUES (200, 26, 30), (200, 27, 0), (200, 28, 0)")
+    End Sub
+
+    Private Function PainelVocacional() As SWF.Control
+        Return EscolheCurso(Mostra(New MenuCursos()), "Informática")
+    End Function
+
+    <Fact>
+    Public Sub UmCursoVocacionalMostraERecebeDisciplinas()
+        Ambiente.Novo()
+        CursoVocacional()
+        Sessao()
+        Dim painel = PainelVocacional()
+        Assert.IsType(Of DisciplinasVocacional)(painel)
+        Dim dg = Ctl(Of SWF.DataGridView)(painel, "DG")
+        Assert.Equal({"Português|40|40|0|80", "Programação|30|0|0|30", "Estágio Formativo|0|0|0|0"}, Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtHoras_Ano3", "dgtTotalHoras"))
+
+        Clica(painel, "btnAdd")
+        Dim j = Janela(Of JInsereDisciplinasCursoVocacional)()
+        Dim lista = Ctl(Of SWF.CheckedListBox)(j, "lstDisciplinas")
+        Assert.Equal({"Inglês"}, lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)))
+        Marca(lista, "Inglês")
+        Ctl(Of SWF.ComboBox)(j, "cmbComp").Text = "Formação Geral"
+        Clica(j, "btnSave")
+        Assert.Equal("Inglês|0", Linhas(dg, "dgtDisciplinas", "dgtTotalHoras")(3))
+        Assert.Equal("Formação Geral", BaseDados.Escalar("SELECT Categoria FROM MatrizCurricular WHERE FK_Disciplina = 4"))
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosDeUmaDisciplinaVocacionalSaoGravadosComASuaComponente()
+        Ambiente.Novo()
+        CursoVocacional()
+        Sessao()
+        Dim painel = PainelVocacional()
+        Dim dg = Ctl(Of SWF.DataGridView)(painel, "DG")
+        ClicaCelula(dg, "dgtEdit", 1)
+        Dim popup = Janela(Of MyPopUp)()
+        Dim modulos = Ctl(Of SWF.DataGridView)(popup, "dg")
+        Assert.Equal({"1|Algoritmia|30"}, Linhas(modulos, "dgtNumero", "dgtModulo", "dgtHoras1Ano"))
+        Assert.Equal("Formação Vocacional", Ctl(Of SWF.ComboBox)(popup, "cmbComp").Text)
+        Clica(popup, "btnAdd")
+        Escreve(modulos, "dgtNumero", 1, "2")
+        Escreve(modulos, "dgtModulo", 1, "Bases de dados")
+        Escreve(modulos, "dgtHoras2Ano", 1, "45")
+        Ctl(Of SWF.ComboBox)(popup, "cmbSubComp").Text = "Prática Simulada"
+        Clica(popup, "BtGravar")
+
+        Assert.False(Aberta(Of MyPopUp)())
+        Assert.Equal("Programação|30|45|0|75", Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtHoras_Ano3", "dgtTotalHoras")(1))
+        Assert.Equal("Formação Vocacional|Prática Simulada", String.Join("|", BaseDados.Consulta("SELECT Categoria, SubCategoria FROM MatrizCurricular WHERE PK_MatrizCurricular = 21").Rows(0).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub AsHorasDoEstagioSaoGravadasPorAno()
+        Ambiente.Novo()
+        CursoVocacional()
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(PainelVocacional(), "DG")
+        ClicaCelula(dg, "dgtEdit", 2)
+        Dim popup = Janela(Of MyPopUp)()
+        Assert.Equal("Carga horária", popup.Text)
+        Ctl(Of SWF.TextBox)(popup, "txtHoras2").Text = "210"
+        Assert.Equal("252", Ctl(Of SWF.Label)(popup, "lblTempos2").Text)
+        Clica(popup, "BtGravar")
+        Assert.False(Aberta(Of MyPopUp)())
+        Assert.Equal("Estágio Formativo|0|210|0|210", Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtHoras_Ano3", "dgtTotalHoras")(2))
+    End Sub
+
+    <Fact>
+    Public Sub UmCursoDeLicenciaturaGravaOTipoDeAvaliacaoDeCadaDisciplina()
+        Ambiente.Novo()
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Álgebra Linear', 1), (2, 'Seminário', 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, DecretoLei) VALUES (3, 1, 43, 'Gestão', 'Licenciatura em Gestão')")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (30, 3, 1, 1), (31, 3, 2, 2)")
+        Sql("INSERT INTO DistribuicaoCurricular (PK_DistribuicaoCurricular, FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria, Semestre, ECTS, Tipo, Caracteristicas, FK_TipoAvaliacao) VALUES " &
+            "(300, 30, 40, 60, 1, 6, 'Obrigatória', 'Teórico-prática', 2), (301, 31, 41, 30, 2, 3, 'Opcional', 'Seminário', 0)")
+        Sessao()
+        Dim painel = EscolheCurso(Mostra(New MenuCursos()), "Licenciatura em Gestão")
+        Dim dg = Ctl(Of SWF.DataGridView)(painel, "dg")
+        Assert.Equal({"Álgebra Linear|1.º Ano|1|6|2", "Seminário|2.º Ano|2|3|0"}, Linhas(dg, "dgtDisciplina", "dgtAno", "dgtSemestre", "dgtECTS", "dgtcmbAvaliacao"))
+        Dim tipos = DirectCast(DirectCast(dg.Columns("dgtcmbAvaliacao"), Gizmox.WebGUI.Forms.DataGridViewComboBoxColumn).DataSource, DataTable)
+        Assert.Equal({"0|S/ Avaliação", "2|Quantitativa (0 a 20 valores)", "5|Apto / Não apto"}, tipos.Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}"))
+        Escreve(dg, "dgtcmbAvaliacao", 1, 5)
+        Clica(painel, "btGravar")
+        Assert.Equal({2L, 5L}, BaseDados.Consulta("SELECT FK_TipoAvaliacao FROM DistribuicaoCurricular ORDER BY PK_DistribuicaoCurricular").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
+    Public Sub AsNotasQualitativasDoNivelSaoAcrescentadasEditadasEDesativadas()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO NotaQualitativa (PK_NotaQualitativa, FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem) VALUES (1, 1, 16, 'S', 'Suficiente', 1, 1)")
+        Sessao()
+        Dim painel = PainelCEF()
+        Clica(painel, "btConfigurarAvaliacaoQualitativa")
+        Dim j = Janela(Of JConfigurarAvaliacaoQualitativa)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAvaliacaoQualitativa")
+        Clica(j, "btnAdd")
+        Escreve(dg, "dgtAbreviatura", 1, "MB")
+        Escreve(dg, "dgtDescricao", 1, "Muito Bom")
+        Escreve(dg, "dgtChkPositiva", 1, True)
+        Escreve(dg, "dgtDescricao", 0, "Suficiente (3)")
+        Clica(j, "btnSave")
+        Assert.False(Aberta(Of JConfigurarAvaliacaoQualitativa)())
+
+        Clica(painel, "btConfigurarAvaliacaoQualitativa")
+        j = Janela(Of JConfigurarAvaliacaoQualitativa)()
+        dg = Ctl(Of SWF.DataGridView)(j, "DGAvaliacaoQualitativa")
+        Assert.Equal({"S|Suficiente (3)|True|1|True", "MB|Muito Bom|True|2|True"}, Linhas(dg, "dgtAbreviatura", "dgtDescricao", "dgtChkPositiva", "dgtOrdem", "dgtchkactivo"))
+        dg(dg.Columns("dgtchkactivo").Index, 0).Value = False
+        ClicaCelula(dg, "dgtchkactivo", 0)
+        Assert.Equal("(Nota desativada com sucesso)", Ctl(Of SWF.Label)(j, "lblToast").Text)
+        j.Close()
+        Assert.Equal({"S|0", "MB|1"}, BaseDados.Consulta("SELECT Valor, Activo FROM NotaQualitativa WHERE FK_NivelEnsino = 16 ORDER BY Ordem").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}"))
+    End Sub
+
+    <Fact>
+    Public Sub AsDefinicoesDasDisciplinasDoCurriculoSaoGravadas()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao("Administrador,INOVAR")
+        Dim painel = PainelCEF()
+        Clica(painel, "btnConfDiscp")
+        Dim j = Janela(Of JConfigurarDisciplinasCurriculo)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGConfigCurriculos")
+        Assert.Equal({"Português|Port|PT|True|1", "Matemática|Mat|MAT|True|2", "Cozinha e Pastelaria|CozPas|CP|True|3"}, Linhas(dg, "dgtDisciplina", "dgtReduzido", "dgtSigla", "dgtDiscActiva", "dgtOrdem"))
+        Escreve(dg, "dgtDiscActiva", 1, False)
+        Escreve(dg, "dgtReduzido", 1, "Matem")
+        Escreve(dg, "dgtSigla", 1, "MT")
+        Escreve(dg, "dgtOrdem", 1, "9")
+        Clica(j, "BtGravar")
+        Assert.False(Aberta(Of JConfigurarDisciplinasCurriculo)())
+        Assert.Equal("Matemática|9", Linhas(Ctl(Of SWF.DataGridView)(painel, "dg"), "dgtDisciplinas", "dgtOrdem")(2))
+        Assert.Equal("0|Matem|MT|9", String.Join("|", BaseDados.Consulta("SELECT Activo, NomeReduzido, Sigla, Ordem FROM MatrizCurricular WHERE PK_MatrizCurricular = 11").Rows(0).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub UmaDisciplinaNovaSemNomeNaoEGravada()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Clica(PainelCEF(), "btNovaDisciplina")
+        Clica(Janela(Of JInsereDisciplinas)(), "btnAddDisciplina")
+        Dim nova = Janela(Of JInsereNovaDisciplina)()
+        Ctl(Of SWF.TextBox)(nova, "txtNomeExtenso").Text = "  "
+        Ctl(Of SWF.TextBox)(nova, "txtNomeReduzido").Text = "Port"
+        Clica(nova, "BtGravar")
+        Assert.Equal({"Nome extenso inválido." & vbCrLf & "Sigla inválida."}, Mensagens())
+        Assert.True(Aberta(Of JInsereNovaDisciplina)())
+        Assert.Equal(5L, BaseDados.Escalar("SELECT COUNT(*) FROM Disciplina"))
     End Sub
 
 End Class

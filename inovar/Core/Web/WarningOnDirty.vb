@@ -50,6 +50,8 @@ Namespace InovarMais.Core.Web.Extensions.UI
                 AddHandler DirectCast(c, System.Windows.Forms.RadioButton).CheckedChanged, AddressOf Alterou
             ElseIf TypeOf c Is System.Windows.Forms.ComboBox Then
                 AddHandler DirectCast(c, System.Windows.Forms.ComboBox).SelectedIndexChanged, AddressOf Alterou
+            ElseIf TypeOf c Is System.Windows.Forms.CheckedListBox Then
+                AddHandler DirectCast(c, System.Windows.Forms.CheckedListBox).ItemCheck, AddressOf Alterou
             ElseIf TypeOf c Is System.Windows.Forms.ListBox Then
                 AddHandler DirectCast(c, System.Windows.Forms.ListBox).SelectedIndexChanged, AddressOf Alterou
             ElseIf TypeOf c Is System.Windows.Forms.NumericUpDown Then

@@ -31,10 +31,14 @@ Namespace InovarServices.EnsinoBasico
             Return NivelDoCurso(GetCursoId(pkMatrizCurricular))
         End Function
 
-        ''' <summary>The course's subjects with their settings in it (active or not), by order.</summary>
+        ''' <summary>
+        ''' The course's subjects with their settings in it (active or not), by order; a short name or abbreviation
+        ''' not set in the course is the subject's own.
+        ''' </summary>
         Public Function DaListaDisciplinasDoCurriculo(pkCurso As Integer) As List(Of DTODisciplinasDoCurriculo)
             Return BaseDados.Consulta(
-                "SELECT m.PK_MatrizCurricular, d.NomeExtenso, m.Activo, m.NomeReduzido, m.Sigla, IFNULL(g.Designacao, ''), m.FK_Disciplina, m.FK_GrupoOpcaoDisciplinar, m.Ordem, m.AEC " &
+                "SELECT m.PK_MatrizCurricular, d.NomeExtenso, m.Activo, IIF(m.NomeReduzido = '', d.NomeReduzido, m.NomeReduzido), IIF(m.Sigla = '', d.Sigla, m.Sigla), " &
+                "IFNULL(g.Designacao, ''), m.FK_Disciplina, m.FK_GrupoOpcaoDisciplinar, m.Ordem, m.AEC " &
                 "FROM MatrizCurricular m JOIN Disciplina d ON d.PK_Disciplina = m.FK_Disciplina LEFT JOIN GrupoOpcaoDisciplinar g ON g.PK_GrupoOpcaoDisciplinar = m.FK_GrupoOpcaoDisciplinar " &
                 "WHERE m.FK_Curso = @p0 ORDER BY m.Ordem, d.NomeExtenso", pkCurso).Rows.Cast(Of DataRow).
                 Select(Function(r) New DTODisciplinasDoCurriculo(CInt(r(0)), CStr(r(1)), CLng(r(2)) <> 0, CStr(r(3)), CStr(r(4)), CStr(r(5)), CInt(r(6)), CInt(r(7)), CInt(r(8)), CLng(r(9)) <> 0)).ToList()
