@@ -63,6 +63,12 @@ Namespace InovarMais.Core.Web.Extensions.UI
     End Module
 
     Partial Public Module DataGridViewExtensions
+        ''' <summary>Takes the row out of its grid.</summary>
+        <Extension()>
+        Public Sub Remove(linha As System.Windows.Forms.DataGridViewRow)
+            linha.DataGridView?.Rows.Remove(linha)
+        End Sub
+
         ''' <summary>The Tag of the current row.</summary>
         <Extension()>
         Public Function CurrentTag(Of T)(dg As System.Windows.Forms.DataGridView) As T

@@ -113,6 +113,14 @@ Namespace InovarServices.EnsinoBasico
             Return New KeyValuePair(Of Double, String)(CDbl(dt.Rows(0)(0)), CStr(dt.Rows(0)(1)))
         End Function
 
+        ''' <summary>Activates (True) or deactivates the courses.</summary>
+        Public Sub AlteraEstadoCursos(estados As Dictionary(Of Integer, Boolean), anoLectivo As Integer, utilizador As String, ip As String)
+            For Each e In estados
+                BaseDados.Executa("UPDATE Curso SET Activo = @p1 WHERE PK_Curso = @p0", e.Key, e.Value)
+            Next
+            LogCurriculos.Regista(utilizador, ip, "Alterou o estado dos cursos {0} em {1}", String.Join(",", estados.Select(Function(x) x.Key & "=" & x.Value)), anoLectivo)
+        End Sub
+
         Public Sub GravaCargaHorariaNaMatriz(pkMatrizCurricular As Integer, cargaHorariaTotal As Double)
             BaseDados.Executa("UPDATE MatrizCurricular SET CargaHorariaTotal = @p1 WHERE PK_MatrizCurricular = @p0", pkMatrizCurricular, cargaHorariaTotal)
         End Sub
