@@ -374,12 +374,60 @@ CREATE TABLE TurmaDisciplina (
     PRIMARY KEY (FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
 );
 
+-- Modalidade: X attends, M attends to improve a grade, CC (a 9128 secondary student's other way of taking it).
 CREATE TABLE MatriculaDisciplina (
     FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
     FK_Turma INTEGER NOT NULL REFERENCES Turma,
     FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
     FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    Modalidade TEXT NOT NULL DEFAULT 'X',
+    FK_SituacaoMatricula INTEGER NOT NULL DEFAULT 1,
     PRIMARY KEY (FK_Aluno, FK_Turma, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
+);
+
+-- The components (subject types) of the secondary curricula, and a matrix subject's component.
+CREATE TABLE TipoDisciplina (
+    PK_TipoDisciplina INTEGER PRIMARY KEY,
+    Designacao TEXT NOT NULL
+);
+
+CREATE TABLE CorrespondenciaTipoDisciplinasSecundario (
+    FK_MatrizCurricular INTEGER PRIMARY KEY REFERENCES MatrizCurricular ON DELETE CASCADE,
+    FK_TipoDisciplina INTEGER NOT NULL REFERENCES TipoDisciplina
+);
+
+-- A secondary student's record in a course (habilitações): his grades per subject, the exams he takes, and in
+-- which years a subject was offered to him.
+CREATE TABLE HabilitacoesSecundario (
+    PK_HabilitacoesSecundario INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    IgnorarExames INTEGER NOT NULL DEFAULT 0,
+    UNIQUE (FK_Aluno, FK_Curso)
+);
+
+CREATE TABLE HabilitacoesSecundarioNotas (
+    PK_HabilitacoesSecundarioNotas INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_HabilitacoesSecundario INTEGER NOT NULL REFERENCES HabilitacoesSecundario,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    Nota10 TEXT NOT NULL DEFAULT '',
+    Nota11 TEXT NOT NULL DEFAULT '',
+    Nota12 TEXT NOT NULL DEFAULT '',
+    CIF TEXT NOT NULL DEFAULT '',
+    Exame TEXT NOT NULL DEFAULT '',
+    NotaFinal TEXT NOT NULL DEFAULT '',
+    Exame11Ano INTEGER NOT NULL DEFAULT 0,
+    Exame12Ano INTEGER NOT NULL DEFAULT 0,
+    UNIQUE (FK_HabilitacoesSecundario, FK_Disciplina, FK_GrupoOpcaoDisciplinar)
+);
+
+CREATE TABLE HabSecundarioDistribuicao (
+    FK_HabilitacoesSecundarioNotas INTEGER PRIMARY KEY REFERENCES HabilitacoesSecundarioNotas ON DELETE CASCADE,
+    Oferecida10 INTEGER NOT NULL DEFAULT 0,
+    Oferecida11 INTEGER NOT NULL DEFAULT 0,
+    Oferecida12 INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0
 );
 
 -- Who changed what in the curricula, and from where.
@@ -409,3 +457,21 @@ INSERT INTO TipoAvaliacao (PK_TipoAvaliacao, Valor) VALUES
     (5, 'Apto / Não apto'), (6, 'Quantitativa (0 a 10 valores)');
 
 INSERT INTO TempoLectivo (FK_Escola, FK_NivelEnsino, AnoLectivo, Minutos) VALUES (1, NULL, NULL, 50);
+
+INSERT INTO GrupoOpcaoDisciplinar (PK_GrupoOpcaoDisciplinar, Designacao) VALUES (21, 'LE I'), (22, 'LE II'), (24, 'LE III');
+
+INSERT INTO TipoDisciplina (PK_TipoDisciplina, Designacao) VALUES (36, 'Formação Geral'), (37, 'Formação Específica'), (38, 'Formação Complementar');
+
+-- Subjects the code names by number, and the official course of the Despacho n.º 9128/2024 (its foreign
+-- languages take a language group).
+INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, NomeReduzido, Sigla, Oficial) VALUES
+    (168, 'Português', 'Port', 'PT', 1), (185, 'Filosofia', 'Filo', 'FIL', 1), (379, 'Português Língua Não Materna', 'PLNM', 'PLNM', 1),
+    (1006, 'Cidadania e Desenvolvimento', 'CD', 'CD', 1), (1019, 'Português Língua Segunda', 'PL2', 'PL2', 1),
+    (1022, 'Português Língua Gestual', 'PLG', 'PLG', 1),
+    (2001, 'Inglês', 'Ing', 'ING', 1), (2002, 'Francês', 'Fr', 'FR', 1), (2003, 'Alemão', 'Al', 'AL', 1), (2004, 'Espanhol', 'Esp', 'ESP', 1),
+    (2005, 'Educação Física', 'EF', 'EF', 1), (2006, 'Matemática A', 'MatA', 'MATA', 1);
+
+INSERT INTO CursoOficial (PK_CursoOficial, FK_NivelEnsino, Nome, DecretoLei, Codigo_Interno) VALUES (9128, 5, 'Despacho n.º 9128/2024, 12 de agosto', 'Despacho n.º 9128/2024', 9128);
+INSERT INTO MatrizCursoOficial (FK_CursoOficial, FK_Disciplina, FK_GrupoOpcaoDisciplinar, Ordem) VALUES
+    (9128, 168, 0, 1), (9128, 2001, 21, 2), (9128, 2002, 21, 2), (9128, 2003, 22, 3), (9128, 2004, 22, 3), (9128, 185, 0, 4),
+    (9128, 2005, 0, 5), (9128, 2006, 0, 6);

@@ -5,7 +5,7 @@ Imports Gizmox.WebGUI.Common
 Imports InovarDal.DataAcessFactorys
 Imports InovarDal.IdentOrmModel
 Imports Modelos = InovarAlunos.Commons.Enumerados
-Imports SessionHelper = InovarServices.SessionHandler
+Imports SessionHelper = InovarMais.Core.Web.SessionHelper
 #End Region
 
 Public Class JConfigDistribuicao

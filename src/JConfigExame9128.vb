@@ -40,7 +40,7 @@ Public Class JConfigExame9128
                 ' Only these subject ids or subject type 37 get a row. Any other item in lista is
                 ' left out of the grid and of the save.
                 If item.Fk_Disciplina = 168 OrElse item.Fk_Disciplina = 185 OrElse item.Fk_Disciplina = 379 OrElse item.Fk_Disciplina = 1019 OrElse item.Fk_Disciplina = 1022 _
-                OrElse {37}.IsIn(item.Fk_TipoDisciplina) Then
+                OrElse item.Fk_TipoDisciplina.IsIn(37) Then
                     DGExames.Rows.Add(item.NomeDisciplina, item.Exame12Ano)
                     DGExames.LastRow.Tag = item
                     ' These four ids are ticked and locked, so staff cannot untick them. Id 185

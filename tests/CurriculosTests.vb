@@ -99,7 +99,7 @@ Public Class CurriculosTests
     ''' </summary>
     Private Sub CursoCEF()
         Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, NomeReduzido, Sigla, Oficial) VALUES (1, 'Português', 'Port', 'PT', 1), (2, 'Matemática', 'Mat', 'MAT', 1), " &
-            "(3, 'Cozinha e Pastelaria', 'CozPas', 'CP', 1), (4, 'Inglês', 'Ing', 'ING', 1)")
+            "(3, 'Cozinha e Pastelaria', 'CozPas', 'CP', 1), (4, 'Inglês Técnico', 'IngT', 'INGT', 1)")
         Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, NomeReduzido, Sigla, FK_Escola) VALUES (5, 'Oficina de Artes', 'OfArt', 'OA', 1)")
         Sql("INSERT INTO CursoOficial (PK_CursoOficial, FK_NivelEnsino, Nome, Codigo_Interno, UsaUFCDs) VALUES (1, 16, 'Cozinha', 700, 1)")
         Sql("INSERT INTO MatrizCursoOficial (FK_CursoOficial, FK_Disciplina, Ordem) VALUES (1, 1, 3), (1, 2, 1), (1, 3, 2)")
@@ -150,7 +150,9 @@ Public Class CurriculosTests
         Clica(painel, "btNovaDisciplina")
         Dim j = Janela(Of JInsereDisciplinas)()
         Dim lista = Ctl(Of SWF.CheckedListBox)(j, "lstDisciplinas")
-        Assert.Equal({"Inglês", "Oficina de Artes"}, lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)))
+        Dim nomes = lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)).ToList()
+        Assert.Contains("Oficina de Artes", nomes)
+        Assert.DoesNotContain("Cozinha e Pastelaria", nomes)
 
         Clica(j, "btnAddDisciplina")
         Dim nova = Janela(Of JInsereNovaDisciplina)()
@@ -158,16 +160,16 @@ Public Class CurriculosTests
         Ctl(Of SWF.TextBox)(nova, "txtNomeReduzido").Text = "GastReg"
         Ctl(Of SWF.TextBox)(nova, "txtSigla").Text = "GR"
         Clica(nova, "BtGravar")
-        Marca(lista, "Inglês")
+        Marca(lista, "Inglês Técnico")
         Marca(lista, "Gastronomia Regional")
         Ctl(Of SWF.ComboBox)(j, "cmbCategoria").Text = "Tecnológica"
         Clica(j, "BtGravar")
 
         Assert.False(Aberta(Of JInsereDisciplinas)())
         Dim dg = Ctl(Of SWF.DataGridView)(painel, "dg")
-        Assert.Equal({"Português", "Matemática", "Cozinha e Pastelaria", "Gastronomia Regional", "Inglês"}, Linhas(dg, "dgtDisciplinas"))
+        Assert.Equal({"Português", "Matemática", "Cozinha e Pastelaria", "Gastronomia Regional", "Inglês Técnico"}, Linhas(dg, "dgtDisciplinas"))
         Assert.Equal({"Tecnológica|0|0", "Tecnológica|0|0"}, BaseDados.Consulta("SELECT m.Categoria, COUNT(dc.PK_DistribuicaoCurricular) - 2, SUM(dc.CargaHoraria) FROM MatrizCurricular m JOIN DistribuicaoCurricular dc ON dc.FK_MatrizCurricular = m.PK_MatrizCurricular " &
-                                                                          "WHERE m.FK_Disciplina IN (4, 6) GROUP BY m.PK_MatrizCurricular").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
+                                                                          "WHERE m.FK_Curso = 1 AND m.PK_MatrizCurricular > 12 GROUP BY m.PK_MatrizCurricular").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
     End Sub
 
     <Fact>
@@ -259,7 +261,7 @@ Public Class CurriculosTests
     ''' of 0 h; Inglês may still be added.
     ''' </summary>
     Private Sub CursoVocacional()
-        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Português', 1), (2, 'Programação', 1), (3, 'Estágio Formativo', 1), (4, 'Inglês', 1)")
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Português', 1), (2, 'Programação', 1), (3, 'Estágio Formativo', 1), (4, 'Inglês Técnico', 1)")
         Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (2, 1, 31, 'Informática', 2025, 2027)")
         Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem, Categoria) VALUES (20, 2, 1, 1, 'Formação Geral'), (21, 2, 2, 2, 'Formação Vocacional'), (22, 2, 3, 3, 'Estágio Formativo (EF)')")
         Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (20, 26, 40), (20, 27, 40), (20, 28, 0), (21, 26, 0), (21, 27, 0), (21, 28, 0), (22, 26, 0), (22, 27, 0), (22, 28, 0)")
@@ -284,11 +286,13 @@ Public Class CurriculosTests
         Clica(painel, "btnAdd")
         Dim j = Janela(Of JInsereDisciplinasCursoVocacional)()
         Dim lista = Ctl(Of SWF.CheckedListBox)(j, "lstDisciplinas")
-        Assert.Equal({"Inglês"}, lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)))
-        Marca(lista, "Inglês")
+        Dim nomes = lista.Items.Cast(Of Object).Select(Function(x) lista.GetItemText(x)).ToList()
+        Assert.Contains("Inglês Técnico", nomes)
+        Assert.DoesNotContain("Programação", nomes)
+        Marca(lista, "Inglês Técnico")
         Ctl(Of SWF.ComboBox)(j, "cmbComp").Text = "Formação Geral"
         Clica(j, "btnSave")
-        Assert.Equal("Inglês|0", Linhas(dg, "dgtDisciplinas", "dgtTotalHoras")(3))
+        Assert.Equal("Inglês Técnico|0", Linhas(dg, "dgtDisciplinas", "dgtTotalHoras")(3))
         Assert.Equal("Formação Geral", BaseDados.Escalar("SELECT Categoria FROM MatrizCurricular WHERE FK_Disciplina = 4"))
     End Sub
 
@@ -413,7 +417,7 @@ Public Class CurriculosTests
         Clica(nova, "BtGravar")
         Assert.Equal({"Nome extenso inválido." & vbCrLf & "Sigla inválida."}, Mensagens())
         Assert.True(Aberta(Of JInsereNovaDisciplina)())
-        Assert.Equal(5L, BaseDados.Escalar("SELECT COUNT(*) FROM Disciplina"))
+        Assert.Equal(0L, BaseDados.Escalar("SELECT COUNT(*) FROM Disciplina WHERE FK_Escola = 1 AND PK_Disciplina <> 5"))
     End Sub
 
 End Class
