@@ -105,6 +105,7 @@ Partial Class JGravarOpcoesDisciplinasCursos
         'DG
         '
         Me.DG.AllowDrag = False
+        Me.DG.AllowUserToAddRows = False
         Me.DG.ColumnHeadersHeightSizeMode = Gizmox.WebGUI.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DG.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.dgtTurma, Me.dgtchk, DataGridViewTextBoxColumn1})
         Me.DG.CustomTemplate = "BorderPopUp"

@@ -79,7 +79,7 @@ Friend Module Ecras
 
     ''' <summary>Closes what a test left open (dialogs, message boxes).</summary>
     Public Sub FechaTudo()
-        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
+        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).Reverse().ToList()
             If TypeOf f Is Gizmox.WebGUI.Forms.MessageBoxForm Then DirectCast(f, Gizmox.WebGUI.Forms.MessageBoxForm).Press(Gizmox.WebGUI.Forms.DialogResult.Cancel) Else f.Close()
         Next
     End Sub
@@ -420,4 +420,220 @@ Public Class CurriculosTests
         Assert.Equal(0L, BaseDados.Escalar("SELECT COUNT(*) FROM Disciplina WHERE FK_Escola = 1 AND PK_Disciplina <> 5"))
     End Sub
 
+End Class
+
+''' <summary>The rules the curriculum panels rest on: removal of subjects and modules, hours, classes, rights.</summary>
+Public Class CurriculosRegrasTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FechaTudo()
+    End Sub
+
+    ''' <summary>The CEF course 1 ('Cozinha', level 16) with Português (60 + 40 h) and Matemática, and a class (year 1) with 2 students.</summary>
+    Private Sub CursoCEF(Optional nivel As Integer = 16)
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Língua Portuguesa', 1), (2, 'Matemática Aplicada', 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, @p0, 'Cozinha', 2026, 2027)", nivel)
+        Sql("INSERT INTO CursoCurriculo (FK_Curso, UsaUFCDs) VALUES (1, 1)")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (10, 1, 1, 1), (11, 1, 2, 2)")
+        For Each ano In BaseDados.Consulta("SELECT PK_NomeAnoEscolar FROM NomeAnoEscolar WHERE FK_NivelEnsino = @p0 ORDER BY Ano", nivel).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0)))
+            Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (10, @p0, @p1), (11, @p0, 30)", ano, If(ano = 22, 40, 60))
+        Next
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, 1, 'CEF1')")
+        Matricula(1, 2)
+    End Sub
+
+    Private Function Painel() As SWF.Control
+        Return EscolheCurso(Mostra(New MenuCursos()), "Cozinha")
+    End Function
+
+    <Fact>
+    Public Sub UmaDisciplinaEmUsoNaoSaiDoCurriculoEUmaLivreSaiComAsSuasHorasEModulos()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO MatriculaDisciplina (FK_Aluno, FK_Turma, FK_Disciplina) VALUES (1, 1, 1)")
+        Sql("INSERT INTO MatrizModuloVocacional (PK_MatrizModuloVocacional, FK_MatrizCurricular, Cod) VALUES (100, 11, 'M1')")
+        Sql("INSERT INTO DistribuicaoModulo (FK_MatrizModuloVocacional, FK_NomeAnoEscolar, CargaHoraria) VALUES (100, 21, 30)")
+        Sessao()
+        Dim p = Painel()
+        Dim dg = Ctl(Of SWF.DataGridView)(p, "dg")
+        dg.CurrentCell = dg(0, 0)
+        Clica(p, "btApagarDisciplina")
+        Assert.Equal({"Não é possível eliminar esta disciplina deste Currículo."}, Mensagens())
+        FechaMensagens()
+
+        Sql("INSERT INTO AvaliacaoModulo (FK_Aluno, FK_MatrizModuloVocacional, FK_NomeAnoEscolar, Faltas) VALUES (2, 100, 21, 3)")
+        dg.CurrentCell = dg(0, 1)
+        Clica(p, "btApagarDisciplina")
+        Assert.Equal({"Não é possível eliminar esta disciplina deste Currículo."}, Mensagens())
+        FechaMensagens()
+
+        Sql("DELETE FROM AvaliacaoModulo")
+        Clica(p, "btApagarDisciplina")
+        Assert.Equal({"Eliminar a Disciplina 'Matemática Aplicada' do currículo?"}, Mensagens())
+        Responde()
+        Assert.Equal({"Língua Portuguesa"}, Linhas(dg, "dgtDisciplinas"))
+        Assert.Equal(0L, BaseDados.Escalar("SELECT (SELECT COUNT(*) FROM DistribuicaoCurricular WHERE FK_MatrizCurricular = 11) + (SELECT COUNT(*) FROM DistribuicaoModulo)"))
+    End Sub
+
+    <Fact>
+    Public Sub AMatrizGravadaNasTurmasDaAsDisciplinasComAsHorasDoAnoEMatriculaOsAlunos()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (2, 1, 1, 2026, 2, 'CEF2'), (3, 1, 1, 2025, 1, 'CEF0')")
+        Sessao()
+        Dim p = Painel()
+        Escreve(Ctl(Of SWF.DataGridView)(p, "dg"), "dgtOrdem", 1, "3")
+        Clica(p, "btGravar")
+        Dim opcoes = Janela(Of JGravarOpcoesDisciplinasCursos)()
+        Ctl(Of SWF.RadioButton)(opcoes, "rbtnOpDois").Checked = True
+        Dim turmas = Ctl(Of SWF.DataGridView)(opcoes, "DG")
+        Assert.Equal({"1.º Ano CEF1 / Escola|True", "2.º Ano CEF2 / Escola|True"}, Linhas(turmas, "dgtTurma", "dgtchk"))
+        Clica(opcoes, "btnSave")
+        Responde()
+        Assert.Equal({"1|1|60", "1|2|30", "2|1|40", "2|2|30"}, BaseDados.Consulta("SELECT FK_Turma, FK_Disciplina, CargaHoraria FROM TurmaDisciplina ORDER BY 1, 2").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
+        Assert.Equal(4L, BaseDados.Escalar("SELECT COUNT(*) FROM MatriculaDisciplina"))
+
+        Escreve(Ctl(Of SWF.DataGridView)(p, "dg"), "dgtHoras_Ano1", 0, "70")
+        Escreve(Ctl(Of SWF.DataGridView)(p, "dg"), "dgtHoras_Ano2", 0, "99")
+        Clica(p, "btGravar")
+        opcoes = Janela(Of JGravarOpcoesDisciplinasCursos)()
+        Ctl(Of SWF.RadioButton)(opcoes, "rbtnOpTres").Checked = True
+        Ctl(Of SWF.DataGridView)(opcoes, "DG")(Ctl(Of SWF.DataGridView)(opcoes, "DG").Columns("dgtchk").Index, 0).Value = False
+        Clica(opcoes, "btnSave")
+        Responde()
+        Assert.Equal({"1|1|60", "1|2|30", "2|1|99", "2|2|30"}, BaseDados.Consulta("SELECT FK_Turma, FK_Disciplina, CargaHoraria FROM TurmaDisciplina ORDER BY 1, 2").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}"))
+    End Sub
+
+    <Fact>
+    Public Sub OAnoDeUmCursoCEFDeUmAnoEstaNaSegundaColunaEEGravadoAi()
+        Ambiente.Novo()
+        CursoCEF(17)
+        Sessao()
+        Dim p = Painel()
+        Dim dg = Ctl(Of SWF.DataGridView)(p, "dg")
+        Assert.False(dg.Columns("dgtHoras_Ano1").Visible)
+        Assert.Equal("10.º Ano", Ctl(Of SWF.Label)(p, "lblAno2").Text)
+        Assert.Equal({"Língua Portuguesa|60|72", "Matemática Aplicada|30|36"}, Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano2", "dgtTempos_Ano2"))
+        Escreve(dg, "dgtHoras_Ano2", 1, "45")
+        Assert.Equal("54", Convert.ToString(dg("dgtTempos_Ano2", 1).Value))
+        Clica(p, "btGravar")
+        Clica(Janela(Of JGravarOpcoesDisciplinasCursos)(), "btnSave")
+        Assert.Equal(45.0, BaseDados.Escalar("SELECT CargaHoraria FROM DistribuicaoCurricular WHERE FK_MatrizCurricular = 11"))
+    End Sub
+
+    <Fact>
+    Public Sub HorasQueNaoSaoNumeroOuSaoNegativasSaoRecusadas()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(Painel(), "dg")
+        Escreve(dg, "dgtHoras_Ano1", 0, "muitas")
+        Assert.Equal({"'muitas' não é um número."}, Mensagens())
+        FechaMensagens()
+        Escreve(dg, "dgtHoras_Ano2", 0, "-5")
+        Assert.Equal({"Carga inválida."}, Mensagens())
+        Assert.Equal("Língua Portuguesa|60|40", Linhas(dg, "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2")(0))
+    End Sub
+
+    <Fact>
+    Public Sub UmModuloComNotasOuFaltasNaoEApagadoNemFicaSemHorasNesseAno()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO MatrizModuloVocacional (PK_MatrizModuloVocacional, FK_MatrizCurricular, Cod, Descricao) VALUES (100, 11, '1', 'Números'), (101, 11, '2', 'Funções')")
+        Sql("INSERT INTO DistribuicaoModulo (FK_MatrizModuloVocacional, FK_NomeAnoEscolar, CargaHoraria) VALUES (100, 21, 30), (100, 22, 0), (101, 21, 0), (101, 22, 20)")
+        Sql("INSERT INTO AvaliacaoModulo (FK_Aluno, FK_MatrizModuloVocacional, FK_NomeAnoEscolar, Nota) VALUES (1, 100, 21, '14')")
+        Sql("INSERT INTO AvaliacaoModulo (FK_Aluno, FK_MatrizModuloVocacional, FK_NomeAnoEscolar, Faltas) VALUES (1, 101, 22, 2)")
+        Sessao()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(Painel(), "dg"), "dgtEditModulos", 1)
+        Dim popup = Janela(Of MyPopUp)()
+        Dim modulos = Ctl(Of SWF.DataGridView)(popup, "dg")
+        modulos.CurrentCell = modulos(0, 0)
+        Clica(popup, "btnDel")
+        Assert.Equal({"Não pode eliminar a UFCD porque existem alunos avaliados."}, Mensagens())
+        FechaMensagens()
+        modulos.CurrentCell = modulos(0, 1)
+        Clica(popup, "btnDel")
+        Assert.Equal({"Não pode eliminar a UFCD porque existem alunos com faltas."}, Mensagens())
+        FechaMensagens()
+        Clica(popup, "btRemoveModulos")
+        Escreve(modulos, "dgtHoras1Ano", 0, "0")
+        Clica(popup, "BtGravar")
+        Assert.Equal({"No módulo 'Números' há notas ou faltas, pelo qual não é possivel apagar a carga horária."}, Mensagens())
+        Assert.Equal("30", Convert.ToString(modulos("dgtHoras1Ano", 0).Value))
+        Assert.Equal(30.0, BaseDados.Escalar("SELECT CargaHoraria FROM DistribuicaoModulo WHERE FK_MatrizModuloVocacional = 100 AND FK_NomeAnoEscolar = 21"))
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosPorOmissaoDaDisciplinaSaoCriadosAoAbrirNumCursoDesde2017()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("UPDATE MatrizCurricular SET Categoria = 'Sociocultural' WHERE PK_MatrizCurricular = 10")
+        Sql("INSERT INTO ModuloCEFPorOmissao (FK_Disciplina, OrdemNivel, ContemHoras2Ano, Ordem, Codigo, Nome, Carga) VALUES (1, 2, 1, 1, 'LP1', 'Comunicar', 30), " &
+            "(1, 2, 1, 2, 'LP2', 'Ler e escrever', 45), (1, 2, 0, 1, 'X1', 'Outra lista', 10), (1, 3, 1, 1, 'Y1', 'Outro nível', 10)")
+        Sessao()
+        Dim dg = Ctl(Of SWF.DataGridView)(Painel(), "dg")
+        ClicaCelula(dg, "dgtEditModulos", 0)
+        Dim popup = Janela(Of MyPopUp)()
+        Assert.Equal({"LP1|Comunicar|1|30|0", "LP2|Ler e escrever|2|45|0"}, Linhas(Ctl(Of SWF.DataGridView)(popup, "dg"), "dgtNumero", "dgtModulo", "dgtOrdem", "dgtHoras1Ano", "dgtHoras2Ano"))
+        Assert.False(Ctl(Of SWF.Button)(popup, "btnAdd").Visible)
+        popup.Close()
+        Assert.Equal("Língua Portuguesa|75|0|75", Linhas(Ctl(Of SWF.DataGridView)(Painel(), "dg"), "dgtDisciplinas", "dgtHoras_Ano1", "dgtHoras_Ano2", "dgtTotalHoras")(0))
+    End Sub
+
+    <Fact>
+    Public Sub NotasQualitativasSemAbreviaturaRepetidasOuSemDescricaoNaoSaoGravadas()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, Ordem) VALUES (1, 16, 'B', 'Bom', 1)")
+        Sessao()
+        Clica(Painel(), "btConfigurarAvaliacaoQualitativa")
+        Dim j = Janela(Of JConfigurarAvaliacaoQualitativa)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAvaliacaoQualitativa")
+        Clica(j, "btnAdd")
+        Escreve(dg, "dgtDescricao", 1, "Muito bom")
+        For Each caso In {Tuple.Create("", "Não podem existir registos sem abreviatura"), Tuple.Create("b", "Não podem existir notas com a mesma abreviatura")}
+            Escreve(dg, "dgtAbreviatura", 1, caso.Item1)
+            Clica(j, "btnSave")
+            Assert.Equal({caso.Item2 & " no entanto o estado (ativado, desativado) foi gravado com sucesso."}, Mensagens())
+            FechaMensagens()
+        Next
+        Escreve(dg, "dgtAbreviatura", 1, "MB")
+        Escreve(dg, "dgtDescricao", 1, "")
+        Clica(j, "btnSave")
+        Assert.Equal({"Não podem existir registos sem descrição no entanto o estado (ativado, desativado) foi gravado com sucesso."}, Mensagens())
+        Assert.Equal(1L, BaseDados.Escalar("SELECT COUNT(*) FROM NotaQualitativa"))
+    End Sub
+
+    <Fact>
+    Public Sub OsMinutosDoTempoLetivoSaoOsDoNivelEAnoDoCursoQuandoOsHa()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO TempoLectivo (FK_Escola, FK_NivelEnsino, AnoLectivo, Minutos) VALUES (1, 16, NULL, 45), (1, 16, 2026, 60), (1, 5, 2026, 90)")
+        Sessao()
+        Dim p = Painel()
+        Assert.Equal("60 m/tempo", Ctl(Of SWF.Label)(p, "lblMinutosPorTempo").Text)
+        Assert.Equal("Língua Portuguesa|60|60", Linhas(Ctl(Of SWF.DataGridView)(p, "dg"), "dgtDisciplinas", "dgtHoras_Ano1", "dgtTempos_Ano1")(0))
+        Sql("DELETE FROM TempoLectivo WHERE AnoLectivo = 2026")
+        Assert.Equal("45 m/tempo", Ctl(Of SWF.Label)(Painel(), "lblMinutosPorTempo").Text)
+    End Sub
+
+    <Fact>
+    Public Sub OsBotoesSeguemOsDireitosDoUtilizadorEODiretorDoCursoPodeTudo()
+        Ambiente.Novo()
+        CursoCEF()
+        Sql("INSERT INTO Professor (PK_Professor, Nome, Username) VALUES (1, 'Ana', 'ana'), (2, 'Rui', 'rui')")
+        Sql("INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PCriar) VALUES ('Executivo', 'Área Administrativa - Cursos', '*', 1)")
+        Sessao("Executivo", "rui")
+        Dim p = EscolheCurso(Mostra(New MenuCursos()), "Cozinha")
+        Assert.True(Ctl(Of SWF.Button)(p, "btNovaDisciplina").Visible)
+        Assert.False(Ctl(Of SWF.Button)(p, "btApagarDisciplina").Visible)
+
+        Sql("INSERT INTO DiretorCurso (FK_Curso, FK_Professor, AnoLectivo) VALUES (1, 1, 2026)")
+        Sessao("Professor,DirectorCurso", "ana")
+        p = EscolheCurso(Mostra(New MenuCursos()), "Cozinha")
+        Assert.False(Ctl(Of SWF.DataGridView)(p, "dg").ReadOnly)
+        Assert.True(Ctl(Of SWF.Button)(p, "btGravar").Visible)
+        Assert.True(Ctl(Of SWF.Button)(p, "btConfigurarAvaliacaoQualitativa").Visible)
+    End Sub
 End Class
