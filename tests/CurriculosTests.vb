@@ -64,6 +64,22 @@ Friend Module Ecras
         SWF.Application.DoEvents()
     End Sub
 
+    ''' <summary>Chooses an item in a grid's combo cell as the user does: its editor opens, the item is picked, the edit ends.</summary>
+    Public Sub Escolhe(dg As SWF.DataGridView, coluna As String, linha As Integer, texto As String)
+        dg.Focus()
+        dg.CurrentCell = dg(dg.Columns(coluna).Index, linha)
+        dg.BeginEdit(True)
+        Dim combo = TryCast(dg.EditingControl, SWF.ComboBox)
+        If combo IsNot Nothing Then
+            combo.SelectedIndex = combo.FindStringExact(texto)
+            dg.NotifyCurrentCellDirty(True)
+            dg.EndEdit()
+        Else
+            dg.CurrentCell.Value = dg.CurrentCell.ParseFormattedValue(texto, dg.CurrentCell.InheritedStyle, Nothing, Nothing)
+        End If
+        SWF.Application.DoEvents()
+    End Sub
+
     ''' <summary>The grid's rows as text: the given columns' values joined by "|".</summary>
     Public Function Linhas(dg As SWF.DataGridView, ParamArray colunas As String()) As List(Of String)
         Return dg.Rows.Cast(Of SWF.DataGridViewRow).Select(Function(r) String.Join("|", colunas.Select(Function(c) Convert.ToString(r.Cells(c).Value)))).ToList()
@@ -347,10 +363,12 @@ Public Class CurriculosTests
         Sessao()
         Dim painel = EscolheCurso(Mostra(New MenuCursos()), "Licenciatura em Gestão")
         Dim dg = Ctl(Of SWF.DataGridView)(painel, "dg")
-        Assert.Equal({"Álgebra Linear|1.º Ano|1|6|2", "Seminário|2.º Ano|2|3|0"}, Linhas(dg, "dgtDisciplina", "dgtAno", "dgtSemestre", "dgtECTS", "dgtcmbAvaliacao"))
+        Assert.Equal({"Álgebra Linear|1.º Ano|1|6|Quantitativa (0 a 20 valores)", "Seminário|2.º Ano|2|3|S/ Avaliação"},
+                     dg.Rows.Cast(Of SWF.DataGridViewRow).Select(Function(r) $"{r.Cells("dgtDisciplina").Value}|{r.Cells("dgtAno").Value}|{r.Cells("dgtSemestre").Value}|{r.Cells("dgtECTS").Value}|{r.Cells("dgtcmbAvaliacao").FormattedValue}"))
         Dim tipos = DirectCast(DirectCast(dg.Columns("dgtcmbAvaliacao"), Gizmox.WebGUI.Forms.DataGridViewComboBoxColumn).DataSource, DataTable)
         Assert.Equal({"0|S/ Avaliação", "2|Quantitativa (0 a 20 valores)", "5|Apto / Não apto"}, tipos.Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}"))
-        Escreve(dg, "dgtcmbAvaliacao", 1, 5)
+        Escolhe(dg, "dgtcmbAvaliacao", 1, "Apto / Não apto")
+        Assert.Equal("Licenciatura em Gestão", CStr(Janela(Of SWF.Form)().Controls.OfType(Of MenuCursos)().Single().dgCursos.CurrentRow.Cells(0).Value))
         Clica(painel, "btGravar")
         Assert.Equal({2L, 5L}, BaseDados.Consulta("SELECT FK_TipoAvaliacao FROM DistribuicaoCurricular ORDER BY PK_DistribuicaoCurricular").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
     End Sub

@@ -25,7 +25,7 @@ Namespace InovarMais.Core.Web
         End Class
 
         Private ReadOnly _conteudo As System.Windows.Forms.Control
-        Private ReadOnly _barra As New Gizmox.WebGUI.Forms.Panel With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom, .Height = 34}
+        Private ReadOnly _barra As New Gizmox.WebGUI.Forms.Panel With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom, .Height = 34, .Padding = New System.Windows.Forms.Padding(4)}
         Private ReadOnly _avisos As New Extensions.UI.WarningOnDirty
         Private _gravar As Action
         Private _fechaAoGravar As Boolean
@@ -33,15 +33,13 @@ Namespace InovarMais.Core.Web
         Private _fecharSempre As Boolean
         Private _gravou As Boolean
 
-        Public ReadOnly Property BtGravar As New Gizmox.WebGUI.Forms.Button With {.Text = "G", .Width = 40, .Height = 26, .Top = 4, .Name = "BtGravar"}
+        Public ReadOnly Property BtGravar As New Gizmox.WebGUI.Forms.Button With {.Text = "G", .Width = 40, .Dock = Gizmox.WebGUI.Forms.DockStyle.Right, .Name = "BtGravar"}
 
         Public Sub New(conteudo As System.Windows.Forms.Control)
             _conteudo = conteudo
             StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
             ClientSize = New Drawing.Size(conteudo.Width, conteudo.Height + _barra.Height)
             conteudo.Dock = System.Windows.Forms.DockStyle.Fill
-            BtGravar.Left = ClientSize.Width - BtGravar.Width - 8
-            BtGravar.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
             BtGravar.Visible = False
             _barra.Controls.Add(BtGravar)
             Controls.Add(conteudo)
