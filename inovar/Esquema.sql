@@ -475,3 +475,72 @@ INSERT INTO CursoOficial (PK_CursoOficial, FK_NivelEnsino, Nome, DecretoLei, Cod
 INSERT INTO MatrizCursoOficial (FK_CursoOficial, FK_Disciplina, FK_GrupoOpcaoDisciplinar, Ordem) VALUES
     (9128, 168, 0, 1), (9128, 2001, 21, 2), (9128, 2002, 21, 2), (9128, 2003, 22, 3), (9128, 2004, 22, 3), (9128, 185, 0, 4),
     (9128, 2005, 0, 5), (9128, 2006, 0, 6);
+
+-- The courses the program defines itself (by code): the 9128 secondary course, the artistic courses, ...
+CREATE TABLE CursoClasse (
+    Codigo_Interno INTEGER PRIMARY KEY,
+    Nome TEXT NOT NULL,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    Artistico INTEGER NOT NULL DEFAULT 0,
+    Teatro INTEGER NOT NULL DEFAULT 0
+);
+
+-- An artistic course's education and training area; a course assessed by parameters.
+CREATE TABLE CursoAreaEducacaoFormacaoArtistico (
+    Codigo_Interno INTEGER PRIMARY KEY,
+    CodigoAEF TEXT NOT NULL DEFAULT '',
+    NomeAEF TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ConfiguracaoAvaliacaoAutomatica (
+    FK_Curso INTEGER PRIMARY KEY REFERENCES Curso,
+    AvaliacaoPorParametros INTEGER NOT NULL DEFAULT 0
+);
+
+-- What creating a professional course's offer needs (to be aligned with the professional courses' own model): the
+-- course's duration, its kind (Circular n.º 1/ANQEP/2016, organised by UC, Dec.-Lei 91/2013 with the school's own
+-- course made from it), its referential, the units of the referentials, and each class's ordinance.
+CREATE TABLE CursoProfissionalCriacao (
+    FK_Curso INTEGER PRIMARY KEY REFERENCES Curso,
+    Duracao INTEGER NOT NULL DEFAULT 3,
+    Portaria74 INTEGER NOT NULL DEFAULT 0,
+    OfertaUC INTEGER NOT NULL DEFAULT 0,
+    DecLei91_2013 INTEGER NOT NULL DEFAULT 0,
+    FK_CursoNaoOficial INTEGER REFERENCES Curso,
+    CodigoReferencia TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE UFCDProfissional (
+    PK_UFCD INTEGER PRIMARY KEY AUTOINCREMENT,
+    Codigo TEXT NOT NULL,
+    Nome TEXT NOT NULL,
+    CargaHoraria REAL NOT NULL DEFAULT 0,
+    PontosCredito REAL NOT NULL DEFAULT 0,
+    CodigoReferencia TEXT NOT NULL DEFAULT '',
+    CodigoArea TEXT NOT NULL DEFAULT '',
+    Area TEXT NOT NULL DEFAULT '',
+    Referencial TEXT NOT NULL DEFAULT '',
+    NivelQNQ TEXT NOT NULL DEFAULT '',
+    Componente TEXT NOT NULL DEFAULT '',
+    UC INTEGER NOT NULL DEFAULT 0,
+    Manual INTEGER NOT NULL DEFAULT 0
+);
+
+CREATE TABLE UFCDCursoProfissional (
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_UFCD INTEGER NOT NULL REFERENCES UFCDProfissional,
+    PRIMARY KEY (FK_Curso, FK_UFCD)
+);
+
+CREATE TABLE PortariaTurmaProfissional (
+    FK_Turma INTEGER PRIMARY KEY REFERENCES Turma,
+    Portaria TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE VersaoBaseDados (
+    PK_VersaoBaseDados INTEGER PRIMARY KEY,
+    Texto TEXT NOT NULL
+);
+
+INSERT INTO CursoClasse (Codigo_Interno, Nome, FK_NivelEnsino) VALUES (9128, 'Despacho n.º 9128/2024, 12 de agosto', 5);
+INSERT INTO VersaoBaseDados (PK_VersaoBaseDados, Texto) VALUES (1, '1');

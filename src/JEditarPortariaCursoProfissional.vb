@@ -20,7 +20,7 @@ Public Class JEditarPortariaCursoProfissional : Inherits Gizmox.WebGUI.Forms.Use
         txtPortaria.Text = sCurso.DaPortariaCursoPelaTurma(_idTurma, pCursoId)
 
 
-        Dim oSessaoDirector As SessionHelperUser = SessionHelper.GetFromSession().User
+        Dim oSessaoDirector As Utilizador = SessionHelper.GetFromSession().User
         Dim iEditar As Boolean = True
         ' Each flag is compared with True, so the ordinance box stays enabled if any one of the
         ' three flags is set.

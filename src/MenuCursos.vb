@@ -38,6 +38,7 @@ Class MenuCursos
         Regista(Of DisciplinasCEF)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.CEF), Nothing)
         Regista(Of DisciplinasVocacional)("Currículo", Function(c) c.IsRegular AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
         Regista(Of DisciplinasLicenciatura)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.ENSINO_SUPERIOR) AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso Not vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
+        CriaBotoesCursos()
     End Sub
 
     ''' <summary>

@@ -47,6 +47,7 @@ Namespace InovarServices
             Perfil_DirectorTurmaProfissional
             Perfil_DirectorCursoProfissional
             Perfil_INOVAR
+            Perfil_CoordenadorProfissional
         End Enum
 
         ''' <summary>What the user may do on one screen.</summary>

@@ -22,6 +22,20 @@ Namespace InovarMais.Core.Extensions.Collections
             Return lista IsNot Nothing AndAlso lista.Any()
         End Function
 
+        ''' <summary>Whether an item satisfies the condition.</summary>
+        <Extension()>
+        Public Function HasItems(Of T)(lista As IEnumerable(Of T), condicao As Func(Of T, Boolean)) As Boolean
+            Return lista IsNot Nothing AndAlso lista.Any(condicao)
+        End Function
+
+        ''' <summary>Runs the action on each item, in order.</summary>
+        <Extension()>
+        Public Sub ForEach(Of T)(lista As IEnumerable(Of T), accao As Action(Of T))
+            For Each x In lista
+                accao(x)
+            Next
+        End Sub
+
         ''' <summary>The items with their position (0, 1, ...), in order.</summary>
         <Extension()>
         Public Function WithIndex(Of T)(lista As IEnumerable(Of T)) As List(Of Tuple(Of Integer, T))

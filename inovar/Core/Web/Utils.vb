@@ -29,6 +29,24 @@ Namespace InovarMais.Core.Web
             Return CDouble(valor) <> 0
         End Function
 
+        ''' <summary>Digits only (at least one).</summary>
+        Public Function PositiveInteger() As Gizmox.WebGUI.Forms.TextBoxValidation
+            Return New Gizmox.WebGUI.Forms.TextBoxValidation("^[0-9]*$")
+        End Function
+
+        ''' <summary>A number with decimals (comma or point), or nothing.</summary>
+        Public Function PositiveDecimalVazio() As Gizmox.WebGUI.Forms.TextBoxValidation
+            Return New Gizmox.WebGUI.Forms.TextBoxValidation("^[0-9]*([.,][0-9]*)?$")
+        End Function
+
+        ''' <summary>Shows, in one warning, the messages (the keys) of the checks that failed; true when one did.</summary>
+        Public Function BadDataOn(verificacoes As Dictionary(Of String, Boolean)) As Boolean
+            Dim erros = verificacoes.Where(Function(v) v.Value).Select(Function(v) v.Key).ToList()
+            If erros.Count = 0 Then Return False
+            MyMsg.W(String.Join(Environment.NewLine, erros))
+            Return True
+        End Function
+
         ''' <summary>Digits only, or nothing.</summary>
         Public Function PositiveIntegerComVazios() As Gizmox.WebGUI.Forms.TextBoxValidation
             Return New Gizmox.WebGUI.Forms.TextBoxValidation("^[0-9]*$")
@@ -40,6 +58,26 @@ Namespace InovarMais.Core.Web
             Return u.Nome & " (" & u.Username & ") @ " & If(ip, Extensions.UI.General.CallerIP())
         End Function
     End Module
+
+End Namespace
+
+Namespace InovarMais.Core.Web
+
+    ''' <summary>The program's settings (the start's App.config).</summary>
+    Public Module Definicoes
+        ''' <summary>Whether the school is one of a singular case, named in the setting "CasosSingulares" (comma-separated).</summary>
+        Public Function CasoSingular(nome As String) As Boolean
+            Dim casos = If(System.Configuration.ConfigurationManager.AppSettings("CasosSingulares"), "")
+            Return casos.Split(","c).Any(Function(c) String.Equals(c.Trim(), nome, StringComparison.OrdinalIgnoreCase))
+        End Function
+    End Module
+
+    Partial Public Class Utilizador
+        ''' <summary>A coordinator of the professional courses.</summary>
+        Public Function E_CoordenadorProfissinal() As Boolean
+            Return Pode(InovarServices.AcessoMenusAlunos.Perfis.Perfil_CoordenadorProfissional)
+        End Function
+    End Class
 
 End Namespace
 
