@@ -82,7 +82,7 @@ Public Class JInsereCursoProfissional
     Private Sub PreencheCurso(ByVal portaria74 As Boolean)
         ' The list is filtered by the circular flag, the UC-offer checkbox and the search text.
         Dim res = (New ProfissionalCursoService).GetCursosProfissionaisParaSelecao(portaria74, chkOfertaUC.Checked, txtPesquisa.Text)
-        cmbCurso.SetDataSource(res, DAL.Curso.Columns.Pk_Curso, DAL.Curso.Columns.Nome)
+        cmbCurso.SetDataSource(res, "", DAL.Curso.Columns.Nome)
     End Sub
 
     Private Sub PreencheComboAnos()

@@ -34,6 +34,16 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
+    Partial Public Class DataGridViewRowCollection
+        ''' <summary>A row of these values: they are set before the row joins the grid, so no cell reports a change.</summary>
+        Public Overrides Function Add(ParamArray values As Object()) As Integer
+            Dim linha = DirectCast(DataGridView.RowTemplate.Clone(), System.Windows.Forms.DataGridViewRow)
+            linha.CreateCells(DataGridView)
+            linha.SetValues(values)
+            Return MyBase.Add(linha)
+        End Function
+    End Class
+
     Partial Public Class DataGridViewTextBoxCell
         ''' <summary>
         ''' In a column of no value type the text typed is the value (Mono would convert it to the type of the value the
