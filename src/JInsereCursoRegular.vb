@@ -81,7 +81,7 @@ Public Class JInsereCursoRegular
 
         ' Creation defaults to the first entry. When editing, this is overridden below if a stored
         ' course is found.
-        cmbCurso.SelectedIndex = 0
+        If cmbCurso.Items.Count > 0 Then cmbCurso.SelectedIndex = 0
 
         If cursoId > 0 Then
 

@@ -145,3 +145,147 @@ Public Class CursosTests
         Assert.Equal(1L, BaseDados.Escalar("SELECT COUNT(*) FROM Curso"))
     End Sub
 End Class
+
+''' <summary>The rules creating and editing courses rest on.</summary>
+Public Class CursosRegrasTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FechaTudo()
+    End Sub
+
+    ''' <summary>The professional course 'Técnico de Informática' with an offer of 2026 whose first class has Programação (120 h).</summary>
+    Private Sub OfertaProfissional()
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Programação', 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (40, 1, 46, 'Técnico de Informática')")
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 40)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 40, 1, 2026, 1, 'TI1'), (11, 1, 40, 1, 2027, 2, 'TI2'), (12, 1, 40, 1, 2028, 3, 'TI3')")
+        Sql("INSERT INTO TurmaDisciplina (FK_Turma, FK_Disciplina, CargaHoraria) VALUES (10, 1, 120)")
+    End Sub
+
+    Private Function NovaOferta(ecra As MenuCursos) As JInsereCurso
+        Clica(ecra, "btNovoCurso")
+        Dim j = Janela(Of JInsereCurso)()
+        Ctl(Of SWF.ComboBox)(j, "cmbNivelEnsino").SelectedValue = 46
+        SWF.Application.DoEvents()
+        Return j
+    End Function
+
+    <Fact>
+    Public Sub UmaOfertaQueJaExisteSoECriadaConfirmadaEPodeCopiarAEstruturaDaAnterior()
+        Ambiente.Novo()
+        OfertaProfissional()
+        Sessao()
+        Dim ecra = Mostra(New MenuCursos())
+        Clica(NovaOferta(ecra), "btnSave")
+        Assert.Equal({"Atenção! Já existe um curso criado com esta informação." & vbCrLf & " - Pretende continuar?"}, Mensagens())
+        Responde(Gizmox.WebGUI.Forms.DialogResult.No)
+        Assert.Equal(1L, BaseDados.Escalar("SELECT COUNT(*) FROM OfertaCurso"))
+
+        Clica(Janela(Of JInsereCurso)(), "btnSave")
+        Responde()
+        Assert.Equal({"Já existe uma estrutura criada para este curso, pretende utilizá-la?"}, Mensagens())
+        Responde()
+        Assert.False(Aberta(Of JInsereCurso)())
+        Assert.Equal({"Técnico de Informática (2026/2029) » TI1", "Técnico de Informática (2026/2029) » TI1-2"}, ecra.dgCursos.Rows.Cast(Of SWF.DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal({"TI1|120", "TI1-2|120"}, BaseDados.Consulta("SELECT t.Nome, td.CargaHoraria FROM TurmaDisciplina td JOIN Turma t ON t.PK_Turma = td.FK_Turma ORDER BY t.PK_Turma").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}"))
+    End Sub
+
+    <Fact>
+    Public Sub UmaEstruturaMaisRecenteDoCursoEAvisadaAntesDeCriar()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, DecretoLei, AnoLectivoInicio) VALUES (40, 1, 46, 'Técnico de Informática', '', 2010), (41, 1, 46, 'Técnico de Informática', 'Portaria 2024', 2024)")
+        Sessao()
+        Dim j = NovaOferta(Mostra(New MenuCursos()))
+        Dim cursos = Ctl(Of SWF.ComboBox)(Ctl(Of SWF.Panel)(j, "pnlContainer").Controls(0), "cmbCurso")
+        cursos.SelectedIndex = cursos.Items.Cast(Of Object).ToList().FindIndex(Function(c) DirectCast(c, InovarProfissionalDAL.DAL.Curso).Pk_Curso = 40)
+        Clica(j, "btnSave")
+        Assert.Equal({"Atenção !" & vbCrLf & "Existe uma estrutura curricular mais recente do que a selecionada: " & vbCrLf & vbCrLf & " » Técnico de Informática Portaria 2024" & vbCrLf & vbCrLf &
+                      " - Prentede continuar com a estrutura mais antiga ?"}, Mensagens())
+        Responde()
+        Assert.Equal(40L, BaseDados.Escalar("SELECT FK_Curso FROM OfertaCurso"))
+    End Sub
+
+    <Fact>
+    Public Sub APortariaDaTurmaDeUmaOfertaEGravadaAoEditarPorQuemPode()
+        Ambiente.Novo()
+        OfertaProfissional()
+        Sessao()
+        Dim ecra = Mostra(New MenuCursos())
+        Clica(ecra, "btEditarCurso")
+        Dim j = Janela(Of JInsereCurso)()
+        Dim portaria = Ctl(Of SWF.TextBox)(j, "txtPortaria")
+        Assert.Equal("Técnico de Informática", Ctl(Of SWF.TextBox)(j, "txtCurso").Text)
+        Assert.True(portaria.Enabled)
+        portaria.Text = "Portaria n.º 915/2005"
+        Clica(j, "btnSave")
+        Assert.Equal("10|Portaria n.º 915/2005", String.Join("|", BaseDados.Consulta("SELECT FK_Turma, Portaria FROM PortariaTurmaProfissional").Rows(0).ItemArray))
+
+        Sessao("Servicos", "servicos")
+        Clica(Mostra(New MenuCursos()), "btEditarCurso")
+        Assert.False(Ctl(Of SWF.TextBox)(Janela(Of JInsereCurso)(), "txtPortaria").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub OInicioEOTermoDeUmCursoSaoValidados()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, 16, 'Cozinha', 2026, 2027)")
+        Sessao("Administrador,INOVAR")
+        Clica(Mostra(New MenuCursos()), "btEditarCurso")
+        Dim j = Janela(Of JInsereCurso)()
+        Assert.True(Ctl(Of SWF.Panel)(j, "pnlInicioTermo").Visible)
+        Ctl(Of SWF.TextBox)(j, "txtAnoTermo").Text = "2025"
+        Clica(j, "btnSave")
+        Assert.Equal({"O ano letivo de termo do curso não pode ser inferior ao início."}, Mensagens())
+        FechaMensagens()
+        Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text = "1990"
+        Clica(j, "btnSave")
+        Assert.Equal({"O início e termo do curso devem estar entre 1994 e " & (Date.Now.Year + 3) & "."}, Mensagens())
+        FechaMensagens()
+        Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text = "2025"
+        Ctl(Of SWF.TextBox)(j, "txtAnoTermo").Text = "2026"
+        Clica(j, "btnSave")
+        Assert.Equal("2025|2026", String.Join("|", BaseDados.Consulta("SELECT AnoLectivoInicio, AnoLectivoFim FROM Curso").Rows(0).ItemArray))
+    End Sub
+
+    <Fact>
+    Public Sub UmCurriculo9128IncompletoNaoEGravadoEUmaDisciplinaEmUsoNaoSai()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, Codigo_Interno, AnoLectivoInicio) VALUES (1, 1, 5, 'Ciências', 9128, 2026)")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina) VALUES (10, 1, 168)")
+        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar) VALUES (10, 14)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, 10, '10A')")
+        Matricula(1, 1)
+        Sql("INSERT INTO MatriculaDisciplina (FK_Aluno, FK_Turma, FK_Disciplina) VALUES (1, 1, 168)")
+        Sessao()
+        Dim j As New JConfigCurso
+        j.Populate()
+        j.Show()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DG")
+        Assert.Equal({"Português|True|False|True"}, Linhas(dg, "dgtDisciplina", "dgt10", "dgt11").Select(Function(l) l & "|" & dg("dgt10", 0).ReadOnly))
+        Clica(j, "btAdd")
+        Clica(j, "btGravar")
+        Assert.Equal({"Existem linhas sem disciplina." & Environment.NewLine & "Existem linhas sem distribuição."}, Mensagens())
+        FechaMensagens()
+        ClicaCelula(dg, "dgtDelete", 0)
+        Assert.Equal({"A disciplina encontra-se em uso, pelo que não poderá ser removida."}, Mensagens())
+        FechaMensagens()
+        ClicaCelula(dg, "dgtDisciplina", 1)
+        Dim picker = Janela(Of JDisciplinaPicker)()
+        Dim lista = Ctl(Of SWF.DataGridView)(picker, "DG")
+        ClicaCelula(lista, "DataGridViewTextBoxColumn1", lista.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "Francês").Index)
+        Escreve(dg, "dgt12", 1, True)
+        Clica(j, "btGravar")
+        Assert.Equal({"Existem disciplinas sem indicação de língua estrangeira."}, Mensagens())
+    End Sub
+
+    <Fact>
+    Public Sub QuemNaoPodeCriarOuEditarNaoVeOsBotoesDosCursos()
+        Ambiente.Novo()
+        Sql("INSERT INTO AcessoJanela (Perfil, Grupo, Janela, PEditar) VALUES ('Executivo', 'Área Administrativa - Cursos', 'Cursos', 1)")
+        Sessao("Executivo", "rui")
+        Dim ecra = Mostra(New MenuCursos())
+        Assert.False(ecra.btNovoCurso.Visible)
+        Assert.True(ecra.btEditarCurso.Visible)
+    End Sub
+End Class
