@@ -37,13 +37,20 @@ Class MenuCursos
         InitializeComponent()
         ' The panels of the kinds of course fill themselves on the course message published after the tabs.
         Regista(Of SelecaoDisciplinaAdicionarModuloProfissional)("Currículo", Function(c) Not c.IsRegular, Nothing)
+        Regista(Of DisciplinasCEF)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.CEF), Nothing)
+        Regista(Of DisciplinasVocacional)("Currículo", Function(c) c.IsRegular AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
+        Regista(Of DisciplinasLicenciatura)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.ENSINO_SUPERIOR) AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso Not vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
+        CriaBotoesCursos()
     End Sub
 
-    ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
+    ''' <summary>
+    ''' Registers a screen for the courses it serves; mostra populates it for the selected course (Nothing for a
+    ''' panel, which the bus tells of the course).
+    ''' </summary>
     Private Sub Regista(Of T As {System.Windows.Forms.Control, New})(texto As String, serve As Func(Of MenuCursosVM.Curso, Boolean), mostra As Action(Of T, MenuCursosVM.Curso))
         separadores.Add(New Separador With {.Texto = texto, .Cria = Function() New T, .Serve = serve,
                                             .Mostra = If(mostra Is Nothing, Nothing, Sub(ecra, curso) mostra(DirectCast(ecra, T), curso))})

@@ -1,53 +1,70 @@
 ''' <summary>
-''' A search box: what the user types (on Enter, or when he leaves the box) goes to OnSearch. Until he types, the box
-''' shows the hint given to Populate.
+''' A search box: the text typed, with a hint while it is empty, searched on Enter or on the button (OnSearch).
 ''' </summary>
 Public Class ucPesquisa
-    Inherits Gizmox.WebGUI.Forms.UserControl
+    Inherits InovarMais.Core.Web.UserControlBase
 
-    Private WithEvents txtPesquisa As New Gizmox.WebGUI.Forms.SearchTextBox With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill, .Name = "txtPesquisa"}
-    Private WithEvents lblDica As New Gizmox.WebGUI.Forms.Label With {.AutoSize = False, .ForeColor = Drawing.Color.Gray, .BackColor = Drawing.SystemColors.Window, .Name = "lblDica"}
+    Private WithEvents txtPesquisa As New Gizmox.WebGUI.Forms.TextBox With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill, .Name = "txtPesquisa"}
+    Private WithEvents btPesquisar As New Gizmox.WebGUI.Forms.Button With {.Dock = Gizmox.WebGUI.Forms.DockStyle.Right, .Width = 30, .Text = "P", .Name = "btPesquisar"}
+    Private ReadOnly dica As New Gizmox.WebGUI.Forms.ToolTip
+    Private _marcaDeAgua As String = ""
 
-    ''' <summary>Told the text to search for.</summary>
+    ''' <summary>What runs with the text to search.</summary>
     Public Property OnSearch As Action(Of String)
 
     Public Sub New()
-        Controls.Add(lblDica)
         Controls.Add(txtPesquisa)
-        lblDica.BringToFront()
+        Controls.Add(btPesquisar)
+        Height = 24
     End Sub
 
-    ''' <summary>Shows the hint and starts telling the searches to onSearch.</summary>
-    Public Sub Populate(dica As String, onSearch As Action(Of String))
-        lblDica.Text = dica
-        Me.OnSearch = onSearch
-        MostraDica()
+    ''' <summary>The hint shown while the box is empty, and what runs with the text to search.</summary>
+    Public Sub Populate(marcaDeAgua As String, pesquisar As Action(Of String))
+        _marcaDeAgua = marcaDeAgua
+        OnSearch = pesquisar
+        dica.SetToolTip(txtPesquisa, marcaDeAgua)
+        MostraMarcaDeAgua()
     End Sub
 
-    Private Sub txtPesquisa_TextChanged(sender As Object, e As EventArgs) Handles txtPesquisa.TextChanged
-        MostraDica()
-        OnSearch?.Invoke(txtPesquisa.Text)
-    End Sub
+    ''' <summary>The text being searched (the hint is not).</summary>
+    Public ReadOnly Property Texto As String
+        Get
+            Return If(txtPesquisa.ForeColor = Drawing.SystemColors.GrayText, "", txtPesquisa.Text)
+        End Get
+    End Property
 
-    Private Sub MostraDica()
-        lblDica.Visible = txtPesquisa.Text = "" AndAlso Not txtPesquisa.Focused
-        lblDica.SetBounds(3, 3, Math.Max(0, Width - 6), Math.Max(0, txtPesquisa.Height - 6))
-    End Sub
-
-    Private Sub lblDica_Click(sender As Object, e As EventArgs) Handles lblDica.Click
-        txtPesquisa.Focus()
+    Private Sub MostraMarcaDeAgua()
+        If txtPesquisa.Focused OrElse txtPesquisa.Text <> "" OrElse _marcaDeAgua = "" Then Return
+        txtPesquisa.ForeColor = Drawing.SystemColors.GrayText
+        txtPesquisa.Text = _marcaDeAgua
     End Sub
 
     Private Sub txtPesquisa_Enter(sender As Object, e As EventArgs) Handles txtPesquisa.Enter
-        lblDica.Visible = False
+        If txtPesquisa.ForeColor <> Drawing.SystemColors.GrayText Then Return
+        txtPesquisa.Text = ""
+        txtPesquisa.ForeColor = Drawing.SystemColors.WindowText
     End Sub
 
     Private Sub txtPesquisa_Leave(sender As Object, e As EventArgs) Handles txtPesquisa.Leave
-        MostraDica()
+        MostraMarcaDeAgua()
     End Sub
 
-    Protected Overrides Sub OnResize(e As EventArgs)
-        MyBase.OnResize(e)
-        MostraDica()
+    Private Sub txtPesquisa_EnterKeyDown(sender As Object, e As Gizmox.WebGUI.Forms.KeyEventArgs) Handles txtPesquisa.EnterKeyDown
+        Pesquisa()
+    End Sub
+
+    Private Sub btPesquisar_Click(sender As Object, e As EventArgs) Handles btPesquisar.Click
+        Pesquisa()
+    End Sub
+
+    ''' <summary>Searches the text as if it had been typed and Enter pressed.</summary>
+    Public Sub Pesquisa(texto As String)
+        txtPesquisa.ForeColor = Drawing.SystemColors.WindowText
+        txtPesquisa.Text = texto
+        Pesquisa()
+    End Sub
+
+    Private Sub Pesquisa()
+        OnSearch?.Invoke(Texto)
     End Sub
 End Class

@@ -50,8 +50,8 @@ Public Module Procurar
         Return Procura(Of System.Windows.Forms.Button)(c, Function(b) b.Text = texto)
     End Function
 
-    ''' <summary>The open message box, pressed with the answer given; its text is returned.</summary>
-    Public Function Responde(resposta As Gizmox.WebGUI.Forms.DialogResult) As String
+    ''' <summary>The last open message box, pressed with the answer given (Yes by default); its text is returned.</summary>
+    Public Function Responde(Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.Yes) As String
         Dim caixa = System.Windows.Forms.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Last()
         caixa.Press(resposta)
         Return caixa.Message

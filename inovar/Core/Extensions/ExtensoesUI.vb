@@ -84,8 +84,10 @@ Namespace InovarMais.Core.Web.Extensions.UI
             Return DirectCast(lista, SWF.ListBox).SelectedItem
         End Function
 
+        ''' <summary>The selected item's value (its ValueMember field), or the item itself in a list bound to none.</summary>
         <Extension()>
         Public Function GetSelectedItem(lista As SWF.ListControl) As Object
+            If Seleccionado(lista) IsNot Nothing AndAlso lista.ValueMember <> "" Then Return lista.SelectedValue
             Return Seleccionado(lista)
         End Function
 

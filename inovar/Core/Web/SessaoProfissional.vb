@@ -72,18 +72,7 @@ Namespace InovarMais.Core.Web.Extensions.UI
         Public Function GetCallerIP(c As System.Windows.Forms.Control, Optional origem As Object = Nothing) As String
             Return _ip.Value
         End Function
-
-        Public Function ConstroiNomeUtilizadorParaLOGS(Optional ip As String = "") As String
-            Return InovarServices.Utils.ConstroiNomeUtilizadorParaLOGS(ip)
-        End Function
     End Module
-
-    ''' <summary>The grid helpers the screens call by the module's name.</summary>
-    Partial Public Class UiExtensions
-        Public Shared Sub Clear(dg As System.Windows.Forms.DataGridView)
-            DataGridViewExtensions.Clear(dg)
-        End Sub
-    End Class
 
 End Namespace
 

@@ -19,13 +19,6 @@ Namespace InovarProfissionalDAL.DAL
         End Function
     End Class
 
-    Public Class MatriculaService
-        ''' <summary>The key of the student's enrolment in the class (0: none); estado: "" for any.</summary>
-        Public Function DaIDMatriculaAluno(idAluno As Integer, idTurma As Integer, estado As String) As Integer
-            Return Inteiro(BaseDados.Escalar("SELECT rowid FROM Matricula WHERE FK_Aluno = @p0 AND FK_Turma = @p1", idAluno, idTurma))
-        End Function
-    End Class
-
     Public Class ImpressoesService
         ''' <summary>The rows of the course's training contract for its school years: the course, the school and each clause.</summary>
         Public Function ImprimirContratoFormacaoCurso(idCurso As Integer, anoInicio As Integer, anoFim As Integer, idEscola As Integer) As DataTable
@@ -85,8 +78,18 @@ End Namespace
 
 Namespace InovarDal.DALIDENT
 
-    ''' <summary>A student's enrolment in a class (by its key), with the start of its training contract.</summary>
+    ''' <summary>
+    ''' A student's enrolment in a class (by its key, the row's), with the start of its training contract; and the
+    ''' table and columns as a query names them.
+    ''' </summary>
     Public Class Matricula
+        Public Class Columns
+            Public Const Pk_Matricula As String = "Pk_Matricula"
+            Public Const Fk_Aluno As String = "Matricula.FK_Aluno"
+        End Class
+        Public Shared ReadOnly Schema As New DALENSINOBASICO.TableSchema("(SELECT rowid AS Pk_Matricula, FK_Aluno, FK_Turma FROM Matricula) Matricula")
+        Public Shared ReadOnly Fk_TurmaColumn As New DALENSINOBASICO.TableColumn("Matricula.FK_Turma")
+
         Public ReadOnly Property DataInicioContratoHasValue As Boolean
         Public ReadOnly Property DataInicioContrato As Date
 
@@ -175,9 +178,19 @@ Namespace InovarServices.DALDTOs
 
 End Namespace
 
-Namespace InovarServices.EnsinoBasico
+Namespace InovarServices.GLOBAL_
 
     Public Class AlunoService
+        Public Class DadosAluno
+            Public Property PK_Aluno As Integer
+            Public Property Nome As String = ""
+        End Class
+
+        ''' <summary>The student of that number (his key); no name for a number that isn't a student's.</summary>
+        Public Function DaDadosAluno(processo As Integer) As DadosAluno
+            Return New DadosAluno With {.PK_Aluno = processo, .Nome = CStr(If(BaseDados.Escalar("SELECT Nome FROM Aluno WHERE PK_Aluno = @p0", processo), ""))}
+        End Function
+
         ''' <summary>Where the student lives and where he was born.</summary>
         Public Function Get_DadosMoradaNaturalidade(idAluno As Integer) As DALDTOs.DTOMoradaNaturalidadeAluno
             Dim res As New DALDTOs.DTOMoradaNaturalidadeAluno

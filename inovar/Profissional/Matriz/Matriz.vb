@@ -64,22 +64,27 @@ Namespace InovarProfissionalDAL.DAL
 
         ''' <summary>
         ''' Opens a new offer of the course in the school: one class a year for duracao years from anoLetivoInicio, each
-        ''' with the course's subjects and modules.
+        ''' with the course's subjects and modules (the school years added when missing). Returns the classes, by year.
         ''' </summary>
-        Public Sub GravaNovoCursoDisponivel(idEscola As Integer, duracao As Integer, idCurso As Integer, anoLetivoInicio As Integer, utilizador As String)
+        Public Function GravaNovoCursoDisponivel(idEscola As Integer, duracao As Integer, idCurso As Integer, anoLetivoInicio As Integer, utilizador As String) As List(Of Integer)
             Dim nome = CStr(BaseDados.Escalar("SELECT Nome FROM Curso WHERE PK_Curso = @p0", idCurso))
             Dim numero = Inteiro(BaseDados.Escalar("SELECT COUNT(*) FROM OfertaCurso WHERE FK_Curso = @p0", idCurso)) + 1
             Dim oferta = BaseDados.Insere("INSERT INTO OfertaCurso (FK_Curso, NumeroOfertaCurso) VALUES (@p0, @p1)", idCurso, numero)
             Dim primeiro = Configuracao.PrimeiroAno(New Configuracao(Configuracao.Columns.Fk_Escola, idEscola).AnoCurricular123)
             ' A class is named by the course's initials, the offer's number and its year: TI1, TI2, ... (TI2.1 for a second offer).
             Dim sigla = String.Concat(nome.Split(" "c).Where(Function(p) p.Length > 2).Select(Function(p) Char.ToUpper(p(0))))
+            Dim turmas As New List(Of Integer)
             For i = 0 To duracao - 1
+                Dim ano = anoLetivoInicio + i
+                BaseDados.Executa("INSERT OR IGNORE INTO AnoLectivo (PK_AnoLectivo, Texto, Inicio, Fim) VALUES (@p0, @p1, @p2, @p3)", ano, ano & "/" & (ano + 1), ano & "-09-01", (ano + 1) & "-08-31")
                 Dim turma = BaseDados.Insere("INSERT INTO Turma (FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
                                              idEscola, idCurso, oferta, anoLetivoInicio + i, primeiro + i, sigla & (i + 1) & If(numero > 1, "." & numero, ""))
                 CompletaOfertaTurma(turma, anoLetivoInicio + i)
+                turmas.Add(turma)
             Next
             Call New LogService().SaveLog("NOVO CURSO DISPONIVEL", "", nome & " " & anoLetivoInicio, "", Nothing, utilizador, oferta)
-        End Sub
+            Return turmas
+        End Function
     End Class
 
     Public Class CursoServiceNew

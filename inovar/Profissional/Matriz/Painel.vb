@@ -31,16 +31,28 @@ Namespace InovarProfissionalDAL.DAL
         End Function
     End Class
 
-    ''' <summary>A course.</summary>
+    ''' <summary>A course, with the years an offer of it runs (its ProfCurso row's; 3 without one).</summary>
     Partial Public Class Curso
+        Public Class Columns
+            Public Const Nome As String = "Nome"
+        End Class
+
         Public ReadOnly Property Pk_Curso As Integer
         Public ReadOnly Property Nome As String = ""
+        Public ReadOnly Property Duracao As Integer = 3
 
         Public Sub New(idCurso As Integer)
-            Dim nome = BaseDados.Escalar("SELECT Nome FROM Curso WHERE PK_Curso = @p0", idCurso)
-            If nome Is Nothing Then Return
+            Dim dt = BaseDados.Consulta("SELECT c.Nome, IFNULL(p.Duracao, 3) FROM Curso c LEFT JOIN ProfCurso p ON p.FK_Curso = c.PK_Curso WHERE c.PK_Curso = @p0", idCurso)
+            If dt.Rows.Count = 0 Then Return
             Pk_Curso = idCurso
-            Me.Nome = CStr(nome)
+            Nome = CStr(dt.Rows(0)(0))
+            Duracao = CInt(dt.Rows(0)(1))
+        End Sub
+
+        Friend Sub New(idCurso As Integer, nome As String, duracao As Integer)
+            Pk_Curso = idCurso
+            Me.Nome = nome
+            Me.Duracao = duracao
         End Sub
     End Class
 

@@ -173,8 +173,8 @@ Namespace InovarProfissionalDAL.DAL
             Dim idCurso = BaseDados.Insere(
                 "INSERT INTO Curso (FK_Escola, FK_NivelEnsino, Nome, DecretoLei, Codigo_Interno, AnoLectivoInicio, AnoLectivoFim, CursoOficial, Activo) " &
                 "SELECT @p1, FK_NivelEnsino, Nome, DecretoLei, Codigo_Interno, AnoLectivoInicio, AnoLectivoFim, 0, 1 FROM Curso WHERE PK_Curso = @p0", idCursoBase, idEscola)
-            BaseDados.Executa("INSERT INTO ProfCurso (FK_Curso, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, FK_CursoOficial) " &
-                              "SELECT @p1, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, @p0 FROM ProfCurso WHERE FK_Curso = @p0", idCursoBase, idCurso)
+            BaseDados.Executa("INSERT INTO ProfCurso (FK_Curso, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, FK_CursoOficial, Duracao, Portaria74) " &
+                              "SELECT @p1, CodigoReferencia, CodigoArea, Area, Referencial, OfertaUC, @p0, Duracao, Portaria74 FROM ProfCurso WHERE FK_Curso = @p0", idCursoBase, idCurso)
             For Each m As DataRow In BaseDados.Consulta("SELECT PK_MatrizCurricular, FK_Disciplina, FK_ComponenteFormacao, HorasFixas, Ordem FROM ProfMatrizCurricular WHERE FK_Curso = @p0 AND Activo = 1", idCursoBase).Rows
                 Dim dto = disciplinas.FirstOrDefault(Function(x) x._FKMatrizCurricular = CInt(m(0)) AndAlso Trim(x._NomeNovaDisciplina) <> "")
                 Dim idMatriz = BaseDados.Insere("INSERT INTO ProfMatrizCurricular (FK_Curso, FK_Disciplina, FK_ComponenteFormacao, HorasFixas, Ordem) VALUES (@p0, @p1, @p2, @p3, @p4)",

@@ -20,12 +20,13 @@ Namespace InovarServices.DALDTOs
         Public Property Disciplina As String
     End Class
 
-    ''' <summary>A class of the school year: its name, its school year's name and its school's.</summary>
+    ''' <summary>A class of the school year: its name, its school year's name, its school's and its course.</summary>
     Public Class DTOTurmas
         Public Property PK_Turma As Integer
         Public Property NomeTurma As String = ""
         Public Property NomeAnoEscolarFinal As String = ""
         Public Property NomeEscola As String = ""
+        Public Property FK_Curso As Integer
     End Class
 
     ''' <summary>A student of a class's subject and his MISI parameter (and the IGeFE subject it is exported as, in JSON).</summary>

@@ -3,14 +3,6 @@ Imports InovarServices.DALDTOs
 
 Namespace InovarServices.EnsinoBasico
 
-    Public Class UtilService
-        ''' <summary>Who wrote a record, as the records keep it: the user with his machine's address, cut to the field's length.</summary>
-        Public Shared Function BuildBySubSonic(utilizador As String, ip As String, Optional tamanho As Integer = 50) As String
-            Dim quem = If(String.IsNullOrEmpty(ip), If(utilizador, ""), If(utilizador, "") & " (" & ip & ")")
-            Return If(quem.Length > tamanho, quem.Substring(0, tamanho), quem)
-        End Function
-    End Class
-
     Partial Public Class TurmaService
         ''' <summary>Whether the class has students of articulated or integrated arts teaching: those of an arts course (CursoArtistico).</summary>
         Public Function VerificaSeTurmaTemAlunosNoEnsinoArticuladoIntegrado(idTurma As Integer) As Boolean
@@ -76,18 +68,6 @@ Namespace InovarMais.Core.Extensions.StringExt
             Dim decomposto = If(texto, "").Normalize(Text.NormalizationForm.FormD)
             Return New String(decomposto.Where(Function(ch) Globalization.CharUnicodeInfo.GetUnicodeCategory(ch) <> Globalization.UnicodeCategory.NonSpacingMark).ToArray()).ToUpperInvariant()
         End Function
-    End Module
-
-End Namespace
-
-Namespace InovarMais.Core.Extensions.Data
-
-    Public Module DataTableChaveValor
-        ''' <summary>Gives an empty table the columns Key (a number) and Value (its text).</summary>
-        <System.Runtime.CompilerServices.Extension()>
-        Public Sub SetStructure(tabela As DataTable)
-            tabela.SetStructure(Of Integer, String)()
-        End Sub
     End Module
 
 End Namespace

@@ -108,13 +108,3 @@ Namespace InovarMais.Core.Web
     End Class
 
 End Namespace
-
-Namespace InovarMais.Core.Web.Extensions.UI
-
-    Partial Public Class UiExtensions
-        Public Shared Function LastRow(dg As System.Windows.Forms.DataGridView) As System.Windows.Forms.DataGridViewRow
-            Return DataGridViewExtensions.LastRow(dg)
-        End Function
-    End Class
-
-End Namespace

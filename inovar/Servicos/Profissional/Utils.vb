@@ -3,27 +3,6 @@ Imports InovarMais.Core.Web
 
 Namespace InovarServices
 
-    ''' <summary>The outcome of a check: valid, or not valid with the message to show.</summary>
-    Public Class ValidationResult
-        Public ReadOnly Property IsValid As Boolean
-        Public ReadOnly Property Message As String
-
-        Private Sub New(valido As Boolean, mensagem As String)
-            IsValid = valido
-            Message = mensagem
-        End Sub
-
-        Public Shared ReadOnly Property ValidResult As ValidationResult
-            Get
-                Return New ValidationResult(True, "")
-            End Get
-        End Property
-
-        Public Shared Function NotValidResult(mensagem As String) As ValidationResult
-            Return New ValidationResult(False, mensagem)
-        End Function
-    End Class
-
     ''' <summary>Conversions, input rules and checks that the screens share.</summary>
     Partial Public Class Utils
         ''' <summary>Whole numbers only.</summary>
@@ -51,6 +30,24 @@ Namespace InovarServices
         ''' <summary>A number written with a decimal comma or point; what is not a number reads as 0.</summary>
         Public Shared Function CDouble(valor As Object) As Double
             Return CDoublePontosParaVirgula(If(valor, "").ToString())
+        End Function
+
+        ''' <summary>A number rounded to a whole one; what is not a number reads as 0.</summary>
+        Public Shared Function CInteger(valor As Object) As Integer
+            Return CInt(Math.Round(CDouble(valor)))
+        End Function
+
+        ''' <summary>A text; nothing reads as "".</summary>
+        Public Shared Function CString(valor As Object) As String
+            Return If(valor Is Nothing OrElse TypeOf valor Is DBNull, "", valor.ToString())
+        End Function
+
+        ''' <summary>True, False, or a number (not 0 is true); nothing reads as False.</summary>
+        Public Shared Function CBoolean(valor As Object) As Boolean
+            If valor Is Nothing OrElse TypeOf valor Is DBNull Then Return False
+            Dim b As Boolean
+            If Boolean.TryParse(CStr(valor), b) Then Return b
+            Return CDouble(valor) <> 0
         End Function
 
         Public Shared Function CDoublePontosParaVirgula(texto As String) As Double
