@@ -554,3 +554,132 @@ ALTER TABLE Matricula ADD COLUMN DataInicioContrato TEXT;
 INSERT INTO TipoDocIdent VALUES (1, 'Bilhete de Identidade', 'BI'), (2, 'Passaporte', 'PAS'), (3, 'Autorização de Residência', 'AR'),
     (4, 'Cartão de Cidadão', 'CC'), (5, 'Outro', 'OUT');
 INSERT INTO NacionalidadeMisi VALUES (1, 'Portuguesa');
+
+-- Critérios de avaliação profissionais (issue 9)
+
+-- The assessment criteria (Semestres.Criterios.Service): one row per subject (year, module) of a curriculum (a course,
+-- or a professional course offer: PK_OfertaCurso) in a school year, a period organisation and an application
+-- (AplicacaoOrigem: the AppItem's name); the professional ones have school year 0 and organisation -999999.
+CREATE TABLE CriteriosSemestre (
+    PK_Criterio INTEGER PRIMARY KEY AUTOINCREMENT,
+    IDCurriculo INTEGER NOT NULL,
+    AnoLetivo INTEGER NOT NULL DEFAULT 0,
+    IDOrganizacao INTEGER NOT NULL DEFAULT 0,
+    AplicacaoOrigem TEXT NOT NULL,
+    IDAno INTEGER NOT NULL DEFAULT 0,
+    IDDisciplina INTEGER NOT NULL,
+    IDGrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    IDTipoDisciplina INTEGER NOT NULL DEFAULT 0,
+    IDModulo INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT,
+    IP TEXT,
+    DataAlteracao TEXT,
+    UNIQUE (IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina, IDGrupoOpcaoDisciplinar, IDTipoDisciplina, IDModulo)
+);
+
+-- A domain of the criteria: its weight in the final grade (%) and the shares of the domain set aside in each period
+-- (RemaningPeriodo<period><n>). IDDominio: for the professional criteria, DominiosParaCriteriosProfissional.
+CREATE TABLE DominiosCriteriosSemestre (
+    PK_DominioCriterio INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Criterio INTEGER NOT NULL REFERENCES CriteriosSemestre ON DELETE CASCADE,
+    IDDominio INTEGER NOT NULL,
+    Peso REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoUm REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoDoisUm REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoDoisDois REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoTresUm REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoTresDois REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoTresTres REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoQuatroUm REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoQuatroDois REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoQuatroTres REAL NOT NULL DEFAULT 0,
+    RemaningPeriodoQuatroQuatro REAL NOT NULL DEFAULT 0,
+    UNIQUE (FK_Criterio, IDDominio)
+);
+
+-- The instruments of a domain of the criteria (in their order), the dates they are used between, and their weight in
+-- the domain (%) per period.
+ALTER TABLE InstrumentosCriteriosSemestre ADD COLUMN FK_DominioCriterio INTEGER REFERENCES DominiosCriteriosSemestre ON DELETE CASCADE;
+ALTER TABLE InstrumentosCriteriosSemestre ADD COLUMN Ordem INTEGER NOT NULL DEFAULT 0;
+ALTER TABLE InstrumentosCriteriosSemestre ADD COLUMN DataInico TEXT;
+ALTER TABLE InstrumentosCriteriosSemestre ADD COLUMN DataFim TEXT;
+
+CREATE TABLE PesoInstrumentoCriterioSemestre (
+    FK_InstrumentoCriterio INTEGER NOT NULL REFERENCES InstrumentosCriteriosSemestre ON DELETE CASCADE,
+    Periodo INTEGER NOT NULL,
+    Peso REAL NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_InstrumentoCriterio, Periodo)
+);
+
+-- How an application's criteria take instruments' weights (Opcao 0: % of the domain, 1: % of the final grade).
+CREATE TABLE CriteriosConfigCursos (
+    AplicacaoOrigem TEXT PRIMARY KEY,
+    Opcao INTEGER NOT NULL DEFAULT 0,
+    ApenasIntrumentosDaGrelha INTEGER NOT NULL DEFAULT 0
+);
+
+-- Whether a criteria screen lists only the subjects (modules) of the school year, per course (offer) and application.
+CREATE TABLE PreferenciaDisciplinasPauta (
+    IDCurso INTEGER NOT NULL,
+    AnoLetivo INTEGER NOT NULL,
+    AplicacaoOrigem TEXT NOT NULL,
+    SoDisciplinasPauta INTEGER NOT NULL DEFAULT 0,
+    PRIMARY KEY (IDCurso, AnoLetivo, AplicacaoOrigem)
+);
+
+-- The domains (competences) a professional course offer assesses; Transversal: across its subjects.
+CREATE TABLE DominiosParaCriteriosProfissional (
+    Pk_DominiosParaCriteriosProfissional INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_OfertaCurso INTEGER NOT NULL REFERENCES OfertaCurso,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Descricao TEXT NOT NULL DEFAULT '',
+    Transversal INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT
+);
+
+-- The school's performance levels of the competences criteria: the grades (0-20, Inicio to Fim) each stands for.
+CREATE TABLE NivelDesempenho (
+    PK_NivelDesempenho INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    Nivel TEXT NOT NULL,
+    Inicio INTEGER NOT NULL DEFAULT 0,
+    Fim INTEGER NOT NULL DEFAULT -1,
+    Positivo INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0
+);
+
+-- The subjects' option groups, which the other modules of the program enter.
+CREATE TABLE GrupoOpcaoDisciplinar (
+    PK_GrupoOpcaoDisciplinar INTEGER PRIMARY KEY AUTOINCREMENT,
+    Nome TEXT NOT NULL
+);
+
+-- The percentage of the assessment (Inicio to Fim) that gives each level (1 to 5) of a curriculum in a school year.
+CREATE TABLE CorrespondenciaNiveis (
+    IDCurriculo INTEGER NOT NULL,
+    AnoLetivo INTEGER NOT NULL,
+    Nivel INTEGER NOT NULL,
+    Inicio TEXT NOT NULL DEFAULT '',
+    Fim TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (IDCurriculo, AnoLetivo, Nivel)
+);
+
+-- The professional criteria of the earlier version: domains per professional subject (and option group) and
+-- professional school year, with their weights in the module's grade in the course's 1st, 2nd and 3rd year.
+CREATE TABLE ProfDominioV1 (
+    Pk_Dominios INTEGER PRIMARY KEY AUTOINCREMENT,
+    AnoLetivo INTEGER NOT NULL,
+    Fk_Disciplina INTEGER NOT NULL REFERENCES ProfDisciplina,
+    Fk_Grupo INTEGER NOT NULL DEFAULT 0,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Designacao TEXT NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ProfCriterioV1 (
+    FK_Dominio INTEGER PRIMARY KEY REFERENCES ProfDominioV1 ON DELETE CASCADE,
+    Peso10 REAL NOT NULL DEFAULT 0,
+    Peso11 REAL NOT NULL DEFAULT 0,
+    Peso12 REAL NOT NULL DEFAULT 0
+);

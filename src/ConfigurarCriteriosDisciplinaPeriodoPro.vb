@@ -58,7 +58,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
         End Get
     End Property
 
-    Public Sub SetState(estado As Boolean) Implements InovarServices.IConfigureAccess.SetState
+    Public Sub SetState(estado As Boolean)
         Me.btnGuardar.Enabled = estado
         Me.btnCopiar.Enabled = estado
         Me.pnlControls.Enabled = estado

@@ -6,6 +6,7 @@ Imports InovarDal.IdentOrmModel.CriteriosSemestre
 Imports InovarProfissionalDAL.DAL
 Imports InovarServices
 Imports InovarServices.CriteriosDeAvaliacaoSybenia.ModelsSybenia
+Imports InovarServices.CriteriosDeAvaliacao.Models
 Imports InovarServices.EnsinoBasico
 Imports InovarServices.EnsinoBasico.Log
 Imports InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional
@@ -42,7 +43,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
         End Get
     End Property
 
-    Public Sub SetState(estado As Boolean) Implements IConfigureAccess.SetState
+    Public Sub SetState(estado As Boolean)
 
         btnGuardar.Enabled = estado
         btnCopiar.Enabled = estado
