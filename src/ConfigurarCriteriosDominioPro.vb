@@ -310,7 +310,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         Dim restante = p.RemaningPesoPorPeriodo(Periodo)
         Dim antigoPeso = Convert.ToDouble(obj.Peso)
 
-        jinserirPesos.PopulateForm()
+        jinserirPesos.PopulateForm(InovarMais.Core.Shared.AppItem.Profissional)
         AddHandler jinserirPesos.InserirPeso, AddressOf AtualizaValor
         AddHandler jinserirPesos.RemoveCores, AddressOf LimpaCoresColuna
 
@@ -321,7 +321,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
     Private Sub AtualizaValor(ByVal valor As String)
 
         Dim newPeso As Decimal = CDec(valor)
-        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.IdentorMais)
+        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Profissional)
 
         Dim cell As DataGridViewCell = DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna)
         Dim par = TryCast(cell.Tag, InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre)
@@ -511,7 +511,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
     Private Sub HandlerRemaning(ByVal valor As String)
         Dim d = CDbl(valor)
 
-        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Alunos)
+        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Profissional)
         If criterios.Opcao = TipoDePercentagem.PesoNotaFinal Then
             d = If(p.Peso = 0, 0, d * 100 / p.Peso)
         End If

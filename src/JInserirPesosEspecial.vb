@@ -9,9 +9,9 @@ Public Class JInserirPesosEspecial
     Public Event RemoveCores()
 
 
-    Public Sub PopulateForm()
+    Public Sub PopulateForm(Optional aplicacao As InovarMais.Core.Shared.AppItem = InovarMais.Core.Shared.AppItem.Alunos)
 
-        Dim criteriosCursos As CriteriosDeAvaliacaoConfigCursos = CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Alunos)
+        Dim criteriosCursos As CriteriosDeAvaliacaoConfigCursos = CriteriosDeAvaliacaoConfigCursosService.Get(aplicacao)
 
         ' Opcao 0 labels the weight as a share of the domain; any other value labels it as a share
         ' of the final grade.

@@ -41,6 +41,17 @@ Class MenuCursos
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
+        ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
+        Regista(Of ConfigurarCriteriosDisciplinaPeriodoPro)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso Not CursoPorUC(c),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.OfertaCurso)
+            End Sub)
+        Regista(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso CursoPorUC(c),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.OfertaCurso)
+            End Sub)
     End Sub
 
     ''' <summary>Registers a screen for the courses it serves; mostra populates it for the selected course.</summary>
@@ -48,6 +59,11 @@ Class MenuCursos
         separadores.Add(New Separador With {.Texto = texto, .Cria = Function() New T, .Serve = serve,
                                             .Mostra = If(mostra Is Nothing, Nothing, Sub(ecra, curso) mostra(DirectCast(ecra, T), curso))})
     End Sub
+
+    ''' <summary>The professional course is organised by units of competence (its criteria assess competences).</summary>
+    Private Shared Function CursoPorUC(c As MenuCursosVM.Curso) As Boolean
+        Return New InovarServices.GLOBAL_.Profissional.ProfissionalCursoService().CheckCursoDoTipoUC(c.CursoId)
+    End Function
 
     Private Sub MenuCursos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If IsInDesignMode Then Return

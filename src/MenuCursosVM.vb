@@ -235,7 +235,7 @@ Public Class MenuCursosVM
                 End Select
 
                 res.Add(New Curso With {.CursoId = item.FK_Curso, .Nome = item.Nome, .AnoInicioAnoTermo = AnoInicioAnoTermo, .Turma = Turma, _
-                           .NivelEnsinoId = 46, .Turma1Id = item.PK_Turma1, .Turma2Id = item.PK_Turma2, .Turma3Id = item.PK_Turma3, .OfertaCurso = item.NumeroOfertaCurso, .ContagemTurmas = 1,
+                           .NivelEnsinoId = 46, .Turma1Id = item.PK_Turma1, .Turma2Id = item.PK_Turma2, .Turma3Id = item.PK_Turma3, .OfertaCurso = item.PK_OfertaCurso, .ContagemTurmas = 1,
                            .ContagemAlunos = tws.GetTotalAlunosTurma(AnoLectivoSelecionado), .AnoLetivo1 = item.Ano1Texto, .AnoLetivo2 = item.Ano2Texto, _
                            .AnoLetivo3 = item.Ano3Texto})
             End If

@@ -66,6 +66,7 @@ Namespace GUICaracterizacao
             Dim i = dg.Rows.Add("", "")
             dg.Rows(i).Tag = New DTOLinhaConfiguracao
             dg.CurrentCell = dg(dgtDescricao.Index, i)
+            dirtyWarning.IsInEditMode = True
         End Sub
 
         Private Sub Remove()

@@ -103,7 +103,9 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.OnCellEndEdit(g)
             RaiseEvent CellEndEdit(Me, g)
         End Sub
+        Friend AAdicionarLinha As Boolean
         Protected Overrides Sub OnCellValueChanged(e As SWF.DataGridViewCellEventArgs)
+            If AAdicionarLinha Then Return
             Dim g As New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)
             MyBase.OnCellValueChanged(g)
             RaiseEvent CellValueChanged(Me, g)
@@ -178,6 +180,16 @@ Namespace Gizmox.WebGUI.Forms
                 Return DirectCast(MyBase.Item(index), DataGridViewRow)
             End Get
         End Property
+        ' As in the toolkit (and WinForms), the values a row is added with raise no CellValueChanged.
+        Public Overrides Function Add(ParamArray values As Object()) As Integer
+            Dim g = TryCast(DataGridView, DataGridView)
+            If g IsNot Nothing Then g.AAdicionarLinha = True
+            Try
+                Return MyBase.Add(values)
+            Finally
+                If g IsNot Nothing Then g.AAdicionarLinha = False
+            End Try
+        End Function
     End Class
 
     Public Class DataGridViewCellStyle
