@@ -120,7 +120,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		'pnlControls
 		'
 		Me.pnlControls.AutoScroll = True
-		Me.pnlControls.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
+		Me.pnlControls.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
 		Me.pnlControls.Location = New System.Drawing.Point(0, 0)
 		Me.pnlControls.Name = "pnlControls"
 		Me.pnlControls.Size = New System.Drawing.Size(630, 267)
@@ -129,7 +129,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		'pnlMain
 		'
 		Me.pnlMain.Controls.Add(Me.pnlControls)
-		Me.pnlMain.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
+		Me.pnlMain.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
 		Me.pnlMain.Location = New System.Drawing.Point(368, 33)
 		Me.pnlMain.Name = "pnlMain"
 		Me.pnlMain.Size = New System.Drawing.Size(630, 267)
@@ -143,7 +143,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		Me.pnlBtn.Controls.Add(Me.btDominios)
 		Me.pnlBtn.Controls.Add(Me.btnGuardar)
 		Me.pnlBtn.Controls.Add(Me.btnCopiar)
-		Me.pnlBtn.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+		Me.pnlBtn.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
 		Me.pnlBtn.Location = New System.Drawing.Point(0, 0)
 		Me.pnlBtn.Name = "pnlBtn"
 		Me.pnlBtn.Size = New System.Drawing.Size(998, 33)
@@ -200,7 +200,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		Me.pnlLeft.Controls.Add(Me.cbxShowOnlyVisible)
 		Me.pnlLeft.Controls.Add(Me.DGModulo)
 		Me.pnlLeft.Controls.Add(Me.DGAnoDisciplina)
-		Me.pnlLeft.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
+		Me.pnlLeft.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
 		Me.pnlLeft.Location = New System.Drawing.Point(0, 33)
 		Me.pnlLeft.Name = "pnlLeft"
 		Me.pnlLeft.Size = New System.Drawing.Size(368, 267)
@@ -286,7 +286,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		Me.DGAnoDisciplina.ColumnHeadersHeight = 50
 		Me.DGAnoDisciplina.Columns.AddRange(New Gizmox.WebGUI.Forms.DataGridViewColumn() {Me.dgtNum, DataGridViewTextBoxColumn2})
 		Me.DGAnoDisciplina.CustomTemplate = "TemporarioNovoStyle"
-		Me.DGAnoDisciplina.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
+		Me.DGAnoDisciplina.Dock = Gizmox.WebGUI.Forms.DockStyle.Left
 		Me.DGAnoDisciplina.Location = New System.Drawing.Point(0, 0)
 		Me.DGAnoDisciplina.Name = "DGAnoDisciplina"
 		Me.DGAnoDisciplina.ReadOnly = True
@@ -319,7 +319,7 @@ Partial Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 		Me.pnlWrap.Controls.Add(Me.pnlMain)
 		Me.pnlWrap.Controls.Add(Me.pnlLeft)
 		Me.pnlWrap.Controls.Add(Me.pnlBtn)
-		Me.pnlWrap.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
+		Me.pnlWrap.Dock = Gizmox.WebGUI.Forms.DockStyle.Fill
 		Me.pnlWrap.Location = New System.Drawing.Point(0, 0)
 		Me.pnlWrap.Name = "pnlWrap"
 		Me.pnlWrap.Size = New System.Drawing.Size(998, 300)
