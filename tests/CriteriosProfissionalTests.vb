@@ -134,7 +134,7 @@ Public Class CriteriosProfissionalTests
         Clica(j, "btnGravar")
     End Sub
 
-    Private Shared Function Modulo(ecra As SWF.Control, disciplina As String, codigo As String) As SWF.Control
+    Private Shared Function Modulo(Of T As SWF.Control)(ecra As T, disciplina As String, codigo As String) As T
         Escolhe(ecra, "DGAnoDisciplina", " » " & disciplina)
         Dim dg = Ctl(Of SWF.DataGridView)(ecra, "DGModulo")
         Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(codigo & " » ")).Index, dg.Columns(0).Name)
@@ -321,6 +321,184 @@ Public Class CriteriosProfissionalTests
         Assert.Contains("CRITÉRIOS DE AVALIAÇÃO", pdf)
         Assert.Contains("Português P2 » Português 2 Conhecimentos 40% Teste do módulo 2 100% 40%", pdf)
         Assert.DoesNotContain("Teste do módulo 1", pdf)
+    End Sub
+
+    ' Rules the jobs rest on.
+
+    ''' <summary>An instrument of a domain, with its weight in a period (% of the domain).</summary>
+    Private Shared Function Instrumento(nome As String, peso As Decimal, Optional periodo As Integer = 1) As InstrumentosCriteriosSemestre
+        Return New InstrumentosCriteriosSemestre With {.Instrumento = nome, .Pesos = New List(Of PesoIntrumentoPeridoSemestre) From {New PesoIntrumentoPeridoSemestre With {.Periodo = periodo, .Peso = peso}}}
+    End Function
+
+    <Fact>
+    Public Sub OsCriteriosDeUmaOfertaSaoOsModulosDasSuasDisciplinasSobreOsSeusDominios()
+        Ambiente.Novo() : Oferta()
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem, Activo) VALUES (3, 4, 314, 3, 0)")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (3, 3, 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (5, 1, 46, 'Técnico de Turismo')")
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (2, 5)")
+        Sql("INSERT INTO DominiosParaCriteriosProfissional (Pk_DominiosParaCriteriosProfissional, FK_OfertaCurso, Descricao) VALUES (3, 2, 'Comunicação')")
+        Sessao()
+        Dim linhas = Criterios.Get(1, 0, -999999, AppItem.Profissional)
+        Assert.Equal({"Português:1:True:Conhecimentos,Atitudes", "Português:2:True:Conhecimentos,Atitudes", "Matemática:3:True:Conhecimentos,Atitudes", "Física:3:False:Conhecimentos,Atitudes"},
+                     linhas.Select(Function(x) x.Disciplina & ":" & x.IDModulo & ":" & x.Visivel & ":" & String.Join(",", x.Dominios.Select(Function(d) d.Dominio))))
+        linhas(0).Dominios(0).Peso = 50
+        linhas(0).Dominios(0).Instrumentos.Add(Instrumento("Teste", 100))
+        linhas(1).Dominios(0).Instrumentos.Add(Instrumento("Ficha", 40))
+        Criterios.Save(linhas.Take(2), "admin")
+        Assert.Empty(Criterios.Get(1, 0, -999999, AppItem.ProfissionalPorModulo).Where(Function(x) x.Id <> 0))
+        Assert.Empty(Criterios.Get(2, 0, -999999, AppItem.Profissional).Where(Function(x) x.Dominios.Any(Function(d) d.Instrumentos.Any())))
+
+        Dim destinos = Criterios.GetDisciplinasAnosParaCopia(1, 2026, True, AppItem.Profissional)
+        Assert.Equal({"578:2"}, destinos.Select(Function(x) x.Fk_Disciplina & ":" & x.FK_Modulo))
+        Criterios.CopyTo(linhas.Take(1), destinos, "admin", "10.0.0.1")
+        Dim p2 = Criterios.Get(1, 0, -999999, AppItem.Profissional).Single(Function(x) x.IDModulo = 2)
+        Assert.Equal("50:Teste", p2.Dominios(0).Peso & ":" & String.Join(",", p2.Dominios(0).Instrumentos.Select(Function(i) i.Instrumento)))
+
+        Call New InovarServices.Profissional.DominiosService().DeleteDominio(1)
+        Assert.Equal({"Atitudes"}, Criterios.Get(1, 0, -999999, AppItem.Profissional)(0).Dominios.Select(Function(d) d.Dominio))
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM InstrumentosCriteriosSemestre"))
+    End Sub
+
+    <Fact>
+    Public Sub ASomaDeUmDominioContaOsRestosDoPeriodoEOPesoTotalOsDominiosDosMesmosCriterios()
+        Dim d As New DominiosCriteriosAvaliacaoSemestres With {.Peso = 30, .RemaningPeriodoUm = 10, .RemaningPeriodoDoisUm = 5, .RemaningPeriodoDoisDois = 5}
+        d.Instrumentos.Add(Instrumento("A", 90 / 3D))
+        d.Instrumentos.Add(Instrumento("B", 180 / 3D))
+        d.Instrumentos.Add(Instrumento("C", 50, periodo:=2))
+        Assert.False(d.SomaPesoPorPeriodoComResto_MenorQue100Percent(1))
+        Assert.Equal(60D, d.SomaPesoPorPeriodoComResto(2))
+        Assert.True(d.SomaPesoPorPeriodoComResto_MenorQue100Percent(2))
+        Assert.Equal(40D, d.RemaningPesoPorPeriodo(2))
+        Assert.Equal(15D, d.SomaPesoPorPeriodoParaBasePesoDominio(2))
+        Assert.Equal(15D, d.ConverteValorParaBasePesoDominio(d.Instrumentos(2).Pesos(0)))
+        d.RemaningPeriodoUm = 0
+        d.Instrumentos(0).Pesos(0).Peso = 40 / 3D
+        d.Instrumentos(1).Pesos(0).Peso = 260 / 3D
+        Assert.False(d.SomaPesoPorPeriodoComResto_MenorQue100Percent(1))
+        Dim c As New AnosCriteriosAvaliacaoSemestres With {.Dominios = New List(Of DominiosCriteriosAvaliacaoSemestres) From {d, New DominiosCriteriosAvaliacaoSemestres With {.Peso = 50}}}
+        Assert.Equal(30.0, d.GetPesoTotal())
+        c.UpdateNestedDominios()
+        Assert.Equal(80.0, d.GetPesoTotal())
+    End Sub
+
+    <Fact>
+    Public Sub OsModulosDaDisciplinaDeixamDeForaOsInativosEOsTerminados()
+        Ambiente.Novo() : Oferta()
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao, Inativo, AnoLetivoFim) VALUES (7, 578, 3, 'P0', 'Português 0', 1, 0), (8, 578, 4, 'PA', 'Português A', 0, 2025)")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (1, 7, 3), (1, 8, 4)")
+        Sessao()
+        Dim lista = Function(soDoAno As Boolean, inativos As Boolean, terminados As Boolean) String.Join(",",
+            InovarServices.GLOBAL_.Profissional.ProfissionalCursoService.GetListaModulosProfissional(1, 578, 0, soDoAno, 2026, inativos, terminados).Select(Function(m) m.Codigo))
+        Assert.Equal("P1,P2", lista(False, False, False))
+        Assert.Equal("P1,P2,P0,PA", lista(False, True, True))
+        Assert.Equal("P2", lista(True, True, True))
+        Sql("UPDATE ConfiguracaoProfissional SET OrdemNaturalModulos = 0")
+        Assert.Equal("P0,P1,P2,PA", lista(False, True, True))
+    End Sub
+
+    <Fact>
+    Public Sub OPainelDoDominioLeOsPesosComoAPonderacaoDaOfertaERecusaPassarOs100PorCento()
+        Ambiente.Novo() : Oferta() : Sessao()
+        Dim ecra = Modulo(Abre(Of ConfigurarCriteriosDisciplinaPeriodoPro)(), "Português", "P1")
+        ecra.cbxTipoPercentagem.SelectedValue = 1
+        Mensagem("Esta alteração é aplicada globalmente")
+        Assert.Equal(1, InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Profissional).Opcao)
+        Dim d = Dominio(Of ConfigurarCriteriosDominioPro)(ecra, "Conhecimentos")
+        d.txtPesoDminio.Text = "40"
+        Instrumentos(d, "Teste", "Trabalho")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgtPeso")
+        Dim j = Aberta(Of JInserirPesosEspecial)()
+        Assert.Equal("% Da nota final", j.Label2.Text)
+        Enter(j.txtPeso, "10") : Enter(j.txtPeso, "35")
+        Mensagem("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
+        j.Close()
+        Assert.Equal({"Teste|25% (10,00%)", "Trabalho|"}, Grelha(d, "DGInstrumentosDeAvaliacao", 0, 1))
+
+        Dominio(Of ConfigurarCriteriosDominioPro)(ecra, "Atitudes").txtPesoDminio.Text = "70"
+        Mensagem("O somatório do peso dos dominios ultrapassa os 100%, atingindo os 110%", Gizmox.WebGUI.Forms.DialogResult.No)
+        Assert.Equal("0", Dominio(Of ConfigurarCriteriosDominioPro)(ecra, "Atitudes").txtPesoDminio.Text)
+
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 1, "dgcApagar")
+        Mensagem("Deseja remover o instrumento de avaliação selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Clica(ecra, "btnGuardar")
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+        Assert.Equal(String.Join(vbLf, {"CRITERIOS: INSERIU INSTRUMENTO|Oferta 1 » Português » P1 Português 1 » Conhecimentos: 5 Teste",
+                      "CRITERIOS: INSERIU INSTRUMENTO|Oferta 1 » Português » P1 Português 1 » Conhecimentos: 7 Trabalho",
+                      "CRITERIOS: REMOVEU INSTRUMENTO|Oferta 1 » Português » P1 Português 1 » Conhecimentos: 7 Trabalho"}),
+                     String.Join(vbLf, BaseDados.Consulta("SELECT Accao || '|' || Descricao FROM ProfLog ORDER BY PK_Log").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
+    End Sub
+
+    <Fact>
+    Public Sub UmCursoPorUnidadesDeCompetenciaTemOEcraSybeniaECadaOfertaOsSeusDominios()
+        Ambiente.Novo() : Oferta()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (5, 1, 46, 'Técnico de Turismo')")
+        Sql("INSERT INTO ProfCurso (FK_Curso, OfertaUC) VALUES (5, 1)")
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (2, 5)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (20, 1, 5, 2, 2026, 1, 'TT1')")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina) VALUES (9, 5, 578)")
+        Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo) VALUES (9, 1)")
+        Sql("INSERT INTO DominiosParaCriteriosProfissional (FK_OfertaCurso, Descricao) VALUES (2, 'Comunicação')")
+        Sessao()
+        Dim menu = Mostra(New MenuCursos())
+        Dim ecras As New List(Of String)
+        For Each linha In {0, 1}
+            menu.dgCursos.CurrentCell = menu.dgCursos.Rows(linha).Cells(0)
+            Separador(menu, "Critérios de avaliação")
+            Dim ecra = menu.tabSeparadores.SelectedTab.Controls(0)
+            ecras.Add(ecra.GetType().Name & ":" & String.Join(",", Ctl(Of SWF.FlowLayoutPanel)(ecra, "pnlControls").Controls.Cast(Of SWF.Control).Select(Function(c) Ctl(Of SWF.Label)(c, "lblDominio").Text)))
+        Next
+        Assert.Equal({"ConfigurarCriteriosDisciplinaPeriodoPro:Conhecimentos,Atitudes", "ConfigurarCriteriosDisciplinaPeriodoSybenia:Comunicação"}, ecras)
+    End Sub
+
+    <Fact>
+    Public Sub SoOsModulosDoAnoLetivoFicaComoPreferenciaDaOferta()
+        Ambiente.Novo() : Oferta() : Sessao()
+        Dim ecra = Abre(Of ConfigurarCriteriosDisciplinaPeriodoPro)()
+        ecra.cbxShowOnlyVisible.Checked = True
+        Assert.Equal({"P2 » Português 2"}, Grelha(ecra, "DGModulo", 0))
+        Assert.Equal({"P2 » Português 2"}, Grelha(Abre(Of ConfigurarCriteriosDisciplinaPeriodoPro)(), "DGModulo", 0))
+        Assert.False(InovarServices.Semestres.Criterios.PreferenciasMostraDisciplinasPauta.Get(1, 0, AppItem.ProfissionalPorModulo).SoDisciplinasPauta)
+    End Sub
+
+    <Fact>
+    Public Sub AImportacaoDeUmModeloComErrosNaoImportaNadaEDizAsLinhas()
+        Ambiente.Novo() : Oferta() : Sessao()
+        Dim dt As New DataTable
+        For i = 0 To 5 : dt.Columns.Add("Column" & i) : Next
+        dt.Rows.Add(InovarServices.ImportacaoCriteriosSybenia.Colunas)
+        dt.Rows.Add("Português", "P1 » Português 1", "Conhecimentos", "30", "Ler", "20")
+        dt.Rows.Add("Português", "P1", "C", "", "Escrever", "15")
+        dt.Rows.Add("Inglês", "P1", "Conhecimentos", "", "Falar", "5")
+        dt.Rows.Add("Português", "X9", "Conhecimentos", "", "Ouvir", "5")
+        dt.Rows.Add("Matemática", "A1", "Projeto", "", "Contar", "5")
+        dt.Rows.Add("Matemática", "A1", "Atitudes", "muito", "", "")
+        dt.Rows.Add("Matemática", "A1", "Atitudes", "", "Colaborar", "10")
+        dt.Rows.Add("", "", "", "", "", "")
+        Assert.Equal(String.Join(vbLf, {"Linha 4: a disciplina 'Inglês' não é da oferta.", "Linha 5: o módulo 'X9' não é de Português.",
+                                                       "Linha 6: o domínio 'Projeto' não é da oferta.", "Linha 7: o peso do domínio tem que ser um número de 0 a 100.",
+                                                       "Português » Conhecimentos: o somatório do peso dos objetivos não pode ultrapassar o peso do domínio.",
+                                                       "Matemática » Atitudes: tem que introduzir o peso do domínio."}),
+                     InovarServices.ImportacaoCriteriosSybenia.ImportarCenas(1, dt, 2026))
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM CriteriosSemestre"))
+    End Sub
+
+    <Fact>
+    Public Sub OsNiveisDeDesempenhoRepetidosNaoSaoGravadosEOsRetiradosSaoApagados()
+        Ambiente.Novo() : Oferta(uc:=True) : Sessao()
+        InovarServices.NiveisDesempenhoService.Save(New List(Of InovarServices.NiveisDesempenhoService.NivelDesempenho) From {
+            New InovarServices.NiveisDesempenhoService.NivelDesempenho With {.Nivel = "Médio", .Inicio = 10, .Fim = 13},
+            New InovarServices.NiveisDesempenhoService.NivelDesempenho With {.Nivel = "Bom", .Inicio = 14, .Fim = 17}})
+        Clica(Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)(), "btNiveis")
+        Dim j = Aberta(Of JNiveisDesempenho)()
+        Clica(j, "btCriar")
+        j.DG.Rows(2).Cells("dgtNiveis").Value = "medio"
+        Clica(j, "btSave")
+        Mensagem("Existe níveis de desempenho repetidos.")
+        Celula(j.DG, 2, "dgtApagar")
+        Celula(j.DG, 0, "dgtApagar")
+        Clica(j, "btSave")
+        Assert.Equal({"Bom[14-17]"}, InovarServices.NiveisDesempenhoService.Get().Select(Function(x) x.Nivel & x.Valores()))
     End Sub
 
 End Class

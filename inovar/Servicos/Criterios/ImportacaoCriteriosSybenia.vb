@@ -69,7 +69,8 @@ Namespace InovarServices
             Dim linhas As New List(Of Tuple(Of DominiosCriteriosAvaliacaoSemestres, Double?, String, Double, AnosCriteriosAvaliacaoSemestres))
 
             For n = 0 To dt.Rows.Count - 1
-                Dim c = Enumerable.Range(0, 6).Select(Function(i) If(i < dt.Columns.Count, Convert.ToString(dt.Rows(n)(i)).Trim(), "")).ToArray()
+                Dim r = dt.Rows(n)
+                Dim c = Enumerable.Range(0, 6).Select(Function(i) If(i < dt.Columns.Count, Convert.ToString(r(i)).Trim(), "")).ToArray()
                 If c.All(Function(x) x = "") OrElse (c(0) = Colunas(0) AndAlso c(1) = Colunas(1)) Then Continue For
                 Dim linha = "Linha " & (n + 1) & ": "
                 Dim disciplina = criterios.FirstOrDefault(Function(x) String.Equals(x.Disciplina, c(0), StringComparison.CurrentCultureIgnoreCase))
@@ -95,8 +96,11 @@ Namespace InovarServices
                 Dim peso = If(g.LastOrDefault(Function(x) x.Item2.HasValue)?.Item2, dominio.Peso)
                 Dim objetivos = g.Where(Function(x) x.Item3 <> "").ToList()
                 Dim nome = g.First().Item5.Disciplina & " » " & dominio.Dominio & ": "
-                If objetivos.Count > 0 AndAlso peso = 0 Then erros.Add(nome & "tem que introduzir o peso do domínio.")
-                If Math.Round(objetivos.Sum(Function(x) x.Item4), 2) > Math.Round(peso, 2) Then erros.Add(nome & "o somatório do peso dos objetivos não pode ultrapassar o peso do domínio.")
+                If objetivos.Count > 0 AndAlso peso = 0 Then
+                    erros.Add(nome & "tem que introduzir o peso do domínio.")
+                ElseIf Math.Round(objetivos.Sum(Function(x) x.Item4), 2)  > Math.Round(peso, 2) Then
+                    erros.Add(nome & "o somatório do peso dos objetivos não pode ultrapassar o peso do domínio.")
+                End If
             Next
             If erros.Count > 0 Then Return String.Join(Environment.NewLine, erros)
 

@@ -64,13 +64,6 @@ Namespace InovarProfissionalDAL.DAL
         Public Property Designacao As String = ""
     End Class
 
-    Partial Public Class CursoService
-        ''' <summary>A professional course offer's course (0 when there is no such offer).</summary>
-        Friend Shared Function CursoDaOferta(oferta As Integer) As Integer
-            Return ProfDados.Inteiro(BaseDados.Escalar("SELECT FK_Curso FROM OfertaCurso WHERE PK_OfertaCurso = @p0", oferta))
-        End Function
-    End Class
-
 End Namespace
 
 Namespace InovarServices.GLOBAL_.Profissional
