@@ -223,6 +223,26 @@ Public Class CriteriosProfissionalTests
     End Sub
 
     <Fact>
+    Public Sub OsObjetivosDeUmModuloSaoCopiadosParaOutros()
+        Ambiente.Novo() : Oferta(uc:=True) : Sessao()
+        Dim ecra = Modulo(Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)(), "Português", "P1")
+        Dim d = Dominio(Of ConfigurarCriteriosDominioSybenia)(ecra, "Atitudes")
+        d.txtPesoDminio.Text = "20"
+        Clica(d, "btnAdd")
+        Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao").Rows(0).Cells("dgtNum").Value = "Colaborar"
+        Pesos(Of JInserirPesosEspecialSybenia)(d, 0, "20")
+        Clica(ecra, "btnGuardar")
+        Clica(ecra, "btnCopiar")
+        Dim j = Aberta(Of JCopiarParaSybenia)()
+        j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).Single(Function(x) x.Text.EndsWith("Módulo: P2 » Português 2")).Checked = True
+        Invoca(j.lvAnosDisciplinas, "OnClick", EventArgs.Empty)
+        Clica(j, "btnGravar")
+        d = Dominio(Of ConfigurarCriteriosDominioSybenia)(Modulo(ecra, "Português", "P2"), "Atitudes")
+        Assert.Equal("20", d.txtPesoDminio.Text)
+        Assert.Equal({"Colaborar|20,00%"}, Grelha(d, "DGInstrumentosDeAvaliacao", 0, 1))
+    End Sub
+
+    <Fact>
     Public Sub OsDominiosDaOfertaSaoCriadosEApagados()
         Ambiente.Novo() : Oferta(uc:=True) : Sessao()
         Dim ecra = Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)()
@@ -481,6 +501,7 @@ Public Class CriteriosProfissionalTests
                                                        "Matemática » Atitudes: tem que introduzir o peso do domínio."}),
                      InovarServices.ImportacaoCriteriosSybenia.ImportarCenas(1, dt, 2026))
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CriteriosSemestre"))
+        Assert.Equal("O ficheiro não tem critérios para importar.", InovarServices.ImportacaoCriteriosSybenia.ImportarCenas(1, dt.Clone(), 2026))
     End Sub
 
     <Fact>

@@ -59,7 +59,8 @@ Namespace InovarServices
         ''' <summary>
         ''' Imports a filled template (six text columns; its header line and blank lines are skipped): each module's
         ''' domain found in it takes the domain's weight given and, when it lists objectives, those objectives in place of
-        ''' its own. Returns what is wrong, line by line ("" when imported); nothing is imported then.
+        ''' its own. Returns what is wrong, line by line, or that there is nothing to import ("" when imported); nothing is
+        ''' imported then.
         ''' </summary>
         Public Shared Function ImportarCenas(oferta As Integer, dt As DataTable, anoLetivo As Integer) As String
             Dim criterios = Semestres.Criterios.Service.Get(oferta, 0, SemOrganizacao, AppItem.ProfissionalPorModulo)
@@ -103,6 +104,7 @@ Namespace InovarServices
                 End If
             Next
             If erros.Count > 0 Then Return String.Join(Environment.NewLine, erros)
+            If linhas.Count = 0 Then Return "O ficheiro não tem critérios para importar."
 
             For Each g In linhas.GroupBy(Function(x) x.Item1)
                 Dim dominio = g.Key
