@@ -1192,3 +1192,18 @@ CREATE TABLE ProfCriterioV1 (
     Peso11 REAL NOT NULL DEFAULT 0,
     Peso12 REAL NOT NULL DEFAULT 0
 );
+
+-- School textbooks ("Manuais"): a course's textbooks per subject and school year (FK_Disciplina is a Disciplina,
+-- or a ProfDisciplina for a professional course).
+CREATE TABLE ManualEscolar (
+    PK_Manual INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    AnoLectivo INTEGER NOT NULL,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    Profissional INTEGER NOT NULL DEFAULT 0,
+    FK_Disciplina INTEGER NOT NULL,
+    Titulo TEXT NOT NULL,
+    Autores TEXT NOT NULL DEFAULT '',
+    Editora TEXT NOT NULL DEFAULT '',
+    ISBN TEXT NOT NULL DEFAULT ''
+);

@@ -43,6 +43,9 @@ Class MenuCursos
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
+        Regista(Of ControloDeManuais)("Manuais", Function(c) True,
+            Sub(ecra, c) ecra.PopulateForm(New ManuaisEscolares.Models.DadosInformativosJanela With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
+                                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId, .Profissional = Not c.IsRegular}))
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
         ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
         Regista(Of ConfigurarCriteriosDisciplinaPeriodoPro)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso Not CursoPorUC(c),
