@@ -1192,3 +1192,26 @@ CREATE TABLE ProfCriterioV1 (
     Peso11 REAL NOT NULL DEFAULT 0,
     Peso12 REAL NOT NULL DEFAULT 0
 );
+
+-- Critérios de avaliação por período (issue 8)
+-- The assessment domains (areas of the parameters) of a school's teaching level in a school year: the domains of the
+-- regular courses' criteria.
+CREATE TABLE AreaParametroCurriculoDisciplina (
+    Pk_AreaParametroCurriculoDisciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    AnoLectivo INTEGER NOT NULL,
+    Codigo TEXT NOT NULL DEFAULT '',
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Descricao TEXT NOT NULL DEFAULT '',
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT,
+    IP TEXT
+);
+
+-- The help manuals the screens' "Manual" link searches: title and address.
+CREATE TABLE ManualAjuda (
+    PK_ManualAjuda INTEGER PRIMARY KEY AUTOINCREMENT,
+    Titulo TEXT NOT NULL,
+    Endereco TEXT NOT NULL DEFAULT ''
+);

@@ -246,7 +246,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         ' later.
         ForEach(ccc.SelectMany(Function(x) x.Dominios), Sub(p)
                                                              Dim res = CreateAnPopulateControl(p, adh.IDAno)
-                                                             AddHandler res.Log, Sub(logDominio) SetLog(adh, logDominio)
+                                                             res.OnGerouLog = Sub(logDominio) SetLog(adh, logDominio)
 
                                                              Me.pnlControls.Controls.Add(res)
 
@@ -364,7 +364,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         jCopiarPara.ShowDialog()
     End Sub
 
-    Private Sub CopiaParaOutrosAnosDisciplinas(ByVal l As IEnumerable(Of InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
+    Private Sub CopiaParaOutrosAnosDisciplinas(ByVal l As IEnumerable(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
         Dim qq = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
                     x.IDAno = anoDisciplinaSelecionada.IDAno AndAlso
                     x.IDGrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso
@@ -403,6 +403,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Private Sub RecebeDominios(ByVal l As List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeDominio))
         Me.mapasDominios = l
+        Me.CheckInstrumentos()
     End Sub
 
     Private Sub CheckInstrumentos()

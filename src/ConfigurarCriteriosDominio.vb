@@ -329,7 +329,7 @@ Public Class ConfigurarCriteriosDominio
 
         Dim somaDosOutrosInstrumentos As Double = Me.p.RemaningPesoPorPeriodo(cenasDoPopUp.Coluna - 1) + pesoPeriodo.Peso
 
-        popup.PopulateForm()
+        popup.PopulateForm(AppItem.Inovar_Mais_Secundario)
 
         AddHandler popup.InserirPeso, AddressOf AtualizaValor
         AddHandler popup.RemoveCores, AddressOf LimpaCoresColuna
@@ -345,7 +345,7 @@ Public Class ConfigurarCriteriosDominio
         Dim val As Double = CDbl(valor)
 
         Dim op As CriteriosDeAvaliacaoConfigCursos =
-                CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Primario)
+                CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Inovar_Mais_Secundario)
 
         Dim celula As DataGridViewCell = DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna)
         Dim pesoPeriodo As PesoIntrumentoPerido = TryCast(celula.Tag, PesoIntrumentoPerido)
@@ -589,7 +589,7 @@ Public Class ConfigurarCriteriosDominio
         AddHandler j.RemoveCores, AddressOf LimpaCoresLabels
         CleanLabel()
         tt.BackColor = Color.FromArgb(192, 192, 255)
-        j.PopulateForm()
+        j.PopulateForm(AppItem.Inovar_Mais_Secundario)
         j.ShowDialog()
 
     End Sub
@@ -622,7 +622,7 @@ Public Class ConfigurarCriteriosDominio
         Dim val As Double = CDbl(valor)
 
         Dim op As CriteriosDeAvaliacaoConfigCursos =
-                CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Primario)
+                CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Inovar_Mais_Secundario)
 
         ' In PesoNotaFinal mode the typed value becomes a share of the domain, as in
         ' AtualizaValor.

@@ -4,9 +4,9 @@ Imports InovarMais.Core.Extensions.Collections
 Partial Public Class JCopiarPara
     Inherits InovarMais.Core.Web.FormBase
 
-    Public Event Selecionou(l As IEnumerable(Of InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
+    Public Event Selecionou(l As IEnumerable(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
 
-    Public Sub PopulateForm(l As IEnumerable(Of InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
+    Public Sub PopulateForm(l As IEnumerable(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
 
         ' Warnings stay off while items are added and are turned back on after the loop.
         Me.dirtyWarning.SetWarningsToEnableTo(False)
@@ -30,10 +30,10 @@ Partial Public Class JCopiarPara
     Private dirtyWarning As New WarningOnDirty
 
     Private Sub btnGravar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGravar.Click
-        Dim lst As New List(Of InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig)
+        Dim lst As New List(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig)
         For Each li As Gizmox.WebGUI.Forms.ListViewItem In lvAnosDisciplinas.Items
             If Not li.Checked Then Continue For
-            lst.Add(DirectCast(li.Tag, InovarServices.CriteriosDeAvaliacao.Models.AnosDisciplinarParaAplicarConfig))
+            lst.Add(DirectCast(li.Tag, InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
         Next
         ' With nothing checked, only a warning is shown and no event is raised.
         If Not lst.Any() Then MyMsg.W("Tem que selecionar pelo menos um registo.") : Exit Sub

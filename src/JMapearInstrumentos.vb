@@ -72,12 +72,12 @@ Partial Public Class JMapearInstrumentos
                 Dim instrumentoAntigo = instrumentosAntigos.Find(Function(x As Instrumento) x.CodigoInstrumento = idInstrumentoAntigo)
 
                 If instrumentoAntigo IsNot Nothing Then
-                    Dim instrumentoNovo = mim.Add(instrumentoAntigo.Nome, instrumentoAntigo.Ativo, instrumentoAntigo.Inovar, instrumentoAntigo.Aplicavel)
+                    Dim instrumentoNovo = mim.Add(instrumentoAntigo.Nome, instrumentoAntigo.Ativo, instrumentoAntigo.Inovar, instrumentoAntigo.Aplicavel, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
                     mapa.Find(Function(x) x.IDInstrumentoAnoAnterior = idInstrumentoAntigo).IDInstrumento = instrumentoNovo.CodigoInstrumento
                 Else
                     ' Old code not found: the instrument is created from the row's name, active,
                     ' with a fixed default list.
-                    Dim instrumentoNovo = mim.Add(i.InstrumentoAnoAnterior, True, False, {1, 2, 3, 4, 14}.ToList())
+                    Dim instrumentoNovo = mim.Add(i.InstrumentoAnoAnterior, True, False, {1, 2, 3, 4, 14}.ToList(), SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
                     mapa.Find(Function(x) x.IDInstrumentoAnoAnterior = idInstrumentoAntigo).IDInstrumento = instrumentoNovo.CodigoInstrumento
                 End If
             Next

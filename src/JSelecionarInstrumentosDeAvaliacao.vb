@@ -6,7 +6,7 @@ Public Class JSelecionarInstrumentosDeAvaliacao
     Private dirtyWarning As New WarningOnDirty
 
     Public Sub PopulateForm(idAno As Integer)
-        vm = New CriarEditarInstrumentoDeAvaliacaoVM(SessionHelper.GetFromSession.AnoLectivo.Inteiro)
+        vm = New CriarEditarInstrumentoDeAvaliacaoVM(SessionHelper.GetFromSession.AnoLectivo.Inteiro, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
         Me.dirtyWarning.SetWarningsToEnableTo(False)
         Me.dirtyWarning.SetOriginalWarningControlTemplate()
         Dim rm = InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.GetNivelEnsinoAno(idAno).First

@@ -55,8 +55,24 @@ Class MenuCursos
                 ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
                 ecra.PopulateForm(c.OfertaCurso)
             End Sub)
+        ' A regular course's criteria by the three periods of the year, unless the school year is organised in 2 or 4 periods.
+        Regista(Of ConfigurarCriteriosDisciplinaPeriodo)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not AnoComDoisOuQuatroPeriodos(),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.CursoId)
+            End Sub)
         CriaBotoesCursos()
     End Sub
+
+    ''' <summary>
+    ''' The session's school year is organised (by an organisation the school uses that year) in semesters or other
+    ''' 2-period terms (Semestral, Secundario) or in 4 periods (Terciario).
+    ''' </summary>
+    Private Shared Function AnoComDoisOuQuatroPeriodos() As Boolean
+        Dim ano = SessionHelper.GetFromSession.AnoLectivo.Inteiro
+        Return Vars.SingularCases.EscolaUsaSemestres(ano) OrElse InovarServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(ano).
+            Any(Function(x) x.Disponivel AndAlso {InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Secundario, InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Terciario}.Contains(x.Tipo))
+    End Function
 
     ''' <summary>
     ''' Registers a screen for the courses it serves; mostra populates it for the selected course (Nothing for a
