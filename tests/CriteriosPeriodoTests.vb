@@ -1,0 +1,168 @@
+Imports EnsinoBasico
+Imports SWF = System.Windows.Forms
+Imports GListViewItem = Gizmox.WebGUI.Forms.ListViewItem
+Imports InovarMais.Core.Shared
+Imports Criterios = InovarServices.CriteriosDeAvaliacao.Service
+
+''' <summary>The assessment criteria of a regular course whose year has three periods (ConfigurarCriteriosDisciplinaPeriodo).</summary>
+Public Class CriteriosPeriodoTests
+    Implements IDisposable
+
+    Private ReadOnly _cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = _cultura
+        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A 3rd cycle course (5): Português in the 7th and 8th years, Matemática in the 7th, Educação Física in the 7th
+    ''' (not on the grade sheet), Inglês inactive; the level's domains Conhecimentos and Atitudes of the year; the year's
+    ''' instruments Teste and Trabalho.
+    ''' </summary>
+    Private Sub Curso()
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso, Oficial) VALUES (1, 'Português', 1), (2, 'Matemática', 1), (3, 'Educação Física', 1), (4, 'Inglês', 1)")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (5, 1, 4, 'Ensino Básico')")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem, MostraDisciplinaNaPauta, Activo) VALUES (50, 5, 1, 1, 1, 1), (51, 5, 2, 2, 1, 1), (52, 5, 3, 3, 0, 1), (53, 5, 4, 4, 1, 0)")
+        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (50, 11, 4), (50, 12, 4), (51, 11, 4), (51, 12, 0), (52, 11, 2), (53, 11, 3)")
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (Pk_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo, Descricao, Ordem) VALUES (1, 1, 4, 2026, 'CON', 'Conhecimentos', 1), (2, 1, 4, 2026, 'ATI', 'Atitudes', 2)")
+        Instrumento(2026, 101, "Teste") : Instrumento(2026, 102, "Trabalho")
+    End Sub
+
+    Private Shared Sub Instrumento(ano As Integer, codigo As Integer, nome As String)
+        Sql("INSERT INTO InstrumentoAvaliacao (CodigoInstrumento, AnoLectivo, Nome) VALUES (@p0, @p1, @p2)", codigo, ano, nome)
+        Sql("INSERT INTO InstrumentoAvaliacaoNivel (FK_Instrumento, Nivel) VALUES (@p0, 4)", codigo)
+    End Sub
+
+    ''' <summary>The course screen with the course selected, on its criteria tab.</summary>
+    Private Shared Function Abre() As ConfigurarCriteriosDisciplinaPeriodo
+        Dim menu = Mostra(New MenuCursos())
+        menu.dgCursos.CurrentCell = menu.dgCursos.Rows(0).Cells(0)
+        Separador(menu, "Critérios de avaliação")
+        Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of ConfigurarCriteriosDisciplinaPeriodo)().Single()
+    End Function
+
+    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
+        Return DirectCast(f.Controls.Find(nome, True).First(), T)
+    End Function
+
+    Private Shared Sub Clica(f As SWF.Control, nome As String)
+        Ctl(Of SWF.Button)(f, nome).PerformClick()
+        SWF.Application.DoEvents()
+    End Sub
+
+    Private Shared Function Aberta(Of T As SWF.Form)() As T
+        Return SWF.Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
+        Dim t = o.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(o, args)
+    End Sub
+
+    Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
+        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
+    End Sub
+
+    ''' <summary>Clicks the year and subject row whose text starts with this.</summary>
+    Private Shared Sub Escolhe(ecra As SWF.Control, texto As String)
+        Dim dg = Ctl(Of SWF.DataGridView)(ecra, "DGAnoDisciplina")
+        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(texto)).Index, dg.Columns(0).Name)
+    End Sub
+
+    Private Shared Sub Enter(t As SWF.Control, texto As String)
+        t.Text = texto
+        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+    End Sub
+
+    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
+        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
+            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
+    End Function
+
+    Private Shared Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
+        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
+        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", Mensagens()))
+        m.Press(resposta)
+        Return m.Message
+    End Function
+
+    Private Shared Function Mensagens() As List(Of String)
+        Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
+    End Function
+
+    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
+        Return Convert.ToString(BaseDados.Escalar(sql, p))
+    End Function
+
+    Private Shared Function Dominio(ecra As SWF.Control, nome As String) As ConfigurarCriteriosDominio
+        Return Ctl(Of SWF.FlowLayoutPanel)(ecra, "pnlControls").Controls.OfType(Of ConfigurarCriteriosDominio)().Single(Function(x) Ctl(Of SWF.Label)(x, "lblDominio").Text = nome)
+    End Function
+
+    ''' <summary>Ticks instruments in the picker opened by a domain's "+".</summary>
+    Private Shared Sub Instrumentos(dominio As SWF.Control, ParamArray nomes As String())
+        Clica(dominio, "btnAdd")
+        Dim j = Aberta(Of JSelecionarInstrumentosDeAvaliacao)()
+        For Each i In j.lvpesos.Items.Cast(Of GListViewItem)().Where(Function(x) x.SubItems.Cast(Of SWF.ListViewItem.ListViewSubItem).Any(Function(s) nomes.Contains(s.Text)))
+            i.Checked = True
+        Next
+        Clica(j, "btnGravar")
+    End Sub
+
+    ''' <summary>Types the weights, one Enter each, in the weight popup opened on a cell of a domain's grid.</summary>
+    Private Shared Sub Pesos(dominio As SWF.Control, linha As Integer, coluna As String, ParamArray pesos As String())
+        Celula(Ctl(Of SWF.DataGridView)(dominio, "DGInstrumentosDeAvaliacao"), linha, coluna)
+        Dim j = Aberta(Of JInserirPesosEspecial)()
+        For Each p In pesos
+            Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), p)
+        Next
+        j.Close()
+    End Sub
+
+    Private Shared Sub PesoDominio(dominio As SWF.Control, peso As String)
+        Ctl(Of SWF.TextBox)(dominio, "txtPesoDminio").Text = peso
+    End Sub
+
+    ''' <summary>Conhecimentos of 7.º Português weighing 60, with Teste and Trabalho: 60/40, 50/50 and 30/70 in the three periods.</summary>
+    Private Shared Function Configura(ecra As ConfigurarCriteriosDisciplinaPeriodo) As ConfigurarCriteriosDominio
+        Dim d = Dominio(ecra, "Conhecimentos")
+        PesoDominio(d, "60")
+        Instrumentos(d, "Teste", "Trabalho")
+        Pesos(d, 0, "dgt1P", "60", "40", "50", "50", "30", "70")
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub OsInstrumentosDatasEPesosDeUmDominioSaoGravadosEVistosDepois()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Assert.Equal({"7.º Ano   Português ", "7.º Ano   Matemática ", "7.º Ano   Educação Física ", "8.º Ano   Português "}, Grelha(ecra, "DGAnoDisciplina", 0))
+        Dim d = Configura(ecra)
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgtIntervaloDeDatas")
+        Dim datas = Aberta(Of JSelecionarDatas)()
+        datas.txtInicio.Text = "15-09-2026" : datas.txtFim.Text = "18-12-2026"
+        Clica(datas, "btnGravar")
+        Clica(ecra, "btnGuardar")
+        Assert.Empty(Mensagens())
+
+        Dim outra = Abre()
+        Dim d2 = Dominio(outra, "Conhecimentos")
+        Assert.Equal("60", Ctl(Of SWF.TextBox)(d2, "txtPesoDminio").Text)
+        Assert.Equal({"Teste|15-09-2026 - 18-12-2026|60% (36,00%)|50% (30,00%)|30% (18,00%)", "Trabalho||40% (24,00%)|50% (30,00%)|70% (42,00%)"},
+                     Grelha(d2, "DGInstrumentosDeAvaliacao", 0, 1, 2, 3, 4))
+        Assert.Equal("CRITERIOS: INSERIU INSTRUMENTO", Valor("SELECT Accao FROM ProfLog ORDER BY rowid LIMIT 1"))
+    End Sub
+
+End Class
