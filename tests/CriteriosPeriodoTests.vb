@@ -165,4 +165,136 @@ Public Class CriteriosPeriodoTests
         Assert.Equal("CRITERIOS: INSERIU INSTRUMENTO", Valor("SELECT Accao FROM ProfLog ORDER BY rowid LIMIT 1"))
     End Sub
 
+    <Fact>
+    Public Sub PesosQueNaoEsgotamODominioSaoAvisadosEGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Dim d = Dominio(ecra, "Conhecimentos")
+        PesoDominio(d, "60")
+        Instrumentos(d, "Teste")
+        Pesos(d, 0, "dgt1P", "60")
+        Clica(ecra, "btnGuardar")
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+        Assert.Equal("60", Valor("SELECT p.Peso FROM PesoInstrumentoCriterioSemestre p JOIN InstrumentosCriteriosSemestre i ON i.PK_InstrumentoCriterio = p.FK_InstrumentoCriterio WHERE p.Periodo = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub PesosQueUltrapassamODominioSaoRecusados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim d = Dominio(Abre(), "Conhecimentos")
+        PesoDominio(d, "60")
+        Instrumentos(d, "Teste", "Trabalho")
+        Pesos(d, 0, "dgt1P", "70", "40")
+        Mensagem("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
+        Assert.Equal({"70% (42,00%)", ""}, Grelha(d, "DGInstrumentosDeAvaliacao", 2))
+    End Sub
+
+    <Fact>
+    Public Sub UmInstrumentoERemovidoDepoisDaConfirmacao()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Configura(ecra)
+        Clica(ecra, "btnGuardar")
+        Dim d = Dominio(ecra, "Conhecimentos")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgcApagar")
+        Mensagem("Deseja remover o instrumento de avaliação selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Clica(ecra, "btnGuardar")
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+        Assert.Equal("Trabalho", Valor("SELECT group_concat(Instrumento) FROM InstrumentosCriteriosSemestre"))
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM ProfLog WHERE Accao = 'CRITERIOS: REMOVEU INSTRUMENTO' AND Descricao LIKE '%Português » Conhecimentos: 101 Teste'"))
+    End Sub
+
+    <Fact>
+    Public Sub OsCriteriosDeUmaDisciplinaSaoCopiadosParaOutrosAnosEDisciplinas()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Configura(ecra)
+        Clica(ecra, "btnGuardar")
+        Clica(ecra, "btnCopiar")
+        Dim j = Aberta(Of JCopiarPara)()
+        Dim itens = j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).ToList()
+        Assert.Equal(3, itens.Count)
+        itens.Where(Function(x) Not x.SubItems.Cast(Of SWF.ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains("Educação Física"))).ToList().ForEach(Sub(x) x.Checked = True)
+        Clica(j, "btnGravar")
+        Assert.Equal("Matemática:60,Português:60,Português:60", Valor("SELECT group_concat(x, ',') FROM (SELECT d.NomeExtenso || ':' || CAST(dc.Peso AS INTEGER) AS x FROM CriteriosSemestre c JOIN Disciplina d ON d.PK_Disciplina = c.IDDisciplina " &
+                                                                  "JOIN DominiosCriteriosSemestre dc ON dc.FK_Criterio = c.PK_Criterio WHERE dc.IDDominio = 1 ORDER BY d.NomeExtenso)"))
+        Escolhe(ecra, "7.º Ano   Matemática")
+        Assert.Equal(2, Ctl(Of SWF.DataGridView)(Dominio(ecra, "Conhecimentos"), "DGInstrumentosDeAvaliacao").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OsCriteriosENiveisDoAnoAnteriorSaoCopiadosComOsInstrumentosMapeados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (Pk_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo, Descricao, Ordem) VALUES (11, 1, 4, 2025, 'CON', 'Conhecimentos', 1), (12, 1, 4, 2025, 'PRA', 'Práticas', 2)")
+        Instrumento(2025, 91, "Teste") : Instrumento(2025, 92, "Portefólio")
+        Sql("INSERT INTO CriteriosSemestre (PK_Criterio, IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina) VALUES (1, 5, 2025, 0, 'Inovar_Mais_Secundario', 11, 1)")
+        Sql("INSERT INTO DominiosCriteriosSemestre (PK_DominioCriterio, FK_Criterio, IDDominio, Peso) VALUES (1, 1, 11, 70), (2, 1, 12, 30)")
+        Sql("INSERT INTO InstrumentosCriteriosSemestre (PK_InstrumentoCriterio, FK_DominioCriterio, AnoLetivo, CodigoIntrumento, Instrumento, DataInico, DataFim) VALUES (1, 1, 2025, '91', 'Teste', '2025-10-01', '2025-12-15'), (2, 2, 2025, '92', 'Portefólio', NULL, NULL)")
+        Sql("INSERT INTO PesoInstrumentoCriterioSemestre (FK_InstrumentoCriterio, Periodo, Peso) VALUES (1, 1, 100), (2, 1, 100)")
+        Sql("INSERT INTO CorrespondenciaNiveis (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (5, 2025, 1, '0', '19'), (5, 2025, 2, '20', '49')")
+        Dim ecra = Abre()
+        Assert.True(Ctl(Of SWF.Button)(ecra, "btnMigrar").Visible)
+        Clica(ecra, "btnMigrar")
+        Dim j = Aberta(Of JMapearInstrumentos)()
+        Assert.Equal({"Portefólio|", "Teste|Teste"}, Grelha(j, "DG", 0, 1).Select(Function(x) x.Replace("101", "Teste").Replace("|0", "|")).ToList())
+        Ctl(Of SWF.DataGridView)(j, "DG").Rows(0).Cells(1).Value = 9999
+        Clica(j, "btnGravar")
+        Assert.Equal("Portefólio", Valor("SELECT Nome FROM InstrumentoAvaliacao WHERE AnoLectivo = 2026 AND Nome = 'Portefólio'"))
+        Assert.Equal("Práticas", Valor("SELECT Descricao FROM AreaParametroCurriculoDisciplina WHERE AnoLectivo = 2026 AND Codigo = 'PRA'"))
+        Dim d = Dominio(ecra, "Conhecimentos")
+        Assert.Equal("70", Ctl(Of SWF.TextBox)(d, "txtPesoDminio").Text)
+        Assert.Equal({"Teste|01-10-2026 - 15-12-2026"}, Grelha(d, "DGInstrumentosDeAvaliacao", 0, 1))
+        Assert.Equal({"Portefólio"}, Grelha(Dominio(ecra, "Práticas"), "DGInstrumentosDeAvaliacao", 0))
+        Assert.Equal("20-49", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 AND Nivel = 2"))
+    End Sub
+
+    <Fact>
+    Public Sub OsIntervalosDePercentagemDosNiveisSaoGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Assert.True(Ctl(Of SWF.Button)(ecra, "btnDefinirIntevalos").Visible)
+        Clica(ecra, "btnDefinirIntevalos")
+        Dim j = Aberta(Of JDefinirIntervalos)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
+        For Each col In {"dgtInicio", "dgtFim"}
+            Celula(dg, 0, col)
+            Dim p = Aberta(Of JInserirPesosDecimaisComCasasDecimais)()
+            For Each v In If(col = "dgtInicio", {"0", "20", "50", "70", "90"}, {"19", "49", "69", "89", "100"})
+                p.txtPeso.Text = v
+                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+            Next
+            p.Close()
+        Next
+        Clica(j, "btnGravar")
+        Assert.Equal("0-19,20-49,50-69,70-89,90-100", Valor("SELECT group_concat(Inicio || '-' || Fim) FROM (SELECT * FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 ORDER BY Nivel)"))
+    End Sub
+
+    <Fact>
+    Public Sub APonderacaoGlobalEGravadaEOsPesosSaoDadosNaNotaFinal()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Ctl(Of SWF.ComboBox)(ecra, "cbxTipoPercentagem").SelectedValue = 1
+        Mensagem("Esta alteração é aplicada globalmente e não apenas à disciplina visível na janela.")
+        Assert.Equal("1", Valor("SELECT Opcao FROM CriteriosConfigCursos WHERE AplicacaoOrigem = 'Inovar_Mais_Secundario'"))
+        Dim d = Dominio(ecra, "Conhecimentos")
+        PesoDominio(d, "60")
+        Instrumentos(d, "Teste")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt1P")
+        Dim j = Aberta(Of JInserirPesosEspecial)()
+        Assert.Equal("% Da nota final", Ctl(Of SWF.Label)(j, "Label2").Text)
+        Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "30")
+        Assert.Equal({"50% (30,00%)"}, Grelha(d, "DGInstrumentosDeAvaliacao", 2))
+    End Sub
+
+    <Fact>
+    Public Sub APreferenciaDeSoDisciplinasDaPautaEGuardada()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Ctl(Of SWF.CheckBox)(ecra, "cbxShowOnlyVisible").Checked = True
+        Assert.DoesNotContain("7.º Ano   Educação Física ", Grelha(ecra, "DGAnoDisciplina", 0))
+        Dim outra = Abre()
+        Assert.True(Ctl(Of SWF.CheckBox)(outra, "cbxShowOnlyVisible").Checked)
+        Assert.Equal({"7.º Ano   Português ", "7.º Ano   Matemática ", "8.º Ano   Português "}, Grelha(outra, "DGAnoDisciplina", 0))
+    End Sub
+
 End Class
