@@ -1194,19 +1194,18 @@ CREATE TABLE ProfCriterioV1 (
 );
 
 -- Critérios de avaliação por período (issue 8)
--- The assessment domains (areas of the parameters) of a school's teaching level in a school year: the domains of the
--- regular courses' criteria.
+-- The domains (areas) of the parameters of a teaching level in a school year (App: the AppItem that made it): the
+-- domains of the regular courses' criteria.
 CREATE TABLE AreaParametroCurriculoDisciplina (
-    Pk_AreaParametroCurriculoDisciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    PK_AreaParametroCurriculoDisciplina INTEGER PRIMARY KEY AUTOINCREMENT,
     FK_Escola INTEGER NOT NULL REFERENCES Escola,
-    FK_NivelEnsino INTEGER NOT NULL REFERENCES NivelEnsino,
+    FK_NivelEnsino INTEGER NOT NULL,
     AnoLectivo INTEGER NOT NULL,
-    Codigo TEXT NOT NULL DEFAULT '',
+    Codigo TEXT NOT NULL,
     Abreviatura TEXT NOT NULL DEFAULT '',
     Descricao TEXT NOT NULL DEFAULT '',
     Ordem INTEGER NOT NULL DEFAULT 0,
-    Utilizador TEXT,
-    IP TEXT
+    App INTEGER NOT NULL DEFAULT 0
 );
 
 -- The help manuals the screens' "Manual" link searches: title and address.

@@ -227,7 +227,7 @@ Public Class CriteriosPeriodoTests
         Ambiente.Novo() : Curso() : Sessao()
         Sql("INSERT INTO AreaParametroCurriculoDisciplina (Pk_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo, Descricao, Ordem) VALUES (11, 1, 4, 2025, 'CON', 'Conhecimentos', 1), (12, 1, 4, 2025, 'PRA', 'Práticas', 2)")
         Instrumento(2025, 91, "Teste") : Instrumento(2025, 92, "Portefólio")
-        Sql("INSERT INTO CriteriosSemestre (PK_Criterio, IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina) VALUES (1, 5, 2025, 0, 'Inovar_Mais_Secundario', 11, 1)")
+        Sql("INSERT INTO CriteriosSemestre (PK_Criterio, IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina) VALUES (1, 5, 2025, 0, 'Inovar_Mais_Secundario', 7, 1)")
         Sql("INSERT INTO DominiosCriteriosSemestre (PK_DominioCriterio, FK_Criterio, IDDominio, Peso) VALUES (1, 1, 11, 70), (2, 1, 12, 30)")
         Sql("INSERT INTO InstrumentosCriteriosSemestre (PK_InstrumentoCriterio, FK_DominioCriterio, AnoLetivo, CodigoIntrumento, Instrumento, DataInico, DataFim) VALUES (1, 1, 2025, '91', 'Teste', '2025-10-01', '2025-12-15'), (2, 2, 2025, '92', 'Portefólio', NULL, NULL)")
         Sql("INSERT INTO PesoInstrumentoCriterioSemestre (FK_InstrumentoCriterio, Periodo, Peso) VALUES (1, 1, 100), (2, 1, 100)")

@@ -139,48 +139,6 @@ Namespace InovarServices.CriteriosDeAvaliacao
         Public Property IDInstrumento As Integer
     End Class
 
-    ''' <summary>
-    ''' The domains of the regular courses' criteria: the assessment domains (areas) of the course's teaching level in the
-    ''' school year.
-    ''' </summary>
-    Public Class DominiosHelper
-
-        Friend Shared Function NivelDoCurso(idCurso As Integer) As Integer
-            Return CInt(If(BaseDados.Escalar("SELECT FK_NivelEnsino FROM Curso WHERE PK_Curso = @p0", idCurso), 0))
-        End Function
-
-        Friend Shared Function Escola() As Integer
-            Return InovarMais.Core.Web.ApplicationHelper.GetFromApplication().Escola.ID
-        End Function
-
-        ''' <summary>The course level's domains of the year: key and description, by order.</summary>
-        Public Shared Function GetDominios(idCurriculo As Integer, anoLetivo As Integer, app As AppItem) As Dictionary(Of Integer, String)
-            Return BaseDados.Consulta("SELECT Pk_AreaParametroCurriculoDisciplina, Descricao FROM AreaParametroCurriculoDisciplina WHERE FK_Escola = @p0 AND FK_NivelEnsino = @p1 " &
-                                      "AND AnoLectivo = @p2 ORDER BY Ordem, Pk_AreaParametroCurriculoDisciplina", Escola(), NivelDoCurso(idCurriculo), anoLetivo).Rows.Cast(Of DataRow) _
-                .ToDictionary(Function(r) CInt(r(0)), Function(r) CStr(r(1)))
-        End Function
-
-        ''' <summary>
-        ''' Gives the course level's year the previous year's domains it lacks (by code, or by description where there is
-        ''' no code).
-        ''' </summary>
-        Public Shared Sub ExecutaMigracaoDeDominios(idCurso As Integer, anoLetivo As Integer, utilizador As String, ip As String)
-            Dim nivel = NivelDoCurso(idCurso)
-            Dim sql = "SELECT Codigo, Abreviatura, Descricao, Ordem FROM AreaParametroCurriculoDisciplina WHERE FK_Escola = @p0 AND FK_NivelEnsino = @p1 AND AnoLectivo = @p2"
-            Dim atuais = BaseDados.Consulta(sql, Escola(), nivel, anoLetivo).Rows.Cast(Of DataRow).ToList()
-            For Each r As DataRow In BaseDados.Consulta(sql & " ORDER BY Ordem", Escola(), nivel, anoLetivo - 1).Rows
-                Dim anterior = r
-                If atuais.Any(Function(a) MesmoDominio(CStr(a(0)), CStr(a(2)), CStr(anterior(0)), CStr(anterior(2)))) Then Continue For
-                BaseDados.Executa("INSERT INTO AreaParametroCurriculoDisciplina (FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo, Abreviatura, Descricao, Ordem, Utilizador, IP) " &
-                                  "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8)", Escola(), nivel, anoLetivo, r(0), r(1), r(2), r(3), utilizador, ip)
-            Next
-        End Sub
-
-        Friend Shared Function MesmoDominio(codigo1 As String, descricao1 As String, codigo2 As String, descricao2 As String) As Boolean
-            If codigo1 <> "" AndAlso codigo2 <> "" Then Return String.Equals(codigo1, codigo2, StringComparison.CurrentCultureIgnoreCase)
-            Return String.Equals(descricao1, descricao2, StringComparison.CurrentCultureIgnoreCase)
-        End Function
-    End Class
 
     ''' <summary>
     ''' The criteria of the regular courses whose year has three periods, kept with the other criteria
@@ -237,18 +195,16 @@ Namespace InovarServices.CriteriosDeAvaliacao
                 .ToDictionary(Function(r) CInt(r(0)), Function(r) "(" & CStr(r(1)) & ")")
         End Function
 
-        ''' <summary>The domains used in the earlier year's criteria of the course, each with this year's domain of the same code (or description).</summary>
+        ''' <summary>The domains used in the earlier year's criteria of the course, each with this year's domain of the same name (0: none).</summary>
         Public Shared Function CorrespondenciaDominiosUsadosNosCriteriosDeAvaliacao(idCurso As Integer, anoAnterior As Integer, anoLetivo As Integer, app As AppItem) As List(Of MapeadorDeDominio)
-            Dim sql = "SELECT Pk_AreaParametroCurriculoDisciplina, Codigo, Descricao FROM AreaParametroCurriculoDisciplina WHERE FK_Escola = @p0 AND FK_NivelEnsino = @p1 AND AnoLectivo = @p2"
-            Dim atuais = BaseDados.Consulta(sql, DominiosHelper.Escola(), DominiosHelper.NivelDoCurso(idCurso), anoLetivo).Rows.Cast(Of DataRow).ToList()
-            Return BaseDados.Consulta("SELECT DISTINCT a.Pk_AreaParametroCurriculoDisciplina, a.Codigo, a.Descricao FROM DominiosCriteriosSemestre d JOIN CriteriosSemestre c ON c.PK_Criterio = d.FK_Criterio " &
-                                      "JOIN AreaParametroCurriculoDisciplina a ON a.Pk_AreaParametroCurriculoDisciplina = d.IDDominio " &
-                                      "WHERE c.IDCurriculo = @p0 AND c.AnoLetivo = @p1 AND c.IDOrganizacao = @p2 AND c.AplicacaoOrigem = @p3 ORDER BY a.Ordem",
-                                      idCurso, anoAnterior, SemOrganizacao, app.ToString()).Rows.Cast(Of DataRow) _
-                .Select(Function(r)
-                            Dim atual = atuais.FirstOrDefault(Function(a) DominiosHelper.MesmoDominio(CStr(a(1)), CStr(a(2)), CStr(r(1)), CStr(r(2))))
-                            Return New MapeadorDeDominio With {.IDDominioAnoAnterior = CInt(r(0)), .DominioAnoAnterior = CStr(r(2)), .IDDominio = If(atual Is Nothing, 0, CInt(atual(0)))}
-                        End Function).ToList()
+            Dim anteriores = DominiosHelper.GetDominios(idCurso, anoAnterior, app)
+            Dim atuais = DominiosHelper.GetDominios(idCurso, anoLetivo, app)
+            Dim usados = BaseDados.Consulta("SELECT DISTINCT d.IDDominio FROM DominiosCriteriosSemestre d JOIN CriteriosSemestre c ON c.PK_Criterio = d.FK_Criterio " &
+                                            "WHERE c.IDCurriculo = @p0 AND c.AnoLetivo = @p1 AND c.IDOrganizacao = @p2 AND c.AplicacaoOrigem = @p3",
+                                            idCurso, anoAnterior, SemOrganizacao, app.ToString()).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
+            Return anteriores.Where(Function(a) usados.Contains(a.Key)).Select(
+                Function(a) New MapeadorDeDominio With {.IDDominioAnoAnterior = a.Key, .DominioAnoAnterior = a.Value,
+                                                        .IDDominio = atuais.FirstOrDefault(Function(x) String.Equals(x.Value.Trim(), a.Value.Trim(), StringComparison.CurrentCultureIgnoreCase)).Key}).ToList()
         End Function
 
         ''' <summary>The instruments used in the earlier year's criteria of the course, each with this year's instrument of the same name.</summary>
@@ -354,44 +310,6 @@ Namespace InovarServices.CriteriosDeAvaliacao
                         .DataInico = i.DataInico, .DataFim = i.DataFim,
                         .Pesos = i.Pesos.Select(Function(p) New PesoIntrumentoPeridoSemestre With {.Periodo = p.Periodo, .Peso = CDec(p.Peso)}).ToList()}).ToList()}).ToList()}
         End Function
-
-    End Class
-
-End Namespace
-
-Namespace InovarServices.Semestres.Criterios
-
-    Partial Public Class Service
-
-        ''' <summary>A regular course's subjects in each year of study they have hours in, each with its level's domains of the year.</summary>
-        Private Shared Sub AcrescentaLinhasDoCurriculo(idCurriculo As Integer, anoLetivo As Integer, idOrganizacao As Integer, app As AppItem, linhas As List(Of AnosCriteriosAvaliacaoSemestres))
-            Dim dominios = BaseDados.Consulta("SELECT Pk_AreaParametroCurriculoDisciplina, Descricao, Ordem FROM AreaParametroCurriculoDisciplina WHERE FK_Escola = @p0 AND FK_NivelEnsino = @p1 " &
-                                              "AND AnoLectivo = @p2 ORDER BY Ordem, Pk_AreaParametroCurriculoDisciplina", CriteriosDeAvaliacao.DominiosHelper.Escola(),
-                                              CriteriosDeAvaliacao.DominiosHelper.NivelDoCurso(idCurriculo), anoLetivo).Rows.Cast(Of DataRow).ToList()
-            For Each r As DataRow In LinhasDoCurso(idCurriculo, False).Rows
-                linhas.Add(New AnosCriteriosAvaliacaoSemestres With {
-                    .IDDisciplina = CInt(r(0)), .Disciplina = CStr(r(1)), .OrdemDisciplina = CInt(r(2)), .IDGrupoOpcaoDisciplinar = CInt(r(3)), .Visivel = CInt(r(4)) <> 0,
-                    .IDAno = CInt(r(5)), .Ano = CStr(r(6)), .OrdemAno = CInt(r(7)),
-                    .Dominios = dominios.Select(Function(d) New DominiosCriteriosAvaliacaoSemestres With {.IDDominio = CInt(d(0)), .Dominio = CStr(d(1)), .Ordem = CInt(d(2))}).ToList()})
-            Next
-        End Sub
-
-        ''' <summary>The course's active subjects in each year of study (soPauta: only those shown on the grade sheet).</summary>
-        Private Shared Function LinhasDoCurso(idCurso As Integer, soPauta As Boolean) As DataTable
-            Return BaseDados.Consulta("SELECT m.FK_Disciplina, d.NomeExtenso, m.Ordem, m.FK_GrupoOpcaoDisciplinar, m.Activo, a.PK_NomeAnoEscolar, a.Designacao, a.Ano " &
-                                      "FROM MatrizCurricular m JOIN Disciplina d ON d.PK_Disciplina = m.FK_Disciplina JOIN DistribuicaoCurricular dc ON dc.FK_MatrizCurricular = m.PK_MatrizCurricular " &
-                                      "JOIN NomeAnoEscolar a ON a.PK_NomeAnoEscolar = dc.FK_NomeAnoEscolar WHERE m.FK_Curso = @p0 AND m.Activo = 1 AND dc.CargaHoraria > 0 " &
-                                      "AND (@p1 = 0 OR m.MostraDisciplinaNaPauta = 1) ORDER BY a.Ano, m.Ordem, m.PK_MatrizCurricular", idCurso, soPauta)
-        End Function
-
-        Private Shared Sub AcrescentaDestinosDeCopia(idCurso As Integer, anoLetivo As Integer, soVisiveis As Boolean, app As AppItem, destinos As List(Of AnosDisciplinarParaAplicarConfig))
-            Dim curso = CStr(If(BaseDados.Escalar("SELECT Nome FROM Curso WHERE PK_Curso = @p0", idCurso), ""))
-            For Each r As DataRow In LinhasDoCurso(idCurso, soVisiveis).Rows
-                destinos.Add(New AnosDisciplinarParaAplicarConfig With {
-                    .IDCurso = idCurso, .Curso = curso, .Fk_Disciplina = CInt(r(0)), .Disciplina = CStr(r(1)), .OrdemDisciplina = CInt(r(2)),
-                    .Fk_GrupoOpcaoDisciplinar = CInt(r(3)), .Fk_Ano = CInt(r(5)), .Ano = CStr(r(6)), .OrdemAno = CInt(r(7)), .AplicacaoOrigem = app})
-            Next
-        End Sub
 
     End Class
 

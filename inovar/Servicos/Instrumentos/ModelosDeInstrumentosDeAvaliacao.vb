@@ -125,10 +125,9 @@ Namespace InovarServices
                           InovarMais.Core.Web.ApplicationHelper.GetFromApplication().Escola.ID, anoLetivo).OrderBy(Function(x) x.Ordem)
             End Function
 
-            ''' <summary>The levels of a year of study (NomeAnoEscolar), through its teaching level.</summary>
+            ''' <summary>The levels of a curricular year (1 to 12).</summary>
             Public Shared Function GetNivelEnsinoAno(idAno As Integer) As List(Of NivelDeEnsino)
-                Return Le("EXISTS (SELECT 1 FROM NivelInstrumentoNivelEnsino m JOIN NomeAnoEscolar a ON a.FK_NivelEnsino = m.FK_NivelEnsino " &
-                          "WHERE m.FK_NivelInstrumento = n.Codigo AND a.PK_NomeAnoEscolar = @p0)", idAno)
+                Return Le("n.AnoInicio <= @p0 AND n.AnoFim >= @p0", idAno)
             End Function
 
             ''' <summary>The level of the professional courses.</summary>
