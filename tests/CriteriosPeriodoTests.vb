@@ -297,4 +297,102 @@ Public Class CriteriosPeriodoTests
         Assert.Equal({"7.º Ano   Português ", "7.º Ano   Matemática ", "8.º Ano   Português "}, Grelha(outra, "DGAnoDisciplina", 0))
     End Sub
 
+    <Fact>
+    Public Sub AsLinhasSaoAsDisciplinasComHorasDeCadaAnoEOsPesosTemOsTresPeriodos()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("INSERT INTO CriteriosSemestre (PK_Criterio, IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina) VALUES (1, 5, 2026, 0, 'Inovar_Mais_Secundario', 8, 1)")
+        Sql("INSERT INTO DominiosCriteriosSemestre (PK_DominioCriterio, FK_Criterio, IDDominio, Peso, RemaningPeriodoDoisUm) VALUES (1, 1, 2, 40, 10)")
+        Sql("INSERT INTO InstrumentosCriteriosSemestre (PK_InstrumentoCriterio, FK_DominioCriterio, AnoLetivo, CodigoIntrumento, Instrumento) VALUES (1, 1, 2026, '101', 'Teste')")
+        Sql("INSERT INTO PesoInstrumentoCriterioSemestre (FK_InstrumentoCriterio, Periodo, Peso) VALUES (1, 2, 90)")
+        Dim l = Criterios.Get(5, 2026, 3, AppItem.Inovar_Mais_Secundario)
+        Assert.Equal({"7 Português", "7 Matemática", "7 Educação Física", "8 Português"}, l.Select(Function(x) x.IDAno & " " & x.Disciplina))
+        Assert.All(l, Sub(x) Assert.Equal({"Conhecimentos", "Atitudes"}, x.Dominios.Select(Function(d) d.Dominio)))
+        Dim atitudes = l.Last().Dominios(1)
+        Assert.Equal({"1:0", "2:90", "3:0"}, atitudes.Instrumentos.Single().Pesos.Select(Function(p) p.Periodo & ":" & p.Peso))
+        Assert.False(atitudes.SomaPesoPorPeriodoComResto_MenorQue100Percent(2))
+        Assert.True(atitudes.SomaPesoPorPeriodoComResto_MenorQue100Percent(3))
+        Assert.Equal(40, atitudes.GetPesoTotal())
+        Assert.False(Ctl(Of SWF.Button)(Abre(), "btnMigrar").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub OSeparadorServeOsCursosRegularesNumAnoDeTresPeriodos()
+        Ambiente.Novo() : Curso() : Sessao()
+        Assert.NotNull(Abre())
+        Ambiente.Novo() : Curso()
+        Sql("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (2026, 'Semestres', @p0, 1)", CInt(InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Semestral))
+        Sessao()
+        Dim menu = Mostra(New MenuCursos())
+        menu.dgCursos.CurrentCell = menu.dgCursos.Rows(0).Cells(0)
+        Assert.DoesNotContain(menu.tabSeparadores.TabPages.Cast(Of SWF.TabPage), Function(p) p.Controls.OfType(Of ConfigurarCriteriosDisciplinaPeriodo).Any())
+    End Sub
+
+    <Fact>
+    Public Sub OPesoDosDominiosAcimaDe100PedeConfirmacaoEORestanteNaoUltrapassaODominio()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        PesoDominio(Dominio(ecra, "Atitudes"), "50")
+        Dim d = Dominio(ecra, "Conhecimentos")
+        PesoDominio(d, "60")
+        Mensagem("O somatório do peso dos dominios ultrapassa os 100%, atingindo os 110%.", Gizmox.WebGUI.Forms.DialogResult.No)
+        Assert.Equal("0", Ctl(Of SWF.TextBox)(d, "txtPesoDminio").Text)
+        PesoDominio(d, "50")
+        Instrumentos(d, "Teste")
+        Pesos(d, 0, "dgt1P", "60")
+        Invoca(Ctl(Of SWF.Label)(d, "lblRemaningPeriodoUm"), "OnClick", EventArgs.Empty)
+        Dim j = Aberta(Of JInserirPesosEspecial)()
+        Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "50")
+        Mensagem("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
+        Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "40")
+        j.Close()
+        Clica(ecra, "btnGuardar")
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+        Assert.Equal("50:40", Valor("SELECT CAST(Peso AS INTEGER) || ':' || CAST(RemaningPeriodoUm AS INTEGER) FROM DominiosCriteriosSemestre WHERE IDDominio = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub NaMigracaoOsDominiosSemCorrespondenciaSaoMapeadosEOsInstrumentosSemCorrespondenciaFicamDeFora()
+        Ambiente.Novo() : Curso() : Sessao()
+        Sql("UPDATE AreaParametroCurriculoDisciplina SET Descricao = 'Conhecimento e compreensão' WHERE Pk_AreaParametroCurriculoDisciplina = 1")
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (Pk_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo, Descricao, Ordem) VALUES (11, 1, 4, 2025, 'CON', 'Conhecimentos', 1)")
+        Instrumento(2025, 91, "Teste") : Instrumento(2025, 92, "Portefólio")
+        Sql("INSERT INTO CriteriosSemestre (PK_Criterio, IDCurriculo, AnoLetivo, IDOrganizacao, AplicacaoOrigem, IDAno, IDDisciplina) VALUES (1, 5, 2025, 0, 'Inovar_Mais_Secundario', 7, 1)")
+        Sql("INSERT INTO DominiosCriteriosSemestre (PK_DominioCriterio, FK_Criterio, IDDominio, Peso) VALUES (1, 1, 11, 100)")
+        Sql("INSERT INTO InstrumentosCriteriosSemestre (PK_InstrumentoCriterio, FK_DominioCriterio, AnoLetivo, CodigoIntrumento, Instrumento) VALUES (1, 1, 2025, '91', 'Teste'), (2, 1, 2025, '92', 'Portefólio')")
+        Sql("INSERT INTO CorrespondenciaNiveis (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (5, 2025, 1, '0', '19'), (5, 2026, 1, '0', '29')")
+        Dim ecra = Abre()
+        Clica(ecra, "btnMigrar")
+        Dim jd = Aberta(Of JMapearDominios)()
+        Clica(jd, "btnGravar")
+        Mensagem("Existem dominios sem correspondencia")
+        Ctl(Of SWF.DataGridView)(jd, "DG").Rows(0).Cells(1).Value = 1
+        Clica(jd, "btnGravar")
+        Clica(Aberta(Of JMapearInstrumentos)(), "btnGravar")
+        Mensagem("Existem instrumentos sem correspondência.", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal({"Teste"}, Grelha(Dominio(ecra, "Conhecimento e compreensão"), "DGInstrumentosDeAvaliacao", 0))
+        Assert.Equal("29", Valor("SELECT Fim FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 AND Nivel = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub IntervalosQueSeIntersetamOuVaziosNaoSaoGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Clica(Abre(), "btnDefinirIntevalos")
+        Dim j = Aberta(Of JDefinirIntervalos)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
+        For Each col In {"dgtInicio", "dgtFim"}
+            Celula(dg, 0, col)
+            Dim p = Aberta(Of JInserirPesosDecimaisComCasasDecimais)()
+            For Each v In If(col = "dgtInicio", {"0", "15"}, {"20", "49"})
+                p.txtPeso.Text = v
+                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+            Next
+            p.Close()
+        Next
+        Clica(j, "btnGravar")
+        Dim m = Mensagem("Para poder aplicar a configuração")
+        Assert.Contains("Os intervalos das menções não se podem intersetar.", m)
+        Assert.Contains("-Intervalos vazios", m)
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
+    End Sub
+
 End Class
