@@ -1207,3 +1207,25 @@ CREATE TABLE ManualEscolar (
     Editora TEXT NOT NULL DEFAULT '',
     ISBN TEXT NOT NULL DEFAULT ''
 );
+
+-- Critérios de avaliação por período (issue 8)
+-- The domains (areas) of the parameters of a teaching level in a school year (App: the AppItem that made it): the
+-- domains of the regular courses' criteria.
+CREATE TABLE AreaParametroCurriculoDisciplina (
+    PK_AreaParametroCurriculoDisciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL,
+    AnoLectivo INTEGER NOT NULL,
+    Codigo TEXT NOT NULL,
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Descricao TEXT NOT NULL DEFAULT '',
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    App INTEGER NOT NULL DEFAULT 0
+);
+
+-- The help manuals the screens' "Manual" link searches: title and address.
+CREATE TABLE ManualAjuda (
+    PK_ManualAjuda INTEGER PRIMARY KEY AUTOINCREMENT,
+    Titulo TEXT NOT NULL,
+    Endereco TEXT NOT NULL DEFAULT ''
+);
