@@ -1192,3 +1192,39 @@ CREATE TABLE ProfCriterioV1 (
     Peso11 REAL NOT NULL DEFAULT 0,
     Peso12 REAL NOT NULL DEFAULT 0
 );
+
+-- area L: content plans ("Planificação de conteúdos")
+
+-- A subject's content plan in a course, year of study, option group, subject type, module and school year, per
+-- application (AppItem name): its ordered items (content, sub-content) with their number of lessons, and whether
+-- teachers pick the items when writing their lesson summaries.
+CREATE TABLE PlanificacaoConteudos (
+    PK_PlanificacaoConteudos INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Ano INTEGER NOT NULL REFERENCES NomeAnoEscolar,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    FK_TipoDisciplina INTEGER NOT NULL DEFAULT 0,
+    FK_Modulo INTEGER NOT NULL DEFAULT 0,
+    AnoLectivo INTEGER NOT NULL,
+    AplicacaoOrigem TEXT NOT NULL,
+    NumeroOrdem INTEGER NOT NULL,
+    Conteudo TEXT NOT NULL,
+    SubConteudo TEXT NOT NULL DEFAULT '',
+    TotalSumarios INTEGER NOT NULL DEFAULT 0,
+    UsarNosSumarios INTEGER NOT NULL DEFAULT 1
+);
+
+-- The lesson summaries the teachers write (another module enters them), with the plan item each one covers.
+CREATE TABLE Sumario (
+    PK_Sumario INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Turma INTEGER REFERENCES Turma,
+    FK_Disciplina INTEGER REFERENCES Disciplina,
+    Data TEXT NOT NULL,
+    Texto TEXT NOT NULL DEFAULT '',
+    FK_PlanificacaoConteudos INTEGER REFERENCES PlanificacaoConteudos
+);
+
+-- The basic-education log (EnsinoBasico.LogService) keeps what was done and, where told, what it was before.
+ALTER TABLE LogCurriculo ADD COLUMN Descricao TEXT NOT NULL DEFAULT '';
+ALTER TABLE LogCurriculo ADD COLUMN DescricaoAnterior TEXT NOT NULL DEFAULT '';

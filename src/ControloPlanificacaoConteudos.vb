@@ -493,7 +493,7 @@ Public Class ControloPlanificacaoConteudos
             Return
         End If
 
-        SendFile(vm.ExportarParaExcel, "Planificacao.xls", InovarMais.Core.Shared.DownloadContentType.Excel)
+        SendFile(vm.ExportarParaExcel, "Planificacao.xlsx", InovarMais.Core.Shared.DownloadContentType.ExcelXlsx)
     End Sub
 
     Private Sub DefineAcesso()

@@ -9,7 +9,7 @@ Public Class JImportarPlanificacao
     ''' </summary>
     Const SHEET_NAME As String = "Planificacao"
     Dim _planificacaoBase As DTOPlanificacaoConteudos
-    Dim _aImportar As List(Of DTOPlanificacaoConteudos)
+    Dim _aImportar As New List(Of DTOPlanificacaoConteudos)
     Dim _linhasComErro As Dictionary(Of Integer, String)
 
     Public Sub New()
@@ -36,7 +36,7 @@ Public Class JImportarPlanificacao
 #Region " Handlers "
 
     Private Sub txtFicheiro_Click(sender As Object, e As EventArgs) Handles txtFicheiro.Click
-        OpenFileDialogXLS.Filter = "Ficheiros Excel (*.xls)|*.xls|Todos os ficheiros (*.*)|*.*"
+        OpenFileDialogXLS.Filter = "Ficheiros Excel (*.xls;*.xlsx)|*.xls;*.xlsx|Todos os ficheiros (*.*)|*.*"
         OpenFileDialogXLS.Multiselect = False
 
         OpenFileDialogXLS.ShowDialog()

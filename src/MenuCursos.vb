@@ -44,6 +44,7 @@ Class MenuCursos
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
+        Regista(Of MenuPlanificacao)(MenuPlanificacao.MENU_NAME, Function(c) c.IsRegular, Sub(ecra, c) ecra.PopulateForm(c.CursoId))
         ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
         Regista(Of ConfigurarCriteriosDisciplinaPeriodoPro)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso Not CursoPorUC(c),
             Sub(ecra, c)

@@ -16,8 +16,10 @@ Namespace InovarMais.Core.Web.Extensions.UI
                 Return _emEdicao
             End Get
             Set(value As Boolean)
+                Dim mudou = _emEdicao <> value
                 _emEdicao = value
                 MostraEstado()
+                If mudou Then _aoMudarEstado?.Invoke()
             End Set
         End Property
 
