@@ -334,11 +334,13 @@ Public Class ControloPlanificacaoConteudos
                                     ' untouched and no message is shown.
                                     If vm.EditaItem(original, editado) Then
                                         Dim row = Me.dgPlanificacao.Rows(rowIndex)
+                                        _refreshingDG = True
                                         row.Tag = editado
                                         row.Cells(dgvNumOrdem.Index).Value = editado.NumeroOrdem
                                         row.Cells(dgvConteudo.Index).Value = editado.Conteudo
                                         row.Cells(dgvSubConteudo.Index).Value = editado.SubConteudo
                                         row.Cells(dgvTotalSumarios.Index).Value = editado.TotalSumarios
+                                        _refreshingDG = False
 
                                         lblErros.Text = vm.ValidaPlanificacao().Replace(Environment.NewLine, "; ").TrimEnd(" "c, ";"c)
 

@@ -17,6 +17,7 @@ Namespace InovarMais.Core.Extensions.Data
 
     Public Module DataRows
         ''' <summary>The row's value in the column as T; valorPorOmissao when the column is missing or the value empty.</summary>
+        <Extension()>
         Public Function [Try](Of T)(linha As DataRow, coluna As Integer, valorPorOmissao As T) As T
             If linha Is Nothing OrElse coluna < 0 OrElse coluna >= linha.Table.Columns.Count OrElse linha.IsNull(coluna) Then Return valorPorOmissao
             Return CType(Convert.ChangeType(linha(coluna), GetType(T)), T)
