@@ -149,6 +149,7 @@ Public Class JImportarPlanificacao
                 Dim headers = DTOPlanificacaoConteudos.ToExcelHeaders()
                 While Not parser.EndOfData
                     Try
+                        Dim numLinha = CInt(parser.LineNumber)
                         currentLine = parser.ReadFields()
 
                         ' Rows with fewer than four fields are recorded as errors, and fields
@@ -162,9 +163,9 @@ Public Class JImportarPlanificacao
                             Dim subConteudo = currentLine(2)
                             Dim totalSumarios = currentLine(3)
 
-                            AdicionaLinha(CInt(parser.LineNumber), numeroOrdem, conteudo, subConteudo, totalSumarios)
+                            AdicionaLinha(numLinha, numeroOrdem, conteudo, subConteudo, totalSumarios)
                         Else
-                            _linhasComErro(CInt(parser.LineNumber)) = "Não tem todos os campos necessários"
+                            _linhasComErro(numLinha) = "Não tem todos os campos necessários"
                         End If
                     Catch ex As MalformedLineException
                         ' A malformed line is recorded and reading carries on with the next line.

@@ -223,4 +223,91 @@ Public Class PlanificacaoConteudosTests
         Assert.DoesNotContain("Antigo", texto)
     End Sub
 
+    ''' <summary>The view model of the 7.º year's Português plan of 2026, as the screen opens it.</summary>
+    Private Shared Function VM() As ViewModels.GerirPlanificacoesDisciplinaVM
+        Return New ViewModels.GerirPlanificacoesDisciplinaVM(1, 11, 168, 0, 0, 0, 2026, AppItem.Alunos)
+    End Function
+
+    Private Shared Function Novo(vm As ViewModels.GerirPlanificacoesDisciplinaVM, ordem As Integer, conteudo As String, tempos As Integer) As DTOPlanificacaoConteudos
+        Return New DTOPlanificacaoConteudos(0, vm.FK_Curso, vm.FK_Ano, vm.FK_Disciplina, 0, 0, 0, vm.AnoLectivo, vm.AplicacaoOrigem, ordem, conteudo, "", tempos, True)
+    End Function
+
+    <Fact>
+    Public Sub OVMRecusaItensSemConteudoSemTemposComOrdemRepetidaOuDeOutraDisciplina()
+        Ambiente.Novo() : Curso() : Item(2026, 1, "Leitura") : Sessao()
+        Dim v = VM()
+        Assert.Equal("O conteúdo não está preenchido!" & Environment.NewLine, v.AdicionaItem(Novo(v, 2, " ", 1)))
+        Assert.Equal("Falta indicar o número de tempos letivos!" & Environment.NewLine, v.AdicionaItem(Novo(v, 2, "Escrita", 0)))
+        Assert.Equal("O número de ordem já existe!" & Environment.NewLine, v.AdicionaItem(Novo(v, 1, "Escrita", 1)))
+        Dim outra = Novo(v, 2, "Escrita", 1) : outra.FK_Disciplina = 2001
+        Assert.Equal("O conteúdo não é para esta disciplina!", v.AdicionaItem(outra))
+        Assert.False(v.IsDirty)
+        Assert.Equal("", v.AdicionaItem(Novo(v, 2, " Escrita ", 1)))
+        Assert.Equal(-1, v.CopiaDoAnoLectivoPassado("admin", ""))
+    End Sub
+
+    <Fact>
+    Public Sub GravarRecusaUmPlanoInvalidoEGuardaERegistaOUsoNosSumarios()
+        Ambiente.Novo() : Curso() : Item(2026, 1, "Leitura") : Item(2026, 2, "Escrita") : Sessao()
+        Dim v = VM()
+        Dim escrita = v.PlanificacaoDisciplina.Last()
+        Dim repetido = Novo(v, 1, "Leitura", 2)
+        v.EditaItem(escrita, repetido)
+        Assert.Equal("Há números de ordem repetidos!" & Environment.NewLine & "Há conteúdos/sub-conteúdos duplicados!", v.Gravar("admin", ""))
+        Assert.Equal({"1|Leitura||2", "2|Escrita||2"}, Guardado())
+
+        v = VM()
+        v.UsarNosSumarios = False
+        Assert.Equal("", v.Gravar("admin", ""))
+        Assert.False(VM().UsarNosSumarios)
+        Assert.Equal(1L, BaseDados.Escalar("SELECT COUNT(*) FROM LogCurriculo WHERE Accao = 'Alterou uso de planificação nos sumários' AND Descricao LIKE '%de True para False'"))
+        Assert.True(Procura(Of SWF.CheckBox)(Ecra(), Function(c) c.Name = "chbNaoUsarNosSumarios").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub AImportacaoAvisaDeFicheirosQueNaoServem()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Ecra()
+        Dim lixo = Temporario(".xlsx", Text.Encoding.UTF8.GetBytes("não é uma folha"))
+        Dim semFolha = Xlsx("Folha1", {"1", "Leitura", "", "3"})
+        Dim tresColunas = Xlsx("Planificacao", {"1", "Leitura", ""})
+        For Each caso In {Tuple.Create(lixo, "O ficheiro escolhido não é um ficheiro Excel XLS ou XLSX!"), Tuple.Create(semFolha, "A folha Planificacao não está presente no ficheiro!"),
+                          Tuple.Create(tresColunas, "O número de colunas não é o esperado!")}
+            Importa(e, caso.Item1)
+            Assert.Equal(caso.Item2, Mensagem(""))
+            Clica(Janela(Of JImportarPlanificacao)(), "btImportar")
+            Assert.Equal("Não há dados a importar", Mensagem(""))
+            Janela(Of JImportarPlanificacao)().Close()
+            IO.File.Delete(caso.Item1)
+        Next
+        Assert.Empty(Guardado())
+    End Sub
+
+    <Fact>
+    Public Sub AImportacaoListaAsLinhasQueNaoServemEImportaAsOutras()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Ecra()
+        Dim f = Temporario(".csv", Text.Encoding.UTF8.GetBytes(String.Join(vbCrLf, {"1;Leitura;;3", "2;;;3", "x;Escrita;;3", "0;Escrita;;3", "3;Escrita;;0",
+                                                                                         "1;Outro;;2", "4;leitura;;2", "5;Curta", "6;Escrita;Resumo;4"}) & vbCrLf))
+        Importa(e, f, True)
+        Clica(Janela(Of JImportarPlanificacao)(), "btImportar")
+        Assert.Equal("As seguintes linhas não serão importadas:" & vbCrLf & " * Linha 2: Falta preencher dados" & vbCrLf & " * Linha 3: Formato inválido nos dados numéricos" & vbCrLf &
+                     " * Linha 4: Número de ordem inválido" & vbCrLf & " * Linha 5: Tempos letivos inválido" & vbCrLf & " * Linha 6: Dados duplicados" & vbCrLf &
+                     " * Linha 7: Dados duplicados" & vbCrLf & " * Linha 8: Não tem todos os campos necessários" & vbCrLf & vbCrLf & vbCrLf & "Deseja continuar com a importação?",
+                     Mensagem("As seguintes linhas", DR.Yes))
+        Assert.Equal({"1|Leitura||3", "6|Escrita|Resumo|4"}, Guardado())
+        IO.File.Delete(f)
+    End Sub
+
+    <Fact>
+    Public Sub MudarDeDisciplinaComAlteracoesPerguntaSeGrava()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Ecra()
+        Adiciona(e, "Leitura", "", 3)
+        ClicaCelula(Ctl(Of SWF.DataGridView)(e, "DGAnoDisciplina"), "dgtNum", 1)
+        Mensagem("Pretende gravar as alterações à planificação dos conteúdos programáticos da disciplina?", DR.Yes)
+        Assert.Equal({"1|Leitura||3"}, Guardado())
+        Assert.Empty(Itens(e))
+    End Sub
+
 End Class
