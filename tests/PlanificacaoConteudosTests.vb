@@ -79,8 +79,9 @@ Public Class PlanificacaoConteudosTests
     End Function
 
     ''' <summary>Chooses a file in the import dialog's Excel (or CSV) box and presses Importar.</summary>
-    Private Sub Importa(e As SWF.Control, caminho As String, Optional csv As Boolean = False)
+    Private Sub Importa(e As SWF.Control, caminho As String, Optional csv As Boolean = False, Optional confirmacao As String = Nothing)
         Clica(e, "btnImportar")
+        If confirmacao IsNot Nothing Then Mensagem(confirmacao, DR.Yes)
         Dim j = Janela(Of JImportarPlanificacao)()
         Gizmox.WebGUI.Forms.OpenFileDialog.Chooser = Function(d) caminho
         Dim caixa = Ctl(Of SWF.TextBox)(j, If(csv, "txtCSV", "txtFicheiro"))
@@ -308,6 +309,22 @@ Public Class PlanificacaoConteudosTests
         Mensagem("Pretende gravar as alterações à planificação dos conteúdos programáticos da disciplina?", DR.Yes)
         Assert.Equal({"1|Leitura||3"}, Guardado())
         Assert.Empty(Itens(e))
+    End Sub
+
+    <Fact>
+    Public Sub ImportarPorCimaDeUmPlanoGuardadoDeixaReverOuRecomecar()
+        Ambiente.Novo() : Curso() : Item(2026, 1, "Leitura") : Sessao()
+        Dim e = Ecra()
+        Dim f = Xlsx("Planificacao", {"1", "Escrita", "", "3"}, {"2", "Gramática", "", "4"})
+        Importa(e, f, confirmacao:="Ao proceder com a importação, os conteúdos entretanto adicionados serão perdidos!")
+        Clica(Janela(Of JImportarPlanificacao)(), "btImportar")
+        Dim caixa = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Last()
+        Assert.StartsWith("Não foi possível importar todos os registos!", caixa.Message)
+        Assert.Equal({"Rever manualmente", "Reiniciar processo"}, {"Sim", "Não"}.Select(Function(t) Procura(Of SWF.Button)(caixa, Function(b) b.DialogResult = If(t = "Sim", SWF.DialogResult.Yes, SWF.DialogResult.No)).Text))
+        caixa.Press(DR.Yes)
+        Assert.Equal({"1|Leitura||2", "2|Gramática||4"}, Itens(e))
+        Assert.Equal({"1|Leitura||2"}, Guardado())
+        IO.File.Delete(f)
     End Sub
 
 End Class
