@@ -9,7 +9,7 @@ Public Class JImportarPlanificacao
     ''' </summary>
     Const SHEET_NAME As String = "Planificacao"
     Dim _planificacaoBase As DTOPlanificacaoConteudos
-    Dim _aImportar As List(Of DTOPlanificacaoConteudos)
+    Dim _aImportar As New List(Of DTOPlanificacaoConteudos)
     Dim _linhasComErro As Dictionary(Of Integer, String)
 
     Public Sub New()
@@ -36,7 +36,7 @@ Public Class JImportarPlanificacao
 #Region " Handlers "
 
     Private Sub txtFicheiro_Click(sender As Object, e As EventArgs) Handles txtFicheiro.Click
-        OpenFileDialogXLS.Filter = "Ficheiros Excel (*.xls)|*.xls|Todos os ficheiros (*.*)|*.*"
+        OpenFileDialogXLS.Filter = "Ficheiros Excel (*.xls;*.xlsx)|*.xls;*.xlsx|Todos os ficheiros (*.*)|*.*"
         OpenFileDialogXLS.Multiselect = False
 
         OpenFileDialogXLS.ShowDialog()
@@ -149,6 +149,7 @@ Public Class JImportarPlanificacao
                 Dim headers = DTOPlanificacaoConteudos.ToExcelHeaders()
                 While Not parser.EndOfData
                     Try
+                        Dim numLinha = CInt(parser.LineNumber)
                         currentLine = parser.ReadFields()
 
                         ' Rows with fewer than four fields are recorded as errors, and fields
@@ -162,9 +163,9 @@ Public Class JImportarPlanificacao
                             Dim subConteudo = currentLine(2)
                             Dim totalSumarios = currentLine(3)
 
-                            AdicionaLinha(CInt(parser.LineNumber), numeroOrdem, conteudo, subConteudo, totalSumarios)
+                            AdicionaLinha(numLinha, numeroOrdem, conteudo, subConteudo, totalSumarios)
                         Else
-                            _linhasComErro(CInt(parser.LineNumber)) = "Não tem todos os campos necessários"
+                            _linhasComErro(numLinha) = "Não tem todos os campos necessários"
                         End If
                     Catch ex As MalformedLineException
                         ' A malformed line is recorded and reading carries on with the next line.
