@@ -1192,3 +1192,82 @@ CREATE TABLE ProfCriterioV1 (
     Peso11 REAL NOT NULL DEFAULT 0,
     Peso12 REAL NOT NULL DEFAULT 0
 );
+
+-- Critérios de avaliação por semestres e por subdomínios (issue 10, area I)
+
+-- An organisation's periods (Organizacao.Tipo is its number of periods: 2 semesters, 3 terms, 4), dates aaaa-mm-dd;
+-- Intercalar: an interim period, left out of the criteria's columns.
+CREATE TABLE PeriodoOrganizacao (
+    PK_Periodo INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Organizacao INTEGER NOT NULL REFERENCES Organizacao,
+    Designacao TEXT NOT NULL,
+    DesignacaoCurta TEXT NOT NULL DEFAULT '',
+    Inicio TEXT NOT NULL,
+    Fim TEXT NOT NULL,
+    Intercalar INTEGER NOT NULL DEFAULT 0
+);
+
+-- The domains a regular course's criteria assess in a school year (CriteriosSemestre's IDDominio, CriterioV2's).
+CREATE TABLE DominioCriterio (
+    PK_Dominio INTEGER PRIMARY KEY AUTOINCREMENT,
+    IDCurriculo INTEGER NOT NULL REFERENCES Curso,
+    AnoLetivo INTEGER NOT NULL,
+    Designacao TEXT NOT NULL,
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Ordem INTEGER NOT NULL DEFAULT 0
+);
+
+-- The school years whose criteria are by subdomain (CriteriosV2).
+CREATE TABLE CriteriosV2AnoLetivo (AnoLetivo INTEGER PRIMARY KEY);
+
+-- The subdomains (competences) the domains' criteria weigh.
+CREATE TABLE SubDominio (
+    PK_SubDominio INTEGER PRIMARY KEY AUTOINCREMENT,
+    Designacao TEXT NOT NULL,
+    Abreviatura TEXT NOT NULL DEFAULT ''
+);
+
+-- A subdomain's criterion in a domain of a subject (year, module) of a course, per school year, organisation (0:
+-- none) and application, with the dates it is assessed between and its weight per period (% of the final grade).
+CREATE TABLE CriterioV2 (
+    PK_CriterioV2 INTEGER PRIMARY KEY AUTOINCREMENT,
+    IDCurriculo INTEGER NOT NULL,
+    AnoLetivo INTEGER NOT NULL,
+    IDOrganizacao INTEGER NOT NULL DEFAULT 0,
+    AplicacaoOrigem TEXT NOT NULL,
+    IDAno INTEGER NOT NULL DEFAULT 0,
+    IDDisciplina INTEGER NOT NULL,
+    IDGrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    IDTipoDisciplina INTEGER NOT NULL DEFAULT 0,
+    IDModulo INTEGER NOT NULL DEFAULT 0,
+    IDDominio INTEGER NOT NULL,
+    IDSubDominio INTEGER NOT NULL,
+    DataInicio TEXT,
+    DataFim TEXT,
+    Utilizador TEXT
+);
+
+CREATE TABLE PesoCriterioV2 (
+    FK_CriterioV2 INTEGER NOT NULL REFERENCES CriterioV2 ON DELETE CASCADE,
+    Periodo INTEGER NOT NULL,
+    Peso REAL NOT NULL DEFAULT 0,
+    PRIMARY KEY (FK_CriterioV2, Periodo)
+);
+
+-- Entered by the assessment module: a student's grade in a subdomain's criterion (a criterion so used stays).
+CREATE TABLE AvaliacaoSubDominio (
+    FK_CriterioV2 INTEGER NOT NULL REFERENCES CriterioV2,
+    FK_Aluno INTEGER NOT NULL,
+    Valor REAL
+);
+
+-- The percentage of the assessment (Inicio to Fim) that gives each qualitative grade (NotaQualitativa.Descricao) of a
+-- course in a school year.
+CREATE TABLE CorrespondenciaNiveisQualit (
+    IDCurriculo INTEGER NOT NULL,
+    AnoLetivo INTEGER NOT NULL,
+    Nivel TEXT NOT NULL,
+    Inicio TEXT NOT NULL DEFAULT '',
+    Fim TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (IDCurriculo, AnoLetivo, Nivel)
+);

@@ -437,7 +437,7 @@ Public Class CriteriosDominioSemestre
 
     Private Sub AtualizaValor(valor As String)
         Dim novoValor As Decimal = CDec(valor)
-        Dim aplicacao = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Classificacao)
+        Dim aplicacao = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.DesempenhoREF)
         Dim celula = DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna)
         Dim p1 = TryCast(celula.Tag, PesoIntrumentoPeridoSemestre)
         If CType(aplicacao, InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursos).Opcao = 1 Then
@@ -684,7 +684,7 @@ Public Class CriteriosDominioSemestre
 
     Private Sub HandlerRemaning(valor As String)
         Dim value As Double = CDbl(valor)
-        Dim aplicacao = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.Classificacao)
+        Dim aplicacao = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(AppItem.DesempenhoREF)
         If CType(aplicacao, InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursos).Opcao = 1 Then
             ' Same conversion as in AtualizaValor, multiplied first: a domain weight of 40 and an
             ' input of 10 give 25.

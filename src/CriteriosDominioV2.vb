@@ -148,7 +148,7 @@ Public Class CriteriosDominioV2
 
         ' A type other than these three leaves the designer headers, with all four columns
         ' visible.
-        If myOrg.Tipo = Organizacao.TipoOrganizacao.Secundario Then
+        If myOrg.Tipo = Organizacao.TipoOrganizacao.Terciario Then
             Dim listaPeriodos = myOrg.Periodos.OrderBy(Function(x) x.Inicio)
 
             dgt1P.HeaderText = listaPeriodos.First.DesignacaoCurta

@@ -670,7 +670,7 @@ Public Class CriteriosV2
     ''' pnlControls is disabled as a whole, and domain controls created later take Me.Enabled
     ''' through their SetState.
     ''' </summary>
-    Public Sub SetState(estado As Boolean) Implements IConfigureAccess.SetState
+    Public Sub SetState(estado As Boolean)
         btnMigrar.Enabled = estado
         btnGuardar.Enabled = estado
         btnCopiar.Enabled = estado

@@ -28,8 +28,8 @@ Public Class JDefinirIntervalosSemestres
         wl.AddRange(GamasRepetidas())
         wl.AddRange(IntervalosVazios())
 
-        If wl.Count > 1 Then
-            W("Para poder aplicar a configuração, verifique e corrija as situações seguintes:" & vbCrLf & String.Join(vbCrLf, wl))
+        If wl.Count > 0 Then
+            MyMsg.W("Para poder aplicar a configuração, verifique e corrija as situações seguintes:" & vbCrLf & String.Join(vbCrLf, wl)) : Exit Sub
         End If
 
         InovarServices.Semestres.Criterios.CorrespondenciaNiveisBasico.Save(Niveis)

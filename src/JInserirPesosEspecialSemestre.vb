@@ -17,7 +17,7 @@ Public Class JInserirPesosEspecialSemestre
 
     Public Sub PopulateForm()
 
-        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Semestres)
+        Dim criterios = InovarServices.Semestres.Criterios.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.DesempenhoREF)
         ' Opcao 0 labels the weight as a share of the domain. Any other value labels it as a share
         ' of the final grade.
         Me.Label2.Text = If(CType(criterios, InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursos).Opcao = 0, "% Do dominio", "% Da nota final")

@@ -55,7 +55,7 @@ Public Class JSelecionarDatasDoisSemestre
         Dim datasLimits = {SessionHelper.GetFromSession().AnoLectivo.Inicio1PGlobal,
             SessionHelper.GetFromSession.AnoLectivo.Fim3PGlobal}.ToList
 
-        If UtilsNewLayout.DataEntreLimites(data, datasLimits.First, datasLimits.Last) Then
+        If InovarServices.EnsinoBasico.UtilsNewLayout.DataEntreLimites(data, datasLimits.First, datasLimits.Last) Then
             Return data.ToShortDateString
         End If
 

@@ -99,7 +99,7 @@ Public Class JSelecionarDatasSemestre
     Private Function ValidaAoMudarData(data As Date) As String
         Dim d = {SessionHelper.GetFromSession.AnoLectivo.Inicio1PGlobal, SessionHelper.GetFromSession.AnoLectivo.Fim3PGlobal}.ToList()
 
-        Dim validaData As Boolean = (UtilsNewLayout.DataEntreLimites(data, d.First, d.Last))
+        Dim validaData As Boolean = (InovarServices.EnsinoBasico.UtilsNewLayout.DataEntreLimites(data, d.First, d.Last))
         If validaData Then
             Return data.ToShortDateString
         Else

@@ -27,7 +27,7 @@ Public Class JSelecionarInstrumentosDeAvaliacaoSemestre
         dirtyWarning.SetWarningsToEnableTo(True)
     End Sub
     Private Sub Fill(l As List(Of InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento))
-        For Each val In l
+        For Each val As InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento In l
             Dim lvi As New INTV.ListViewItem
             lvi.SubItems.Add(val.Nome)
             lvi.Tag = val

@@ -55,6 +55,19 @@ Class MenuCursos
                 ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
                 ecra.PopulateForm(c.OfertaCurso)
             End Sub)
+        ' A regular course's criteria: by subdomain (CriteriosV2) in a school year set to them, by module for a course of
+        ' modules (CEF, vocational); else, in a year organised in semesters (2 or 4 periods), per semester (CriteriosSemestres).
+        Regista(Of CriteriosV2)("Critérios de avaliação", Function(c) c.IsRegular AndAlso InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.CursoId, If(vm.GetNiveis(c)(NivelEnsino.CEF) OrElse vm.GetNiveis(c)(NivelEnsino.Vocacional), InovarMais.Core.Shared.AppItem.INOVARMAIS, InovarMais.Core.Shared.AppItem.GECAM))
+            End Sub)
+        Regista(Of CriteriosSemestres)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro) AndAlso
+                                                                  Vars.SingularCases.EscolaUsaSemestres(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.CursoId)
+            End Sub)
         CriaBotoesCursos()
     End Sub
 

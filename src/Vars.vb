@@ -14,10 +14,10 @@ Namespace Vars
             Return Definicoes.CasoSingular("CarregaApenasAlgunsCursosSecundario")
         End Function
 
-        ''' <summary>Whether the school organises the school year in semesters.</summary>
+        ''' <summary>Whether the school organises the school year in semesters (2 periods, or 4: two semesters of two).</summary>
         Public Shared Function EscolaUsaSemestres(anoLetivo As Integer) As Boolean
             Return InovarServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(anoLetivo).
-                Any(Function(x) x.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Semestral AndAlso x.Disponivel)
+                Any(Function(x) (x.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Semestral OrElse x.Tipo = InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Terciario) AndAlso x.Disponivel)
         End Function
     End Class
 

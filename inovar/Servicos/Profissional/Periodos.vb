@@ -4,15 +4,20 @@ Namespace InovarDal.IdentOrmModel
 
     ''' <summary>A way the school year is organised in periods, and whether the school uses it that year.</summary>
     Public Class Organizacao
+        ''' <summary>
+        ''' The kind of organisation, by its number of periods; the screens name the kinds in several ways, each name keeping
+        ''' the periods its screen gives it.
+        ''' </summary>
         Public Enum TipoOrganizacao
-            Escola = 1
-            NivelEscola = 2
+            Semestral = 2
+            NivelEscola_2P = 2
+            Secundario = 2
+            Trimestral = 3
+            Escola = 3
             Periodo = 3
-            Trimestral = 4
-            Semestral = 5
-            Primario = 6
-            Secundario = 7
-            Terciario = 8
+            Primario = 3
+            NivelEscola_3P = 4
+            Terciario = 4
         End Enum
 
         Public Property Id As Integer
