@@ -506,7 +506,7 @@ Partial Public Class CriteriosSemestres
     End Sub
 
     Private Sub RecebeDominios(l As List(Of MapeadorDeDominio))
-        mapasDominios = l
+        mapasDominios = l : CheckInstrumentos()
     End Sub
 
     Private Sub CheckInstrumentos()

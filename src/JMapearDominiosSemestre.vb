@@ -51,7 +51,7 @@ Public Class JMapearDominiosSemestre
             MyMsg.W("Existem dominios sem correspondencia")
             Return
         End If
-        RaiseEvent MapeouDominios(mapa)
+        Me.Close() : RaiseEvent MapeouDominios(mapa)
     End Sub
 
     Private Sub DGIntevalosNiveis_CellValueChanged(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGIntevalosNiveis.CellValueChanged

@@ -193,7 +193,7 @@ Namespace InovarServices.CriteriosV2
                 Return linhas.Select(Function(d) New DisciplinaParaCriterios With {.IDAno = d.Fk_Ano, .Ano = d.Ano, .OrdemAno = d.OrdemAno, .IDDisciplina = d.Fk_Disciplina,
                     .Disciplina = d.Disciplina, .OrdemDisciplina = d.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = d.Fk_GrupoOpcaoDisciplinar}).ToList()
             End If
-            Return BaseDados.Consulta("SELECT m.FK_Disciplina, d.NomeExtenso, m.Ordem, m.FK_GrupoOpcaoDisciplinar, v.PK_MatrizModuloVocacional, v.Cod, v.Descricao, n.PK_NomeAnoEscolar, n.Designacao, n.Ano " &
+            Return BaseDados.Consulta("SELECT m.FK_Disciplina, d.NomeExtenso, m.Ordem, m.FK_GrupoOpcaoDisciplinar, v.PK_MatrizModuloVocacional, v.Cod, v.Descricao, n.Ano, n.Designacao, n.Ano " &
                                       "FROM MatrizCurricular m JOIN Disciplina d ON d.PK_Disciplina = m.FK_Disciplina JOIN MatrizModuloVocacional v ON v.FK_MatrizCurricular = m.PK_MatrizCurricular " &
                                       "JOIN DistribuicaoModulo dm ON dm.FK_MatrizModuloVocacional = v.PK_MatrizModuloVocacional JOIN NomeAnoEscolar n ON n.PK_NomeAnoEscolar = dm.FK_NomeAnoEscolar " &
                                       "WHERE m.FK_Curso = @p0 AND m.Activo = 1 AND (@p1 = 0 OR EXISTS (SELECT 1 FROM Turma t WHERE t.FK_Curso = m.FK_Curso AND t.AnoLectivo = @p2 AND t.Ano = n.Ano)) " &

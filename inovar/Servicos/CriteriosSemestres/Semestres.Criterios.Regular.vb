@@ -52,7 +52,7 @@ Namespace InovarServices.Semestres.Criterios
         End Sub
 
         Private Shared Function LinhasDoCurso(idCurso As Integer) As List(Of AnosDisciplinarParaAplicarConfig)
-            Return BaseDados.Consulta("SELECT c.PK_Curso, c.Nome, n.PK_NomeAnoEscolar, n.Designacao, n.Ano, m.FK_Disciplina, d.NomeExtenso, m.Ordem, m.FK_GrupoOpcaoDisciplinar " &
+            Return BaseDados.Consulta("SELECT c.PK_Curso, c.Nome, n.Ano, n.Designacao, n.Ano, m.FK_Disciplina, d.NomeExtenso, m.Ordem, m.FK_GrupoOpcaoDisciplinar " &
                                       "FROM MatrizCurricular m JOIN Curso c ON c.PK_Curso = m.FK_Curso JOIN Disciplina d ON d.PK_Disciplina = m.FK_Disciplina " &
                                       "JOIN DistribuicaoCurricular dc ON dc.FK_MatrizCurricular = m.PK_MatrizCurricular JOIN NomeAnoEscolar n ON n.PK_NomeAnoEscolar = dc.FK_NomeAnoEscolar " &
                                       "WHERE m.FK_Curso = @p0 AND m.Activo = 1 ORDER BY n.Ano, m.Ordem, m.PK_MatrizCurricular", idCurso).Rows.Cast(Of DataRow).

@@ -1,0 +1,167 @@
+Imports EnsinoBasico
+Imports SWF = System.Windows.Forms
+Imports GListViewItem = Gizmox.WebGUI.Forms.ListViewItem
+Imports InovarMais.Core.Shared
+
+''' <summary>The criteria of a regular course by semesters (CriteriosSemestres) and by subdomain (CriteriosV2).</summary>
+Public Class CriteriosSemestresTests
+    Implements IDisposable
+
+    Private ReadOnly _cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = _cultura
+        For Each f In SWF.Application.OpenForms.Cast(Of SWF.Form).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A 3rd cycle course (1) with Português and Matemática in the 7th year, the domains Conhecimentos and Atitudes of
+    ''' the year (and of the one before), the instruments Teste and Trabalho, and the year organised in periods of tipo
+    ''' (2: two semesters, 3: three terms, 4: four).
+    ''' </summary>
+    Private Sub Curso(Optional tipo As Integer = 2, Optional ano As Integer = 2026)
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso) VALUES (101, 'Português'), (102, 'Matemática')")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, 4, 'Ensino Básico', 2020, 2030)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, 7, '7A')")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (1, 1, 101, 1), (2, 1, 102, 2)")
+        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (1, 11, 5), (2, 11, 5)")
+        For Each a In {2025, 2026}
+            Sql("INSERT INTO DominioCriterio (IDCurriculo, AnoLetivo, Designacao, Ordem) VALUES (1, @p0, 'Conhecimentos', 1), (1, @p0, 'Atitudes', 2)", a)
+            For Each i In {"Teste", "Trabalho"}
+                Dim id = BaseDados.Insere("INSERT INTO InstrumentoAvaliacao (AnoLectivo, Nome) VALUES (@p0, @p1)", a, i)
+                Sql("INSERT INTO InstrumentoAvaliacaoNivel (FK_Instrumento, Nivel) VALUES (@p0, 4)", id)
+            Next
+            Dim org = BaseDados.Insere("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (@p0, @p1, @p2, 1)", a, tipo & " períodos", tipo)
+            For p = 1 To tipo
+                Dim inicio = New Date(a, 9, 1).AddMonths((p - 1) * 10 \ tipo)
+                Sql("INSERT INTO PeriodoOrganizacao (FK_Organizacao, Designacao, DesignacaoCurta, Inicio, Fim) VALUES (@p0, @p1, @p2, @p3, @p4)", org, p & ".º Período", p & ".º P" & tipo,
+                    inicio.ToString("yyyy-MM-dd"), inicio.AddMonths(10 \ tipo).AddDays(-1).ToString("yyyy-MM-dd"))
+            Next
+        Next
+    End Sub
+
+    Private Shared Function Abre(Of T As SWF.Control)() As T
+        Dim menu = Mostra(New MenuCursos())
+        menu.dgCursos.CurrentCell = menu.dgCursos.Rows(0).Cells(0)
+        Separador(menu, "Critérios de avaliação")
+        Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of T)().Single()
+    End Function
+
+    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
+        Return DirectCast(f.Controls.Find(nome, True).First(), T)
+    End Function
+
+    Private Shared Sub Clica(f As SWF.Control, nome As String)
+        Ctl(Of SWF.Button)(f, nome).PerformClick()
+    End Sub
+
+    Private Shared Function Aberta(Of T As SWF.Form)() As T
+        Return SWF.Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
+        Dim t = o.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(o, args)
+    End Sub
+
+    Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
+        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
+        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
+    End Sub
+
+    Private Shared Sub Escolhe(f As SWF.Control, texto As String)
+        Dim dg = Ctl(Of SWF.DataGridView)(f, "DGAnoDisciplina")
+        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Contains(texto)).Index, dg.Columns(0).Name)
+    End Sub
+
+    Private Shared Sub Enter(t As SWF.TextBox, texto As String)
+        t.Text = texto
+        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+    End Sub
+
+    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
+        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
+            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))).ToArray()).TrimEnd()).ToList()
+    End Function
+
+    Private Shared Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
+        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
+        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", Mensagens()))
+        m.Press(resposta)
+        Return m.Message
+    End Function
+
+    Private Shared Function Mensagens() As List(Of String)
+        Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
+    End Function
+
+    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
+        Return CStr(If(BaseDados.Escalar(sql, p), ""))
+    End Function
+
+    Private Shared Function Dominio(Of T As SWF.Control)(ecra As SWF.Control, nome As String) As T
+        Return Ctl(Of SWF.Control)(ecra, "pnlControls").Controls.OfType(Of T)().Single(Function(x) Ctl(Of SWF.Label)(x, "lblDominio").Text = nome)
+    End Function
+
+    ''' <summary>Ticks instruments in the picker opened by a semester domain's "+".</summary>
+    Private Shared Sub Instrumentos(dominio As SWF.Control, ParamArray nomes As String())
+        Clica(dominio, "btnAdd")
+        Dim j = Aberta(Of JSelecionarInstrumentosDeAvaliacaoSemestre)()
+        For Each i In j.lvpesos.Items.Cast(Of GListViewItem)().Where(Function(x) nomes.Contains(x.SubItems(x.SubItems.Count - 1).Text))
+            i.Checked = True
+        Next
+        Invoca(j.lvpesos, "OnClick", EventArgs.Empty)
+        Clica(j, "btnGravar")
+    End Sub
+
+    ''' <summary>Types weights, one Enter each, in the popup opened on a grid's cell.</summary>
+    Private Shared Sub Pesos(dg As SWF.DataGridView, linha As Integer, coluna As String, ParamArray pesos As String())
+        Celula(dg, linha, coluna)
+        Dim j = Aberta(Of JInserirPesosEspecialSemestre)()
+        For Each p In pesos
+            Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), p)
+        Next
+        j.Close()
+    End Sub
+
+    <Fact>
+    Public Sub OsInstrumentosDeUmDominioComDatasDeUmSemestreEPesosPorSemestreSaoGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Assert.Equal({"7.º Ano   Português", "7.º Ano   Matemática"}, Grelha(ecra, "DGAnoDisciplina", 0))
+        Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos")
+        Dim dg = Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao")
+        Assert.Equal({"1.º P2", "2.º P2"}, dg.Columns.Cast(Of SWF.DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.HeaderText.Contains("P")).Select(Function(c) c.HeaderText))
+        d.txtPesoDminio.Text = "60"
+        Instrumentos(d, "Teste", "Trabalho")
+        Pesos(dg, 0, "dgt1P", "70", "30")
+        Pesos(dg, 0, "dgt2P", "50", "50")
+        Celula(dg, 0, "dgtIntervaloDeDatas")
+        Dim datas = Aberta(Of JSelecionarDatasSemestre)()
+        Dim momentos = Ctl(Of SWF.ComboBox)(datas, "cmbMomentos")
+        momentos.SelectedIndex = 2
+        Clica(datas, "btnGravar")
+        Clica(ecra, "btnGuardar")
+        Assert.Empty(Mensagens())
+
+        ApplicationHelper.Inicia(1) : Sessao()
+        ecra = Abre(Of CriteriosSemestres)()
+        d = Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos")
+        Assert.Equal("60", d.txtPesoDminio.Text)
+        Assert.Equal({"Teste|01-02-2027 - 30-06-2027", "Trabalho|"}, Grelha(d, "DGInstrumentosDeAvaliacao", 0, 1))
+        Assert.Equal("70|50;30|50", Valor("SELECT group_concat(x, ';') FROM (SELECT group_concat(printf('%g', p.Peso), '|') x FROM PesoInstrumentoCriterioSemestre p " &
+                                          "WHERE p.Periodo <= 2 GROUP BY p.FK_InstrumentoCriterio ORDER BY p.FK_InstrumentoCriterio)"))
+    End Sub
+
+End Class
