@@ -57,7 +57,7 @@ Partial Public Class JCopiarParaSemestres
             Return
         End If
 
-        RaiseEvent Selecionou(l)
+        RaiseEvent Selecionou(l) : Me.Close()
     End Sub
 
     Private Sub cbxSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles cbxSelectAll.CheckedChanged

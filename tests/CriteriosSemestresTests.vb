@@ -164,4 +164,109 @@ Public Class CriteriosSemestresTests
                                           "WHERE p.Periodo <= 2 GROUP BY p.FK_InstrumentoCriterio ORDER BY p.FK_InstrumentoCriterio)"))
     End Sub
 
+    ''' <summary>Português's criteria: Conhecimentos 100% with Teste, 100% of the domain in each semester.</summary>
+    Private Shared Function CriteriosDePortugues() As CriteriosSemestres
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos")
+        d.txtPesoDminio.Text = "100"
+        Instrumentos(d, "Teste")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt1P", "100")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt2P", "100")
+        Return ecra
+    End Function
+
+    <Fact>
+    Public Sub OsCriteriosDeUmaDisciplinaSaoCopiadosParaOutras()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = CriteriosDePortugues()
+        Clica(ecra, "btnCopiar")
+        Dim j = Aberta(Of JCopiarParaSemestres)()
+        Dim itens = j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).ToList()
+        Assert.Equal({"7.º Ano  Matemática  Ensino Básico"}, itens.Select(Function(x) x.SubItems(x.SubItems.Count - 1).Text.Trim().Replace("   ", " ")))
+        itens(0).Checked = True
+        Invoca(j.lvAnosDisciplinas, "OnClick", EventArgs.Empty)
+        Clica(j, "btnGravar")
+        Assert.False(j.Visible)
+        Escolhe(ecra, "Matemática")
+        Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos")
+        Assert.Equal("100", d.txtPesoDminio.Text)
+        Assert.Equal({"Teste"}, Grelha(d, "DGInstrumentosDeAvaliacao", 0))
+        Assert.Equal("2", Valor("SELECT COUNT(*) FROM CriteriosSemestre WHERE AplicacaoOrigem = 'DesempenhoREF'"))
+    End Sub
+
+    ''' <summary>Types the column's values (from the first row) in the intervals' entry box.</summary>
+    Private Shared Sub Intervalos(j As SWF.Form, coluna As String, ParamArray valores As String())
+        Celula(Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis"), 0, coluna)
+        Dim caixa = Aberta(Of JInserirPesosDecimaisSemestres)()
+        For Each v In valores
+            caixa.txtPeso.Text = v
+            Invoca(caixa.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+        Next
+        caixa.Close()
+    End Sub
+
+    <Fact>
+    Public Sub OsIntervalosDosNiveisSaoGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Clica(Abre(Of CriteriosSemestres)(), "btnDefinirIntevalos")
+        Dim j = Aberta(Of JDefinirIntervalosSemestres)()
+        Intervalos(j, "dgtInicio", "0", "20", "50", "70", "90")
+        Intervalos(j, "dgtFim", "19", "49", "69", "89", "100")
+        Clica(j, "btnGravar")
+        Assert.Empty(Mensagens())
+        Assert.Equal("1:0-19 2:20-49 3:50-69 4:70-89 5:90-100", Valor("SELECT group_concat(Nivel || ':' || Inicio || '-' || Fim, ' ') FROM (SELECT * FROM CorrespondenciaNiveis WHERE IDCurriculo = 1 AND AnoLetivo = 2026 ORDER BY Nivel)"))
+    End Sub
+
+    <Fact>
+    Public Sub IntervalosQueSeIntersetamOuVaziosNaoSaoGravados()
+        Ambiente.Novo() : Curso() : Sessao()
+        Clica(Abre(Of CriteriosSemestres)(), "btnDefinirIntevalos")
+        Dim j = Aberta(Of JDefinirIntervalosSemestres)()
+        Intervalos(j, "dgtInicio", "0", "20")
+        Intervalos(j, "dgtFim", "20", "49")
+        Clica(j, "btnGravar")
+        Dim m = Mensagem("Os intervalos das menções não se podem intersetar.")
+        Assert.Contains("-Intervalos vazios", m)
+        Assert.True(j.Visible)
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
+    End Sub
+
+    <Fact>
+    Public Sub OsCriteriosDoAnoAnteriorSaoRecuperadosComOsDominiosEInstrumentosMapeados()
+        Ambiente.Novo() : Curso()
+        Sql("UPDATE DominioCriterio SET Designacao = 'Valores' WHERE AnoLetivo = 2026 AND Designacao = 'Atitudes'")
+        Sql("UPDATE InstrumentoAvaliacao SET Nome = 'Trabalho prático' WHERE AnoLectivo = 2026 AND Nome = 'Trabalho'")
+        Dim org2025 = CInt(Valor("SELECT PK_Organizacao FROM Organizacao WHERE AnoLectivo = 2025"))
+        Dim anterior = InovarServices.Semestres.Criterios.Service.Get(1, 2025, org2025, AppItem.DesempenhoREF).First(Function(x) x.IDDisciplina = 101)
+        For Each d In anterior.Dominios
+            Dim nome = If(d.Dominio = "Conhecimentos", "Teste", "Trabalho")
+            d.Peso = If(d.Dominio = "Conhecimentos", 70, 30)
+            d.Instrumentos.Add(New InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre With {.AnoLetivo = 2025, .Instrumento = nome,
+                .CodigoIntrumento = Valor("SELECT CodigoInstrumento FROM InstrumentoAvaliacao WHERE AnoLectivo = 2025 AND Nome = @p0", nome),
+                .DataInico = New Date(2025, 9, 1), .DataFim = New Date(2026, 1, 31),
+                .Pesos = {New InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre With {.Periodo = 1, .Peso = 100}}.ToList()})
+        Next
+        InovarServices.Semestres.Criterios.Service.Save({anterior}, "admin")
+        Sessao()
+
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Assert.True(ecra.btnMigrar.Visible)
+        Clica(ecra, "btnMigrar")
+        Dim jd = Aberta(Of JMapearDominiosSemestre)()
+        Assert.Equal({"Conhecimentos", "Atitudes"}, Grelha(jd, "DGIntevalosNiveis", 0))
+        Ctl(Of SWF.DataGridView)(jd, "DGIntevalosNiveis").Rows(1).Cells("dgtComboDominios").Value = CInt(Valor("SELECT PK_Dominio FROM DominioCriterio WHERE AnoLetivo = 2026 AND Designacao = 'Valores'"))
+        Clica(jd, "btnGravar")
+        Dim ji = Aberta(Of JMapearInstrumentosSemestre)()
+        Assert.Equal({"Teste", "Trabalho"}, Grelha(ji, "DG", 0))
+        Ctl(Of SWF.DataGridView)(ji, "DG").Rows(1).Cells("dgtComboDominios").Value = 9999
+        Clica(ji, "btnGravar")
+
+        Assert.False(ecra.btnMigrar.Visible)
+        Assert.Equal({"Teste|01-09-2026 - 31-01-2027"}, Grelha(Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos"), "DGInstrumentosDeAvaliacao", 0, 1))
+        Dim valores = Dominio(Of CriteriosDominioSemestre)(ecra, "Valores")
+        Assert.Equal("30", valores.txtPesoDminio.Text)
+        Assert.Equal({"Trabalho"}, Grelha(valores, "DGInstrumentosDeAvaliacao", 0))
+        Assert.Equal("Trabalho", Valor("SELECT i.Instrumento FROM InstrumentosCriteriosSemestre i JOIN InstrumentoAvaliacao a ON a.CodigoInstrumento = i.CodigoIntrumento WHERE a.AnoLectivo = 2026 AND i.AnoLetivo = 2026 AND a.Nome = 'Trabalho'"))
+    End Sub
+
 End Class
