@@ -24,7 +24,7 @@ Public Class JAddSubdominio
         Text = "ADICIONAR SUBDOMÍNIO"
         ClientSize = New Drawing.Size(400, 420)
         DG.Columns.AddRange(dgcEscolhido, dgtSubdominio)
-        pnlNovo.Controls.AddRange(New Gizmox.WebGUI.Forms.Control() {txtNovo, btnNovo})
+        pnlNovo.Controls.Add(txtNovo) : pnlNovo.Controls.Add(btnNovo)
         Controls.Add(DG)
         Controls.Add(pnlNovo)
         Controls.Add(btnGravar)
@@ -60,8 +60,9 @@ Public Class JAddSubdominio
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
         Dim escolhidos = Marcados()
         Dim tirar = criterios.Select(Function(c) c.IDSubDominio).Distinct().Where(Function(id) Not escolhidos.Contains(id)).ToList()
+        Dim novos = DG.Rows.Cast(Of Gizmox.WebGUI.Forms.DataGridViewRow).Select(Function(r) CType(r.Tag, SubDominios)).Where(Function(s) escolhidos.Contains(s.Id)).ToList()
         Close()
         tirar.ForEach(Sub(id) remove(id))
-        adiciona(DG.Rows.Cast(Of Gizmox.WebGUI.Forms.DataGridViewRow).Select(Function(r) CType(r.Tag, SubDominios)).Where(Function(s) escolhidos.Contains(s.Id)).ToList())
+        adiciona(novos)
     End Sub
 End Class

@@ -20,7 +20,7 @@ Public Class JSelecionarDatas
         ClientSize = New Drawing.Size(210, 104)
         Controls.Add(New Gizmox.WebGUI.Forms.Label With {.Text = "Início", .Location = New Drawing.Point(10, 12), .Size = New Drawing.Size(55, 20)})
         Controls.Add(New Gizmox.WebGUI.Forms.Label With {.Text = "Termo", .Location = New Drawing.Point(10, 40), .Size = New Drawing.Size(55, 20)})
-        Controls.AddRange(New Gizmox.WebGUI.Forms.Control() {lblDataInicio, lblDataFim, btnGravar, btnRepor})
+        Controls.Add(lblDataInicio) : Controls.Add(lblDataFim) : Controls.Add(btnGravar) : Controls.Add(btnRepor)
     End Sub
 
     Public Sub PopulateForm(inicio As String, fim As String)
@@ -43,8 +43,9 @@ Public Class JSelecionarDatas
     End Function
 
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
+        Dim inicio = Data(lblDataInicio.Text), fim = Data(lblDataFim.Text)
         Close()
-        RaiseEvent EscolheuDatas(Data(lblDataInicio.Text), Data(lblDataFim.Text))
+        RaiseEvent EscolheuDatas(inicio, fim)
     End Sub
 
     Private Sub btnRepor_Click(sender As Object, e As EventArgs) Handles btnRepor.Click

@@ -25,17 +25,19 @@ Public Class CriteriosSemestresTests
     ''' the year (and of the one before), the instruments Teste and Trabalho, and the year organised in periods of tipo
     ''' (2: two semesters, 3: three terms, 4: four).
     ''' </summary>
-    Private Sub Curso(Optional tipo As Integer = 2, Optional ano As Integer = 2026)
+    Private Sub Curso(Optional tipo As Integer = 2, Optional nivel As Integer = 4)
+        Dim ano = If(nivel = 4, 7, 1)
         Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso) VALUES (101, 'Português'), (102, 'Matemática')")
-        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, 4, 'Ensino Básico', 2020, 2030)")
-        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, 7, '7A')")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, @p0, 'Ensino Básico', 2020, 2030)", nivel)
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, @p0, 'A')", ano)
         Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (1, 1, 101, 1), (2, 1, 102, 2)")
-        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) VALUES (1, 11, 5), (2, 11, 5)")
+        Sql("INSERT INTO DistribuicaoCurricular (FK_MatrizCurricular, FK_NomeAnoEscolar, CargaHoraria) SELECT m, PK_NomeAnoEscolar, 5 FROM NomeAnoEscolar, (SELECT 1 m UNION SELECT 2) " &
+            "WHERE FK_NivelEnsino = @p0 AND Ano = @p1", nivel, ano)
         For Each a In {2025, 2026}
             Sql("INSERT INTO DominioCriterio (IDCurriculo, AnoLetivo, Designacao, Ordem) VALUES (1, @p0, 'Conhecimentos', 1), (1, @p0, 'Atitudes', 2)", a)
             For Each i In {"Teste", "Trabalho"}
                 Dim id = BaseDados.Insere("INSERT INTO InstrumentoAvaliacao (AnoLectivo, Nome) VALUES (@p0, @p1)", a, i)
-                Sql("INSERT INTO InstrumentoAvaliacaoNivel (FK_Instrumento, Nivel) VALUES (@p0, 4)", id)
+                Sql("INSERT INTO InstrumentoAvaliacaoNivel (FK_Instrumento, Nivel) VALUES (@p0, @p1)", id, nivel)
             Next
             Dim org = BaseDados.Insere("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (@p0, @p1, @p2, 1)", a, tipo & " períodos", tipo)
             For p = 1 To tipo
@@ -267,6 +269,116 @@ Public Class CriteriosSemestresTests
         Assert.Equal("30", valores.txtPesoDminio.Text)
         Assert.Equal({"Trabalho"}, Grelha(valores, "DGInstrumentosDeAvaliacao", 0))
         Assert.Equal("Trabalho", Valor("SELECT i.Instrumento FROM InstrumentosCriteriosSemestre i JOIN InstrumentoAvaliacao a ON a.CodigoInstrumento = i.CodigoIntrumento WHERE a.AnoLectivo = 2026 AND i.AnoLetivo = 2026 AND a.Nome = 'Trabalho'"))
+    End Sub
+
+    ''' <summary>The course (a year organised in terms) with criteria by subdomain, the subdomains Compreensão, Expressão and Oralidade.</summary>
+    Private Sub CursoV2(Optional nivel As Integer = 4)
+        Curso(3, nivel)
+        Sql("INSERT INTO CriteriosV2AnoLetivo (AnoLetivo) VALUES (2026)")
+        Sql("INSERT INTO SubDominio (PK_SubDominio, Designacao) VALUES (1, 'Compreensão'), (2, 'Expressão'), (3, 'Oralidade')")
+    End Sub
+
+    ''' <summary>Ticks subdomains in the dialog opened by a domain's "Adicionar subdomínio".</summary>
+    Private Shared Sub Subdominios(dominio As SWF.Control, ParamArray nomes As String())
+        Clica(dominio, "btnAdd")
+        Dim j = Aberta(Of JAddSubdominio)()
+        For Each r In Ctl(Of SWF.DataGridView)(j, "DG").Rows.Cast(Of SWF.DataGridViewRow).Where(Function(x) nomes.Contains(CStr(x.Cells(1).Value)))
+            r.Cells(0).Value = True
+        Next
+        Clica(j, "btnGravar")
+    End Sub
+
+    ''' <summary>Conhecimentos of Português with Compreensão (60% in the 1st term, 50% in the 2nd) and Expressão (40%, 50%), saved.</summary>
+    Private Shared Function CriteriosV2DePortugues() As CriteriosV2
+        Dim ecra = Abre(Of CriteriosV2)()
+        Dim d = Dominio(Of CriteriosDominioV2)(ecra, "Conhecimentos")
+        Subdominios(d, "Compreensão", "Expressão")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt1P", "60", "40")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt2P", "50", "50")
+        Clica(ecra, "btnGuardar")
+        Return ecra
+    End Function
+
+    <Fact>
+    Public Sub OsSubdominiosDeUmDominioComPesosPorPeriodoSaoGravados()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        CriteriosV2DePortugues()
+        Assert.Empty(Mensagens())
+
+        ApplicationHelper.Inicia(1) : Sessao()
+        Dim d = Dominio(Of CriteriosDominioV2)(Abre(Of CriteriosV2)(), "Conhecimentos")
+        Assert.Equal({"Compreensão|60|50", "Expressão|40|50"}, Grelha(d, "DG", 0, 2, 3))
+        Assert.Equal({"1.º P3", "2.º P3", "3.º P3"}, Ctl(Of SWF.DataGridView)(d, "DG").Columns.Cast(Of SWF.DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.HeaderText.Contains("P")).Select(Function(c) c.HeaderText))
+        Assert.Equal("100", Ctl(Of SWF.Label)(d, "lblSumPeriodoUm").Text)
+    End Sub
+
+    <Fact>
+    Public Sub PesosDosSubdominiosAcimaDe100PorCentoSaoRecusados()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        Dim d = Dominio(Of CriteriosDominioV2)(Abre(Of CriteriosV2)(), "Atitudes")
+        Subdominios(d, "Compreensão", "Expressão")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt1P", "60", "50")
+        Mensagem("O somatório do peso dos subdomínios não pode ultrapassar os 100%.")
+        Assert.Equal({"Compreensão|60", "Expressão|"}, Grelha(d, "DG", 0, 2))
+    End Sub
+
+    <Fact>
+    Public Sub UmSubdominioEmUsoNaoEApagadoEOsOutrosSaoNaHora()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        Dim ecra = CriteriosV2DePortugues()
+        Sql("INSERT INTO AvaliacaoSubDominio (FK_CriterioV2, FK_Aluno, Valor) SELECT PK_CriterioV2, 1, 80 FROM CriterioV2 WHERE IDSubDominio = 1")
+        Dim d = Dominio(Of CriteriosDominioV2)(ecra, "Conhecimentos")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgcApagar")
+        Mensagem("Este subdomínio encontra-se em uso, pelo que não pode ser apagado.")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DG"), 1, "dgcApagar")
+        Mensagem("Deseja remover o subdomínio selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        Assert.Equal({"Compreensão"}, Grelha(d, "DG", 0))
+        Assert.Equal("1", Valor("SELECT group_concat(IDSubDominio) FROM CriterioV2"))
+    End Sub
+
+    <Fact>
+    Public Sub OsCriteriosPorSubdominioSaoCopiadosParaOutraDisciplina()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        Dim ecra = CriteriosV2DePortugues()
+        Clica(ecra, "btnCopiar")
+        Dim j = Aberta(Of JCopyCriteriosV2)()
+        Dim lista = Ctl(Of SWF.ListView)(j, "lvAnosDisciplinas")
+        Assert.Equal({"7.º Ano  Matemática"}, lista.Items.Cast(Of SWF.ListViewItem).Select(Function(x) x.Text))
+        Clica(j, "btnGravar")
+        Mensagem("Tem que selecionar pelo menos um registo.")
+        lista.Items(0).Checked = True
+        Clica(j, "btnGravar")
+        Escolhe(ecra, "Matemática")
+        Assert.Equal({"Compreensão|60|50", "Expressão|40|50"}, Grelha(Dominio(Of CriteriosDominioV2)(ecra, "Conhecimentos"), "DG", 0, 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub AOrdemDasDisciplinasMudadaEAOrdemDosCriterios()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        Assert.Equal({"7.º Ano   Português", "7.º Ano   Matemática"}, Grelha(Abre(Of CriteriosV2)(), "DGAnoDisciplina", 0))
+        Using j As New JOrdenacao
+            j.ShowDialog()
+            j.Populate(1)
+            Dim dg = Ctl(Of SWF.DataGridView)(j, "DG")
+            dg.Rows(0).Cells("dgtOrdem").Value = 3
+            Clica(j, "BtGravar")
+        End Using
+        Assert.Equal({"7.º Ano   Matemática", "7.º Ano   Português"}, Grelha(Abre(Of CriteriosV2)(), "DGAnoDisciplina", 0))
+    End Sub
+
+    <Fact>
+    Public Sub OsIntervalosQualitativosSaoGravados()
+        Ambiente.Novo() : CursoV2(2)
+        Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, Ordem) VALUES (1, 2, 'I', 'Insuficiente', 1), (1, 2, 'S', 'Suficiente', 2), (1, 2, 'B', 'Bom', 3)")
+        Sessao()
+        Clica(Abre(Of CriteriosV2)(), "btnDefinirIntevalos")
+        Dim j = Aberta(Of JDefinirIntervalosQualitativo)()
+        Assert.Equal({"Insuficiente", "Suficiente", "Bom"}, Grelha(j, "DGIntevalosNiveis", 0))
+        Intervalos(j, "dgtInicio", "0", "50", "70")
+        Intervalos(j, "dgtFim", "49", "69", "100")
+        Clica(j, "btnGravar")
+        Assert.Empty(Mensagens())
+        Assert.Equal("Insuficiente:0-49 Suficiente:50-69 Bom:70-100", Valor("SELECT group_concat(Nivel || ':' || Inicio || '-' || Fim, ' ') FROM (SELECT * FROM CorrespondenciaNiveisQualit WHERE IDCurriculo = 1 AND AnoLetivo = 2026 ORDER BY CAST(Inicio AS INTEGER))"))
     End Sub
 
 End Class
