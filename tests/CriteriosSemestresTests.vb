@@ -156,6 +156,7 @@ Public Class CriteriosSemestresTests
         Clica(datas, "btnGravar")
         Clica(ecra, "btnGuardar")
         Assert.Empty(Mensagens())
+        Assert.Equal("2", Valor("SELECT COUNT(*) FROM LogCurriculo WHERE Accao LIKE 'CRITERIOS: INSERIU%Conhecimentos: %'"))
 
         ApplicationHelper.Inicia(1) : Sessao()
         ecra = Abre(Of CriteriosSemestres)()
@@ -379,6 +380,59 @@ Public Class CriteriosSemestresTests
         Clica(j, "btnGravar")
         Assert.Empty(Mensagens())
         Assert.Equal("Insuficiente:0-49 Suficiente:50-69 Bom:70-100", Valor("SELECT group_concat(Nivel || ':' || Inicio || '-' || Fim, ' ') FROM (SELECT * FROM CorrespondenciaNiveisQualit WHERE IDCurriculo = 1 AND AnoLetivo = 2026 ORDER BY CAST(Inicio AS INTEGER))"))
+    End Sub
+
+    ''' <summary>The screens the course screen's criteria tab shows for the regular course, in the year's organisation.</summary>
+    Private Shared Function SeparadorDeCriterios() As String
+        Dim menu = Mostra(New MenuCursos())
+        menu.dgCursos.CurrentCell = menu.dgCursos.Rows(0).Cells(0)
+        Return String.Join(",", menu.tabSeparadores.TabPages.Cast(Of SWF.TabPage).Where(Function(p) p.Text = "Critérios de avaliação").
+                           SelectMany(Function(p) p.Controls.Cast(Of SWF.Control)).Select(Function(c) c.GetType().Name))
+    End Function
+
+    <Fact>
+    Public Sub OSeparadorDeCriteriosSegueAOrganizacaoDoAnoLetivo()
+        Ambiente.Novo() : Curso(4) : Sessao()
+        Assert.Equal("CriteriosSemestres", SeparadorDeCriterios())
+        Ambiente.Novo() : Curso(3) : Sessao()
+        Assert.Equal("", SeparadorDeCriterios())
+        Sql("INSERT INTO CriteriosV2AnoLetivo (AnoLetivo) VALUES (2026)")
+        Assert.Equal("CriteriosV2", SeparadorDeCriterios())
+    End Sub
+
+    <Fact>
+    Public Sub NumAnoDeQuatroPeriodosOsQuatroSaoMostradosEVerificados()
+        Ambiente.Novo() : Curso(4) : Sessao()
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos")
+        Dim dg = Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao")
+        Assert.Equal({"1.º P4", "2.º P4", "3.º P4", "4.º P4"}, dg.Columns.Cast(Of SWF.DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.HeaderText.Contains("P")).Select(Function(c) c.HeaderText))
+        d.txtPesoDminio.Text = "100"
+        Instrumentos(d, "Teste")
+        For Each c In {"dgt1P", "dgt2P", "dgt3P"}
+            Pesos(dg, 0, c, "100")
+        Next
+        Clica(ecra, "btnGuardar")
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+        Assert.Equal("1,2,3", Valor("SELECT group_concat(Periodo) FROM PesoInstrumentoCriterioSemestre WHERE Peso = 100"))
+    End Sub
+
+    <Fact>
+    Public Sub APonderacaoEmPercentagemDaNotaFinalServeOsPesosDosDominios()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Ctl(Of SWF.ComboBox)(ecra, "cbxTipoPercentagem").SelectedValue = 1
+        Mensagem("Esta alteração é aplicada globalmente")
+        Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Atitudes")
+        d.txtPesoDminio.Text = "40"
+        Instrumentos(d, "Trabalho")
+        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt1P")
+        Dim j = Aberta(Of JInserirPesosEspecialSemestre)()
+        Assert.Equal("% Da nota final", Ctl(Of SWF.Label)(j, "Label2").Text)
+        Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "10")
+        j.Close()
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("25", Valor("SELECT printf('%g', Peso) FROM PesoInstrumentoCriterioSemestre WHERE Periodo = 1"))
     End Sub
 
 End Class
