@@ -27,6 +27,7 @@ Public Class EB208
 
     Public Function DaDados() As DataTable Implements IAmReportButton.DaDados
         Dim r = SessionHelper.GetFromSession.Report
+        If Not _todosOsCursos AndAlso DeCriteriosV2(r) Then Return DadosV2(r)
         Dim criterios = Semestres.Criterios.Service.GetGuardados(If(_todosOsCursos, New Integer?, r.IDOfertaCurso_EB208), _porModulo).
             Where(Function(x) (Not _porModulo OrElse x.IDModulo = r.IDModulo_EB208) AndAlso (Not _porDisciplina OrElse x.IDDisciplina = r.IDDisciplina_EB208) AndAlso
                               (Not _porAno OrElse x.IDAno = r.IDAno_EB208) AndAlso (Not _porGrupoOpcao OrElse x.IDGrupoOpcaoDisciplinar = r.IDGrupoOpcaoDisciplinar_EB208)).ToList()

@@ -435,4 +435,14 @@ Public Class CriteriosSemestresTests
         Assert.Equal("25", Valor("SELECT printf('%g', Peso) FROM PesoInstrumentoCriterioSemestre WHERE Periodo = 1"))
     End Sub
 
+    <Fact>
+    Public Sub OEB208ImprimeOsSubdominiosDaDisciplina()
+        Ambiente.Novo() : CursoV2() : Sessao()
+        Dim ecra = CriteriosV2DePortugues()
+        Botao(ecra, "EB208").PerformClick()
+        Dim pdf = TextoDoPdf(Mensagem("O ficheiro foi gravado em ").Substring("O ficheiro foi gravado em ".Length))
+        Assert.Contains("Português Conhecimentos Compreensão 1 60%", pdf)
+        Assert.Contains("Português Conhecimentos Expressão 2 50%", pdf)
+    End Sub
+
 End Class
