@@ -22,6 +22,7 @@ Public Class JAddSubdominio
 
     Public Sub New()
         Text = "ADICIONAR SUBDOMÍNIO"
+        FormBorderStyle = Gizmox.WebGUI.Forms.FormBorderStyle.FixedToolWindow
         ClientSize = New Drawing.Size(400, 420)
         DG.Columns.AddRange(dgcEscolhido, dgtSubdominio)
         pnlNovo.Controls.Add(txtNovo) : pnlNovo.Controls.Add(btnNovo)

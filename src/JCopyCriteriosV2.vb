@@ -18,6 +18,7 @@ Public Class JCopyCriteriosV2
 
     Public Sub New()
         Text = "COPIAR CONFIGURAÇÃO PARA:"
+        FormBorderStyle = Gizmox.WebGUI.Forms.FormBorderStyle.FixedToolWindow
         ClientSize = New Drawing.Size(420, 420)
         Controls.Add(lvAnosDisciplinas)
         Controls.Add(btnGravar)

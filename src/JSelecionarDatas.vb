@@ -17,6 +17,7 @@ Public Class JSelecionarDatas
 
     Public Sub New()
         Text = "SELECIONAR INTERVALO DE DATAS"
+        FormBorderStyle = Gizmox.WebGUI.Forms.FormBorderStyle.FixedToolWindow
         ClientSize = New Drawing.Size(210, 104)
         Controls.Add(New Gizmox.WebGUI.Forms.Label With {.Text = "Início", .Location = New Drawing.Point(10, 12), .Size = New Drawing.Size(55, 20)})
         Controls.Add(New Gizmox.WebGUI.Forms.Label With {.Text = "Termo", .Location = New Drawing.Point(10, 40), .Size = New Drawing.Size(55, 20)})
