@@ -503,7 +503,7 @@ Public Class CriteriosDominioV2
     End Function
 
     Private Sub SetLog(Accao As DTO.AccaoDominio, CodigoInstrumento As Integer, Instrumento As String, Optional DescicaoExtra As String = "")
-
+        Logs.Add(NovoLog(idDominio, lblDominio.Text, Accao, CodigoInstrumento, Instrumento, DescicaoExtra))
     End Sub
 
     ''' <summary>

@@ -350,5 +350,6 @@ Public Class CriteriosDominioV2Modulos
     End Class
 
     Private Sub SetLog(Accao As InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.AccaoDominio, CodigoInstrumento As Integer, Instrumento As String, Optional DescicaoExtra As String = "")
+        Logs.Add(NovoLog(idDominio, lblDominio.Text, Accao, CodigoInstrumento, Instrumento, DescicaoExtra))
     End Sub
 End Class

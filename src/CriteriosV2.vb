@@ -570,10 +570,11 @@ Public Class CriteriosV2
 #Region "Criterios Log"
 
     Private Sub SetLog(adh As AnosDisciplinaHelper, log As LogDominio)
-
+        logsPorGravar.Add(log)
     End Sub
 
     Private Sub SaveLog(adh As AnosDisciplinaHelper)
+        GravaLog(adh)
     End Sub
 
     ''' <summary>

@@ -305,6 +305,7 @@ Public Class CriteriosSemestresTests
         Ambiente.Novo() : CursoV2() : Sessao()
         CriteriosV2DePortugues()
         Assert.Empty(Mensagens())
+        Assert.Equal("2", Valor("SELECT COUNT(*) FROM LogCurriculo WHERE Accao LIKE 'CRITERIOS: INSERIU%Português » Conhecimentos: _ %'"))
 
         ApplicationHelper.Inicia(1) : Sessao()
         Dim d = Dominio(Of CriteriosDominioV2)(Abre(Of CriteriosV2)(), "Conhecimentos")
