@@ -446,4 +446,21 @@ Public Class CriteriosSemestresTests
         Assert.Contains("Português Conhecimentos Expressão 2 50%", pdf)
     End Sub
 
+    <Fact>
+    Public Sub OsCriteriosPorSubdominioEOsNiveisDoAnoAnteriorSaoRecuperados()
+        Ambiente.Novo() : CursoV2()
+        Dim dominio2025 = CInt(Valor("SELECT PK_Dominio FROM DominioCriterio WHERE AnoLetivo = 2025 AND Designacao = 'Atitudes'"))
+        InovarDal.DataAcessFactorys.CriteriosV2Factory.Grava({New InovarDal.IdentOrmModel.CriteriosAvalV2 With {.IDCurriculo = 1, .AnoLetivo = 2025, .AplicacaoOrigem = AppItem.GECAM,
+            .IDAno = 7, .IDDisciplina = 101, .IDDominio = dominio2025, .IDSubDominio = 3, .DataInico = New Date(2025, 9, 15), .DataFim = New Date(2025, 12, 19),
+            .Pesos = {New InovarDal.IdentOrmModel.CriteriosAvalV2.PesoPorPerido With {.Periodo = 1, .Peso = 30}}.ToList()}}, "admin")
+        Sql("INSERT INTO CorrespondenciaNiveis (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (1, 2025, 1, '0', '19')")
+        Sessao()
+        Dim ecra = Abre(Of CriteriosV2)()
+        Assert.True(ecra.btnMigrar.Visible)
+        Clica(ecra, "btnMigrar")
+        Assert.False(ecra.btnMigrar.Visible)
+        Assert.Equal({"Oralidade|15-09-2026 - 19-12-2026|30"}, Grelha(Dominio(Of CriteriosDominioV2)(ecra, "Atitudes"), "DG", 0, 1, 2))
+        Assert.Equal("0-19", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveis WHERE AnoLetivo = 2026 AND Nivel = 1"))
+    End Sub
+
 End Class
