@@ -463,4 +463,28 @@ Public Class CriteriosSemestresTests
         Assert.Equal("0-19", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveis WHERE AnoLetivo = 2026 AND Nivel = 1"))
     End Sub
 
+    <Fact>
+    Public Sub NumCursoDeModulosOsSubdominiosSaoPorModulo()
+        Ambiente.Novo()
+        Sql("INSERT INTO Disciplina (PK_Disciplina, NomeExtenso) VALUES (103, 'Cozinha')")
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, AnoLectivoInicio, AnoLectivoFim) VALUES (1, 1, 16, 'Cozinha', 2020, 2030)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (1, 1, 1, 2026, 1, 'CEF1')")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (1, 1, 103, 1)")
+        Sql("INSERT INTO MatrizModuloVocacional (PK_MatrizModuloVocacional, FK_MatrizCurricular, Cod, Descricao, OrdemModulo) VALUES (100, 1, '8260', 'Higiene', 1)")
+        Sql("INSERT INTO DistribuicaoModulo (FK_MatrizModuloVocacional, FK_NomeAnoEscolar, CargaHoraria) VALUES (100, 21, 50)")
+        Sql("INSERT INTO DominioCriterio (IDCurriculo, AnoLetivo, Designacao) VALUES (1, 2026, 'Saber fazer')")
+        Sql("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (2026, 'Períodos', 3, 1)")
+        Sql("INSERT INTO CriteriosV2AnoLetivo (AnoLetivo) VALUES (2026)")
+        Sql("INSERT INTO SubDominio (PK_SubDominio, Designacao) VALUES (1, 'Técnicas')")
+        Sessao()
+        Dim ecra = Abre(Of CriteriosV2)()
+        Assert.Equal({"Cozinha", "   » 8260 Higiene"}, Grelha(ecra, "DGAnoDisciplina", 0))
+        Celula(Ctl(Of SWF.DataGridView)(ecra, "DGAnoDisciplina"), 1, "dgtDisc")
+        Dim d = Dominio(Of CriteriosDominioV2Modulos)(ecra, "Saber fazer")
+        Subdominios(d, "Técnicas")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt1P", "100")
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("100|1", Valor("SELECT printf('%g', p.Peso) || '|' || p.Periodo FROM CriterioV2 c JOIN PesoCriterioV2 p ON p.FK_CriterioV2 = c.PK_CriterioV2 WHERE c.IDModulo = 100 AND c.AplicacaoOrigem = 'INOVARMAIS'"))
+    End Sub
+
 End Class
