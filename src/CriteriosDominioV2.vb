@@ -148,7 +148,7 @@ Public Class CriteriosDominioV2
 
         ' A type other than these three leaves the designer headers, with all four columns
         ' visible.
-        If myOrg.Tipo = Organizacao.TipoOrganizacao.Secundario Then
+        If myOrg.Tipo = Organizacao.TipoOrganizacao.Terciario Then
             Dim listaPeriodos = myOrg.Periodos.OrderBy(Function(x) x.Inicio)
 
             dgt1P.HeaderText = listaPeriodos.First.DesignacaoCurta
@@ -503,7 +503,7 @@ Public Class CriteriosDominioV2
     End Function
 
     Private Sub SetLog(Accao As DTO.AccaoDominio, CodigoInstrumento As Integer, Instrumento As String, Optional DescicaoExtra As String = "")
-
+        Logs.Add(NovoLog(idDominio, lblDominio.Text, Accao, CodigoInstrumento, Instrumento, DescicaoExtra))
     End Sub
 
     ''' <summary>

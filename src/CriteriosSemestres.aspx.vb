@@ -24,7 +24,7 @@ Partial Public Class CriteriosSemestres
     Dim anoLetivo As Integer
     Dim visibilidadeDisciplinas As List(Of InovarServices.Semestres.Criterios.DisciplinasPauta)
     Dim populated As Boolean = False
-    Dim mapasDominios As New List(Of InovarServices.Semestres.Criterios.MapeadorDeDominio)
+    Dim mapasDominios As New List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeDominio)
     Dim mapasInstrumentos As New List(Of InovarServices.Semestres.Criterios.MapeadorDeInstrumentos)
 
     Dim dLogDisciplina As Dictionary(Of AnosDisciplinaHelper, List(Of LogDominio))
@@ -505,8 +505,8 @@ Partial Public Class CriteriosSemestres
 
     End Sub
 
-    Private Sub RecebeDominios(l As List(Of MapeadorDeDominio))
-        mapasDominios = l
+    Private Sub RecebeDominios(l As List(Of InovarServices.CriteriosDeAvaliacao.MapeadorDeDominio))
+        mapasDominios = l : CheckInstrumentos()
     End Sub
 
     Private Sub CheckInstrumentos()

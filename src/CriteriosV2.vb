@@ -570,10 +570,11 @@ Public Class CriteriosV2
 #Region "Criterios Log"
 
     Private Sub SetLog(adh As AnosDisciplinaHelper, log As LogDominio)
-
+        logsPorGravar.Add(log)
     End Sub
 
     Private Sub SaveLog(adh As AnosDisciplinaHelper)
+        GravaLog(adh)
     End Sub
 
     ''' <summary>
@@ -670,7 +671,7 @@ Public Class CriteriosV2
     ''' pnlControls is disabled as a whole, and domain controls created later take Me.Enabled
     ''' through their SetState.
     ''' </summary>
-    Public Sub SetState(estado As Boolean) Implements IConfigureAccess.SetState
+    Public Sub SetState(estado As Boolean)
         btnMigrar.Enabled = estado
         btnGuardar.Enabled = estado
         btnCopiar.Enabled = estado

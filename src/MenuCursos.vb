@@ -59,24 +59,29 @@ Class MenuCursos
                 ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
                 ecra.PopulateForm(c.OfertaCurso)
             End Sub)
-        ' A regular course's criteria by the three periods of the year, unless the school year is organised in 2 or 4 periods.
-        Regista(Of ConfigurarCriteriosDisciplinaPeriodo)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not AnoComDoisOuQuatroPeriodos(),
+        ' A regular course's criteria by the three periods of the year, unless the school year is set to criteria by
+        ' subdomain or organised in 2 or 4 periods.
+        Regista(Of ConfigurarCriteriosDisciplinaPeriodo)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro) AndAlso
+                                                                                    Not Vars.SingularCases.EscolaUsaSemestres(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.CursoId)
+            End Sub)
+        ' A regular course's criteria: by subdomain (CriteriosV2) in a school year set to them, by module for a course of
+        ' modules (CEF, vocational); else, in a year organised in semesters (2 or 4 periods), per semester (CriteriosSemestres).
+        Regista(Of CriteriosV2)("Critérios de avaliação", Function(c) c.IsRegular AndAlso InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
+            Sub(ecra, c)
+                ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
+                ecra.PopulateForm(c.CursoId, If(vm.GetNiveis(c)(NivelEnsino.CEF) OrElse vm.GetNiveis(c)(NivelEnsino.Vocacional), InovarMais.Core.Shared.AppItem.INOVARMAIS, InovarMais.Core.Shared.AppItem.GECAM))
+            End Sub)
+        Regista(Of CriteriosSemestres)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro) AndAlso
+                                                                  Vars.SingularCases.EscolaUsaSemestres(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
             Sub(ecra, c)
                 ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
                 ecra.PopulateForm(c.CursoId)
             End Sub)
         CriaBotoesCursos()
     End Sub
-
-    ''' <summary>
-    ''' The session's school year is organised (by an organisation the school uses that year) in semesters or other
-    ''' 2-period terms (Semestral, Secundario) or in 4 periods (Terciario).
-    ''' </summary>
-    Private Shared Function AnoComDoisOuQuatroPeriodos() As Boolean
-        Dim ano = SessionHelper.GetFromSession.AnoLectivo.Inteiro
-        Return Vars.SingularCases.EscolaUsaSemestres(ano) OrElse InovarServices.PeriodosConfiguraveis.PeriodosLetivosConfiguraveisService.GetByAnoLetivo(ano).
-            Any(Function(x) x.Disponivel AndAlso {InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Secundario, InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Terciario}.Contains(x.Tipo))
-    End Function
 
     ''' <summary>
     ''' Registers a screen for the courses it serves; mostra populates it for the selected course (Nothing for a

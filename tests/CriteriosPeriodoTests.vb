@@ -144,6 +144,12 @@ Public Class CriteriosPeriodoTests
         Return d
     End Function
 
+    ''' <summary>Picks a date on the calendar that a click on a date of the dates dialog opens.</summary>
+    Private Shared Sub Data(datas As SWF.Form, rotulo As String, d As Date)
+        Invoca(Ctl(Of SWF.Label)(datas, rotulo), "OnClick", EventArgs.Empty)
+        Invoca(Aberta(Of InovarMais.Core.Web.EscolherData)().Calendario, "OnDateSelected", New SWF.DateRangeEventArgs(d, d))
+    End Sub
+
     <Fact>
     Public Sub OsInstrumentosDatasEPesosDeUmDominioSaoGravadosEVistosDepois()
         Ambiente.Novo() : Curso() : Sessao()
@@ -152,7 +158,7 @@ Public Class CriteriosPeriodoTests
         Dim d = Configura(ecra)
         Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgtIntervaloDeDatas")
         Dim datas = Aberta(Of JSelecionarDatas)()
-        datas.txtInicio.Text = "15-09-2026" : datas.txtFim.Text = "18-12-2026"
+        Data(datas, "lblDataInicio", New Date(2026, 9, 15)) : Data(datas, "lblDataFim", New Date(2026, 12, 18))
         Clica(datas, "btnGravar")
         Clica(ecra, "btnGuardar")
         Assert.Empty(Mensagens())
@@ -162,7 +168,7 @@ Public Class CriteriosPeriodoTests
         Assert.Equal("60", Ctl(Of SWF.TextBox)(d2, "txtPesoDminio").Text)
         Assert.Equal({"Teste|15-09-2026 - 18-12-2026|60% (36,00%)|50% (30,00%)|30% (18,00%)", "Trabalho||40% (24,00%)|50% (30,00%)|70% (42,00%)"},
                      Grelha(d2, "DGInstrumentosDeAvaliacao", 0, 1, 2, 3, 4))
-        Assert.Equal("CRITERIOS: INSERIU INSTRUMENTO", Valor("SELECT Accao FROM ProfLog ORDER BY rowid LIMIT 1"))
+        Assert.Equal("CRITERIOS: INSERIU INSTRUMENTO", Valor("SELECT Accao FROM LogCurriculo ORDER BY rowid LIMIT 1"))
     End Sub
 
     <Fact>
@@ -201,7 +207,7 @@ Public Class CriteriosPeriodoTests
         Clica(ecra, "btnGuardar")
         Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
         Assert.Equal("Trabalho", Valor("SELECT group_concat(Instrumento) FROM InstrumentosCriteriosSemestre"))
-        Assert.Equal("1", Valor("SELECT COUNT(*) FROM ProfLog WHERE Accao = 'CRITERIOS: REMOVEU INSTRUMENTO' AND Descricao LIKE '%Português » Conhecimentos: 101 Teste'"))
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM LogCurriculo WHERE Accao = 'CRITERIOS: REMOVEU INSTRUMENTO' AND Descricao LIKE '%Português » Conhecimentos: 101 Teste'"))
     End Sub
 
     <Fact>
@@ -320,7 +326,9 @@ Public Class CriteriosPeriodoTests
         Ambiente.Novo() : Curso() : Sessao()
         Assert.NotNull(Abre())
         Ambiente.Novo() : Curso()
-        Sql("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (2026, 'Semestres', @p0, 1)", CInt(InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Semestral))
+        Dim org = BaseDados.Insere("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (2026, 'Semestres', @p0, 1)", CInt(InovarDal.IdentOrmModel.Organizacao.TipoOrganizacao.Semestral))
+        Sql("INSERT INTO PeriodoOrganizacao (FK_Organizacao, Designacao, DesignacaoCurta, Inicio, Fim) VALUES (@p0, '1.º Semestre', '1.º S', '2026-09-01', '2027-01-31'), " &
+            "(@p0, '2.º Semestre', '2.º S', '2027-02-01', '2027-06-30')", org)
         Sessao()
         Dim menu = Mostra(New MenuCursos())
         menu.dgCursos.CurrentCell = menu.dgCursos.Rows(0).Cells(0)

@@ -24,6 +24,11 @@ Namespace InovarServices.CriteriosDeAvaliacao
                 .Select(Function(r) New KeyValuePair(Of Integer, String)(CInt(r(0)), CStr(r(1)))).ToList()
         End Function
 
+        ''' <summary>A domain's name.</summary>
+        Public Shared Function GetNomeDominio(idDominio As Integer, app As AppItem) As String
+            Return CStr(If(BaseDados.Escalar("SELECT Descricao FROM AreaParametroCurriculoDisciplina WHERE PK_AreaParametroCurriculoDisciplina = @p0", idDominio), ""))
+        End Function
+
         ''' <summary>
         ''' Gives the course level's year the previous year's domains it lacks (by code, or by description where there is
         ''' no code).

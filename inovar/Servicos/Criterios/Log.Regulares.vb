@@ -1,8 +1,8 @@
 Namespace InovarServices.EnsinoBasico.Log
 
     ''' <summary>
-    ''' The change log of a regular course's criteria: what was done to the instruments of a subject's domains, one
-    ''' entry a change in the program's log.
+    ''' The change log of a regular course's criteria: what was done to the instruments (subdomains) of a subject's
+    ''' domains, one entry a change in the curricula's log (LogCurriculo).
     ''' </summary>
     Public Class AlteracaoCriterios
 
@@ -18,7 +18,7 @@ Namespace InovarServices.EnsinoBasico.Log
             Public Property IDTipoDisciplina As Integer
             Public Property Logs As New List(Of LogDominio)
 
-            ''' <summary>What was done to a domain's instrument (or subdomain); the screens name the same actions in several ways.</summary>
+            ''' <summary>What was done to a domain's instrument or subdomain; the screens name the same actions in several ways.</summary>
             Public Enum AccaoDominio
                 CriarInstrumento = 1
                 Add = 1
@@ -56,12 +56,12 @@ Namespace InovarServices.EnsinoBasico.Log
 
         ''' <summary>Writes the subject's changes, each at its time, by the user from his machine's address.</summary>
         Public Sub SetLog(dto As DTO, utilizador As String, ip As String)
-            Dim servico As New InovarProfissionalDAL.DAL.LogService()
+            Dim servico As New InovarServices.EnsinoBasico.LogService(utilizador, ip)
             Dim curso = If(dto.Curso <> "", dto.Curso, CStr(If(InovarDal.BaseDados.Escalar("SELECT Nome FROM Curso WHERE PK_Curso = @p0", dto.IDCurso), "")))
             For Each l In dto.Logs
                 Dim descricao = dto.AnoLectivo & " » " & curso & " » " & dto.Ano & " » " & dto.Disciplina & " » " & l.Dominio & ": " &
                                 If(l.CodigoIntrumento <> 0, l.CodigoIntrumento & " ", "") & l.Instrumento & If(String.IsNullOrEmpty(l.DescricaoExtra), "", " " & l.DescricaoExtra)
-                servico.SaveLog(Accao(l.Accao), ip, descricao, "", l.TimeStamp, utilizador, dto.IDDisciplina)
+                servico.SetLog(Accao(l.Accao), descricao, l.TimeStamp, "")
             Next
         End Sub
 
