@@ -1192,3 +1192,58 @@ CREATE TABLE ProfCriterioV1 (
     Peso11 REAL NOT NULL DEFAULT 0,
     Peso12 REAL NOT NULL DEFAULT 0
 );
+
+-- area J: assessment parameters and domains (issue 11), difficulties and support (issue 14)
+
+-- The domains (areas) of the parameters of a teaching level in a school year (App: the AppItem that made it).
+CREATE TABLE AreaParametroCurriculoDisciplina (
+    PK_AreaParametroCurriculoDisciplina INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Escola INTEGER NOT NULL REFERENCES Escola,
+    FK_NivelEnsino INTEGER NOT NULL,
+    AnoLectivo INTEGER NOT NULL,
+    Codigo TEXT NOT NULL,
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    Descricao TEXT NOT NULL DEFAULT '',
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    App INTEGER NOT NULL DEFAULT 0
+);
+
+-- A subject's assessment parameters: of a course's matrix subject (FK_MatrizCurricular; a professional offer's with
+-- NumeroOfertaCurso and school year 0), the course-wide ones (FK_Curso with FK_Disciplina 0: the "<Global>" row) and
+-- the secondary ones by subject, option group and type (Secundario = 1). FK_Area: its domain (0: none); for a
+-- professional offer a DominiosParaCriteriosProfissional.
+CREATE TABLE ParametroAvaliacao (
+    PK_ParametroAvaliacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_MatrizCurricular INTEGER NOT NULL DEFAULT 0,
+    NumeroOfertaCurso INTEGER NOT NULL DEFAULT 0,
+    FK_Curso INTEGER NOT NULL DEFAULT 0,
+    FK_Disciplina INTEGER NOT NULL DEFAULT 0,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    FK_TipoDisciplina INTEGER NOT NULL DEFAULT 0,
+    Secundario INTEGER NOT NULL DEFAULT 0,
+    TipoParametro TEXT NOT NULL DEFAULT '',
+    AnoLectivo INTEGER NOT NULL,
+    Parametro TEXT NOT NULL,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    FK_Area INTEGER NOT NULL DEFAULT 0,
+    App INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT
+);
+CREATE INDEX IX_ParametroAvaliacao ON ParametroAvaliacao (FK_MatrizCurricular, NumeroOfertaCurso, AnoLectivo);
+
+-- The years of study a parameter applies to.
+CREATE TABLE ParametroAvaliacaoAno (
+    FK_ParametroAvaliacao INTEGER NOT NULL REFERENCES ParametroAvaliacao ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Disponivel INTEGER NOT NULL DEFAULT 1,
+    PRIMARY KEY (FK_ParametroAvaliacao, FK_NomeAnoEscolar)
+);
+
+-- The students' marks in a parameter (entered by the assessment module).
+CREATE TABLE NotaParametro (
+    FK_ParametroAvaliacao INTEGER NOT NULL REFERENCES ParametroAvaliacao,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    Periodo INTEGER NOT NULL DEFAULT 0,
+    Nota TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_ParametroAvaliacao, FK_Aluno, Periodo)
+);

@@ -43,6 +43,10 @@ Class MenuCursos
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
+        ' The parameters of the course's subjects: a regular course's by school year, a professional offer's by offer.
+        Regista(Of Parametros)("Parâmetros", Function(c) True,
+            Sub(ecra, c) ecra.PopulateForm(If(c.IsRegular, InovarMais.Core.Shared.AppItem.EnsinoBasico, InovarMais.Core.Shared.AppItem.Profissional),
+                                           AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo), vm, c, 0))
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
         ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
         Regista(Of ConfigurarCriteriosDisciplinaPeriodoPro)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso Not CursoPorUC(c),

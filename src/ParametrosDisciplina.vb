@@ -272,7 +272,7 @@ Public Class ParametrosDisciplina
   Private Sub btCopiarParametros_Click(sender As Object, e As System.EventArgs) Handles btCopiarParametros.Click
     If _app <> AppItem.Profissional Then
       Dim pService As New ParametroAvaliacaoService
-      Dim anoAnterior = pService.DaListaParametros(_thisPKCurso, _thisPKDisciplina, _thisPKGrupoOpcaoDisciplinar, _anoLetivo, _thisTipo, 0)
+      Dim anoAnterior = pService.DaListaParametros(_thisPKCurso, _thisPKDisciplina, _thisPKGrupoOpcaoDisciplinar, _anoLetivo - 1, _thisTipo, 0)
 
       If Not anoAnterior.Any Then
         MyMsg.W("Não existem parâmetros do ano letivo anterior.")
