@@ -1247,3 +1247,6 @@ CREATE TABLE NotaParametro (
     Nota TEXT NOT NULL DEFAULT '',
     PRIMARY KEY (FK_ParametroAvaliacao, FK_Aluno, Periodo)
 );
+
+-- The secondary level's subjects take their parameters by 10.º/11.º/12.º year (ParametrosSecundario).
+UPDATE NivelEnsino SET Tipos = Tipos || ',CreditosExtensaoEducativa' WHERE PK_NivelEnsino = 5;

@@ -140,6 +140,7 @@ Public Class JConfigDominios
         ' again.
         RemoveHandler DG.CellValueChanged, AddressOf DG_CellValueChanged
         Dim row As Gizmox.WebGUI.Forms.DataGridViewRow = DG.Rows(e.RowIndex)
+        currentDomino = DirectCast(row.Tag, DominiosParaCriteriosProfissional)
         'LOAD IT INTO DATACLASS
         currentDomino.Ordem = CInteger(row.Cells(dgtOrdem.Index).Value)
         row.Cells(dgtOrdem.Index).Value = currentDomino.Ordem

@@ -167,7 +167,7 @@ Public Class JDominios
 
          ' Codes are only checked against rows already gathered, and only against rows with a
          ' different key. Validation stops at the first failing row and nothing is saved.
-         If toSave.Where(Function(x) x.Codigo = cDominioAeditar.Codigo AndAlso x.Pk_AreaParametroCurriculoDisciplina <> cDominioAeditar.Pk_AreaParametroCurriculoDisciplina).Count > 0 Then
+         If toSave.Where(Function(x) x.Codigo = cDominioAeditar.Codigo AndAlso x IsNot cDominioAeditar).Count > 0 Then
             MyMsg.W("Existem códigos repetidos.")
 
             Exit Sub

@@ -149,4 +149,137 @@ Public Class ParametrosTests
         Clica(j, "btnSave")
         Assert.Equal({"Empenho", "Fluência"}, Linhas(Grelha(outro), "dgtParametro"))
     End Sub
+    <Fact>
+    Public Sub OsParametrosDumaDisciplinaDoSecundarioPorAno()
+        Dados()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, DecretoLei) VALUES (3, 1, 5, 'Ciências', 'DL 57')")
+        Sql("INSERT INTO Turma (FK_Escola, FK_Curso, AnoLectivo, Nome) VALUES (1, 3, 2026, '10A')")
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (4, 3, 901, 1)")
+        Sql("INSERT INTO CorrespondenciaTipoDisciplinasSecundario (FK_MatrizCurricular, FK_TipoDisciplina) VALUES (4, 36)")
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (PK_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo) VALUES (5, 1, 5, 2026, 'ESC')")
+        Dim p = Ecra("DL 57", 1)
+        Dim s = Procura(Of ParametrosSecundario)(p)
+        Assert.True(s.Visible)
+        Dim dg = Ctl(Of SWF.DataGridView)(s, "DGParametrosPorDisciplina")
+        Clica(s, "btNovoParametro")
+        Escreve(dg, "dgtParametro", 0, "Relatórios")
+        Escreve(dg, "dgtcmbDominio", 0, 5)
+        Escreve(dg, "dgt11", 0, False)
+        Clica(s, "btGravarParametro")
+        Assert.Equal("Relatórios|901|0|36|5|14,16", CStr(BaseDados.Escalar(
+            "SELECT Parametro || '|' || FK_Disciplina || '|' || FK_GrupoOpcaoDisciplinar || '|' || FK_TipoDisciplina || '|' || FK_Area || '|' || " &
+            "(SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM ParametroAvaliacaoAno WHERE Disponivel = 1) FROM ParametroAvaliacao WHERE Secundario = 1 AND AnoLectivo = 2026")))
+        Assert.Equal({"Relatórios|5|True|False|True"}, Linhas(dg, "dgtParametro", "dgtcmbDominio", "dgt10", "dgt11", "dgt12"))
+    End Sub
+
+    <Fact>
+    Public Sub CopiaParametrosEDominiosDeOutroCursoEAno()
+        Dados()
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (PK_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo) VALUES (2, 1, 4, 2025, 'ATI')")
+        Sql("INSERT INTO ParametroAvaliacao (FK_MatrizCurricular, AnoLectivo, Parametro, Ordem, FK_Area, App) VALUES (3, 2025, 'Leitura', 1, 2, @p0), (3, 2025, 'Escrita', 2, 0, @p0)",
+            CInt(InovarMais.Core.Shared.AppItem.EnsinoBasico))
+        Dim p = Ecra("DL 55", 1)
+        Clica(p, "btReplicar")
+        Dim j = Janela(Of JCopyParametrosEDominios)()
+        Ctl(Of SWF.ComboBox)(j, "cmbAnoLetivo").SelectedValue = 2025
+        Clica(j, "btGuardar")
+        Assert.Equal("Não selecionou um curso de origem." & vbNewLine & "Não selecionou um curso de destino." & vbNewLine & "Não selecionou qualquer parâmetro." & vbNewLine, Responde())
+        Ctl(Of SWF.ComboBox)(j, "cmbCursos").SelectedValue = 2
+        Dim disciplinas = Ctl(Of SWF.DataGridView)(j, "DGDisciplinas")
+        Assert.Equal({"Português"}, Linhas(disciplinas, "dgtDisciplina").Where(Function(l) l <> ""))
+        ClicaCelula(disciplinas, "dgtDisciplina", 0)
+        Assert.Equal({"False|Leitura|ATI", "False|Escrita|"}, Linhas(Ctl(Of SWF.DataGridView)(j, "DGDomParam"), "ckbDeP", "dgtParametro", "dgtDominio").Where(Function(l) l <> "||"))
+        Escreve(disciplinas, "ckbDisc", 0, True)
+        Ctl(Of SWF.ComboBox)(j, "cmbCursoTarget").SelectedValue = 1
+        Clica(j, "btGuardar")
+        Assert.StartsWith("Tenha em atenção que:", Responde())
+        Assert.Equal({"1|Leitura|3|1|2026|", "1|Escrita|0|2|2026|"}, Guardados())
+        Assert.Equal("ATI", CStr(BaseDados.Escalar("SELECT Codigo FROM AreaParametroCurriculoDisciplina WHERE PK_AreaParametroCurriculoDisciplina = 3 AND AnoLectivo = 2026 AND FK_NivelEnsino = 4")))
+    End Sub
+
+    <Fact>
+    Public Sub ReplicaOsParametrosDumaDisciplinaParaDisciplinasDeOutroCurso()
+        Dados()
+        Sql("INSERT INTO ParametroAvaliacao (PK_ParametroAvaliacao, FK_MatrizCurricular, AnoLectivo, Parametro, Ordem, FK_Area) VALUES (1, 1, 2026, 'Testes', 1, 1)")
+        Sql("INSERT INTO ParametroAvaliacaoAno (FK_ParametroAvaliacao, FK_NomeAnoEscolar, Disponivel) VALUES (1, 11, 1), (1, 12, 0)")
+        Dim p = Ecra("DL 55", 1)
+        Clica(p, "btCopiar")
+        Dim j = Janela(Of JReplicaParametros)()
+        Dim cmb = Ctl(Of SWF.ComboBox)(j, "cmbCurso")
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DG")
+        ' The subject's own course comes chosen, without the subject itself.
+        Assert.Equal(1, cmb.SelectedValue)
+        Assert.Equal({"Inglês"}, Linhas(dg, "dgtDisciplina").Where(Function(l) l <> ""))
+        cmb.SelectedValue = 2
+        Clica(j, "btGuardar")
+        Assert.Equal("Não selecionou nenhuma disciplina.", Responde())
+        Escreve(dg, "ckb", 0, True)
+        Clica(j, "btGuardar")
+        Assert.StartsWith("Tenha em atenção", Responde())
+        Assert.Equal({"1|Testes|1|1|2026|11", "3|Testes|1|1|2026|11"}, Guardados())
+    End Sub
+
+    <Fact>
+    Public Sub OsDominiosDoNivelSaoEditadosEOQueEstaEmUsoNaoSeApaga()
+        Dados()
+        Sql("INSERT INTO ParametroAvaliacao (FK_MatrizCurricular, AnoLectivo, Parametro, FK_Area) VALUES (1, 2026, 'Testes', 1)")
+        Dim p = Ecra("DL 55", 1)
+        Clica(p, "btConfigurarDominios")
+        Dim j = Janela(Of JDominios)()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "dg")
+        ClicaCelula(dg, "dgtCodigo", 0)
+        Clica(j, "btApagarDominio")
+        Assert.Equal("Não é possível eliminar este domínio porque está em uso nas seguintes disciplinas/parâmetros: " & Environment.NewLine & Environment.NewLine & "Português - Testes", Responde())
+        Clica(j, "btNovoDominio")
+        Clica(j, "btNovoDominio")
+        Escreve(dg, "dgtCodigo", 1, "ATI")
+        Escreve(dg, "dgtCodigo", 2, "ATI")
+        Clica(j, "BtGravar")
+        Assert.Equal("Existem códigos repetidos.", Responde())
+        Escreve(dg, "dgtCodigo", 2, "ORA")
+        Escreve(dg, "dgtDescricao", 2, "Oralidade")
+        Clica(j, "BtGravar")
+        Assert.False(Aberta(Of JDominios)())
+        Assert.Equal({"CON", "ATI", "ORA"}, BaseDados.Consulta("SELECT Codigo FROM AreaParametroCurriculoDisciplina WHERE FK_NivelEnsino = 4 AND AnoLectivo = 2026 ORDER BY PK_AreaParametroCurriculoDisciplina").
+            Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        ' The parameters' domain list has them.
+        Escreve(Grelha(p), "dgtcmbDominio", 0, 3)
+        Assert.Equal("ORA", Grelha(p).Rows(0).Cells("dgtcmbDominio").FormattedValue)
+    End Sub
+
+    <Fact>
+    Public Sub OsParametrosEDominiosDumCursoProfissional()
+        Ambiente.Novo()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome) VALUES (4, 1, 46, 'Técnico de Informática')")
+        Sql("INSERT INTO ProfCurso (FK_Curso) VALUES (4)")
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 4)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 4, 1, 2024, 1, 'TI1'), (11, 1, 4, 1, 2025, 2, 'TI2'), (12, 1, 4, 1, 2026, 3, 'TI3')")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (1, 4, 578, 1)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (1, 578, 1, 'P1', 'Português 1')")
+        Sql("INSERT INTO ProfOfertaCurricular (PK_OfertaCurricular, FK_Turma, FK_MatrizCurricular) VALUES (1, 10, 1), (2, 12, 1)")
+        Sql("INSERT INTO ProfDistribuicaoModulo (FK_OfertaCurricular, FK_Modulo, Horas) VALUES (1, 1, 30), (2, 1, 20)")
+        Sql("INSERT INTO DominiosParaCriteriosProfissional (Pk_DominiosParaCriteriosProfissional, FK_OfertaCurso, Ordem, Abreviatura, Descricao) VALUES (1, 1, 1, 'C', 'Conhecimentos')")
+        Sessao()
+        Dim p = Ecra("Técnico de Informática", 1)
+        Clica(p, "btConfigurarDominios")
+        Dim j = Janela(Of JConfigDominios)()
+        Dim dd = Ctl(Of SWF.DataGridView)(j, "DG")
+        Clica(j, "BtNovo")
+        Escreve(dd, "dgtOrdem", 1, 2)
+        Escreve(dd, "dgtAbrev", 1, "A")
+        Escreve(dd, "dgtDesignacao", 1, "Atitudes")
+        ' An edit of another row goes into that row's domain.
+        Escreve(dd, "dgtAbrev", 0, "CO")
+        Clica(j, "BtGravar")
+        Assert.Equal({"1|CO|Conhecimentos", "2|A|Atitudes"}, BaseDados.Consulta("SELECT Ordem || '|' || Abreviatura || '|' || Descricao FROM DominiosParaCriteriosProfissional WHERE FK_OfertaCurso = 1 ORDER BY Ordem").
+            Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+
+        ' The subject's parameters: by the offer, in the years its classes have hours.
+        Dim dg = Grelha(p)
+        Assert.Equal({"1.º", "2.º", "3.º"}, dg.Columns.Cast(Of SWF.DataGridViewColumn).Skip(3).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText))
+        NovoParametro(p, "Projeto", 2, 1)
+        Clica(p, "btGravarParametro")
+        Assert.Equal("1|Projeto|2|1|0|461,463", CStr(BaseDados.Escalar("SELECT FK_MatrizCurricular || '|' || Parametro || '|' || FK_Area || '|' || NumeroOfertaCurso || '|' || AnoLectivo || '|' || " &
+            "(SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM ParametroAvaliacaoAno WHERE Disponivel = 1) FROM ParametroAvaliacao")))
+    End Sub
 End Class

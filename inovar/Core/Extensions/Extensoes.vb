@@ -11,7 +11,8 @@ Namespace InovarMais.Core.Web.Extensions.UI
 
         <Extension()>
         Public Function LastRow(dg As System.Windows.Forms.DataGridView) As System.Windows.Forms.DataGridViewRow
-            Return dg.Rows(dg.Rows.Count - 1)
+            ' The last row added: the new-row placeholder of a grid that lets the user add rows is not one.
+            Return dg.Rows(dg.Rows.Count - If(dg.Rows.Count > 1 AndAlso dg.Rows(dg.Rows.Count - 1).IsNewRow, 2, 1))
         End Function
 
         ''' <summary>The Tag of a row (-1: the current row), or Nothing when there is no such row.</summary>
