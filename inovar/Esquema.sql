@@ -1250,3 +1250,25 @@ CREATE TABLE NotaParametro (
 
 -- The secondary level's subjects take their parameters by 10.º/11.º/12.º year (ParametrosSecundario).
 UPDATE NivelEnsino SET Tipos = Tipos || ',CreditosExtensaoEducativa' WHERE PK_NivelEnsino = 5;
+
+-- The categories of learning difficulties of a course's subject in a school year, and their difficulties ("Apoios").
+CREATE TABLE CategoriaDificuldade (
+    PK_CategoriaDificuldade INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    AnoLectivo INTEGER NOT NULL,
+    Descricao TEXT NOT NULL
+);
+
+CREATE TABLE Dificuldade (
+    PK_Dificuldade INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_CategoriaDificuldade INTEGER NOT NULL REFERENCES CategoriaDificuldade,
+    Descricao TEXT NOT NULL
+);
+
+-- The students' support processes that name a difficulty (entered by the support module).
+CREATE TABLE ProcessoApoioDificuldade (
+    FK_Dificuldade INTEGER NOT NULL REFERENCES Dificuldade,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    PRIMARY KEY (FK_Dificuldade, FK_Aluno)
+);

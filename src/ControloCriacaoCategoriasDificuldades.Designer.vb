@@ -196,10 +196,10 @@ Partial Class ControloCriacaoCategoriasDificuldades
     Private WithEvents btnNovalinha As Gizmox.WebGUI.Forms.Button
     Private WithEvents ToolTip1 As Gizmox.WebGUI.Forms.ToolTip
     Private WithEvents dgtId As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
-    Private WithEvents btnGravar As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents btnGravar As Gizmox.WebGUI.Forms.Button
     Private WithEvents btnApagaCategoria As Gizmox.WebGUI.Forms.Button
     Private WithEvents dgvBtnColApaga As Gizmox.WebGUI.Forms.DataGridViewImageColumn
     Private WithEvents btnExpand As Gizmox.WebGUI.Forms.Button
-    Private WithEvents lblNomeCategoriaDificuldade As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents lblNomeCategoriaDificuldade As Gizmox.WebGUI.Forms.Label
 
 End Class

@@ -93,7 +93,7 @@ Public Class ControloCriacaoCategoriasDificuldades
             MyResources.GetIcon(MyResourcesIcons.Erase16A1)
                                )
 
-        Dim lastId As DataGridViewRow = DGVDificuldades.LastRow()
+        Dim lastId As DataGridViewRow = CType(DGVDificuldades.LastRow(), DataGridViewRow)
 
         lastId.Tag = d
 

@@ -162,7 +162,7 @@ Public Class CopyCategoriaEDificuldadesVM
 
     Public Function AllChecked(fkDisciplina As Integer, fkGrupo As Integer) As Boolean
         Dim toCheck As Integer = lDisciplinas.Count(Function(x) x.fkCurso = fkCursoOrigem AndAlso x.fkDisciplina = fkDisciplina AndAlso x.fkGrupo = fkGrupo)
-        Dim nCheck As Integer = lToCopy.Count(Function(x) x.fkCurso = fkCursoOrigem AndAlso x.fkDisciplina = fkDisciplina AndAlso x.fkGrupo = fkGrupo)
+        Dim nCheck As Integer = lToCopy.AsEnumerable().Count(Function(x) x.fkCurso = fkCursoOrigem AndAlso x.fkDisciplina = fkDisciplina AndAlso x.fkGrupo = fkGrupo)
         ' A subject with no items in the origin course returns False, so it never shows as fully
         ' selected.
         Return (toCheck > 0 AndAlso toCheck = nCheck)

@@ -47,6 +47,8 @@ Class MenuCursos
         Regista(Of Parametros)("Parâmetros", Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(If(c.IsRegular, InovarMais.Core.Shared.AppItem.EnsinoBasico, InovarMais.Core.Shared.AppItem.Profissional),
                                            AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo), vm, c, 0))
+        ' The categories of difficulties of a regular course's subjects (by its matrix); the tab fills itself on the bus.
+        Regista(Of dificuldadesPorDisciplina)("Apoios", Function(c) c.IsRegular, Nothing)
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
         ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
         Regista(Of ConfigurarCriteriosDisciplinaPeriodoPro)("Critérios de avaliação", Function(c) Not c.IsRegular AndAlso Not CursoPorUC(c),

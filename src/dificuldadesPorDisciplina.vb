@@ -109,6 +109,7 @@ Public Class dificuldadesPorDisciplina
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btRecuperar.Click
         With New JRecuperarDificuldades
             .PopulateForm(_idCurso, _idDisciplina, SessionHelper.GetFromSession.AnoLectivo.Inteiro, _idMatrizCurricular)
+            .OnRecuperouDificuldades = Sub() PopulateForm(_idDisciplina, _idCurso, _idMatrizCurricular)
             .ShowDialog()
         End With
     End Sub
