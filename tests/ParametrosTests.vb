@@ -110,16 +110,22 @@ Public Class ParametrosTests
     <Fact>
     Public Sub OsParametrosGlobaisDoCursoNaLinhaGlobal()
         Dados()
+        Sql("INSERT INTO ParametroAvaliacao (FK_Curso, AnoLectivo, TipoParametro, Parametro, Ordem) VALUES (1, 2025, 'Nenhum', 'Comportamento', 1)")
         Dim p = Ecra("DL 55", 0)
         Dim g = Procura(Of ParametrosDisciplina)(p)
         Assert.True(g.Visible)
         Dim dg = Ctl(Of SWF.DataGridView)(g, "DGParametros")
+        ' Last year's are recovered into this year, which has none.
+        Clica(g, "btCopiarParametros")
+        Assert.Equal("Copiar os parâmetros e áreas parâmetro do ano letivo anterior?", Responde())
+        Responde()
         Clica(g, "btnAdd")
-        Escreve(dg, "dgtParametro", 0, "Comportamento")
-        Escreve(dg, "dgtOrdem", 0, 1)
+        Escreve(dg, "dgtParametro", 1, "Assiduidade")
+        Escreve(dg, "dgtOrdem", 1, 2)
         Clica(g, "btnSave")
-        Assert.Equal("Comportamento|1|0|1|Nenhum|11,12,13", CStr(BaseDados.Escalar(
-            "SELECT Parametro || '|' || FK_Curso || '|' || FK_Disciplina || '|' || Ordem || '|' || TipoParametro || '|' || (SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM ParametroAvaliacaoAno) FROM ParametroAvaliacao")))
+        Assert.Equal({"Comportamento|1|0|1|Nenhum|", "Assiduidade|1|0|2|Nenhum|11,12,13"}, BaseDados.Consulta(
+            "SELECT Parametro || '|' || FK_Curso || '|' || FK_Disciplina || '|' || Ordem || '|' || TipoParametro || '|' || IFNULL((SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM ParametroAvaliacaoAno " &
+            "WHERE FK_ParametroAvaliacao = PK_ParametroAvaliacao AND Disponivel = 1), '') FROM ParametroAvaliacao WHERE AnoLectivo = 2026 ORDER BY PK_ParametroAvaliacao").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     <Fact>
