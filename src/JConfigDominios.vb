@@ -47,8 +47,8 @@ Public Class JConfigDominios
 
     Private Sub DG_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
         If DG.CurrentRow IsNot Nothing Then
-            ' Besides BtNovo, this is what sets currentDomino, the object that cell edits are
-            ' written into.
+            ' Besides BtNovo and a cell edit (which takes its own row's), this sets currentDomino,
+            ' the domain a delete acts on.
             currentDomino = DirectCast(DG.CurrentRow.Tag, DominiosParaCriteriosProfissional)
         End If
     End Sub

@@ -165,8 +165,8 @@ Public Class JDominios
             Exit Sub
          End If
 
-         ' Codes are only checked against rows already gathered, and only against rows with a
-         ' different key. Validation stops at the first failing row and nothing is saved.
+         ' Codes are only checked against the other rows already gathered. Validation stops at
+         ' the first failing row and nothing is saved.
          If toSave.Where(Function(x) x.Codigo = cDominioAeditar.Codigo AndAlso x IsNot cDominioAeditar).Count > 0 Then
             MyMsg.W("Existem códigos repetidos.")
 
