@@ -1332,3 +1332,49 @@ CREATE TABLE ProcessoApoioDificuldade (
     FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
     PRIMARY KEY (FK_Dificuldade, FK_Aluno)
 );
+
+-- area 8j: a course's special criteria (CriteriosGaldenix)
+
+-- A parameter's subdomain (entered by the module that groups parameters into subdomains; '' when none).
+ALTER TABLE ParametroAvaliacao ADD COLUMN SubDominio TEXT NOT NULL DEFAULT '';
+
+-- A course's domain (AreaParametroCurriculoDisciplina) in a school year, with its weight in each year of study.
+CREATE TABLE CriterioDominioCurso (
+    PK_CriterioDominioCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    AnoLectivo INTEGER NOT NULL,
+    FK_Area INTEGER NOT NULL
+);
+CREATE TABLE CriterioDominioCursoPeso (
+    FK_Criterio INTEGER NOT NULL REFERENCES CriterioDominioCurso ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Peso TEXT NOT NULL,
+    PRIMARY KEY (FK_Criterio, FK_NomeAnoEscolar)
+);
+
+-- A parameter (ParametroAvaliacao) of a course's subject and option group in a school year, with its weight in
+-- each year of study.
+CREATE TABLE CriterioParametroCurso (
+    PK_CriterioParametroCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    AnoLectivo INTEGER NOT NULL,
+    FK_ParametroAvaliacao INTEGER NOT NULL
+);
+CREATE TABLE CriterioParametroCursoPeso (
+    FK_Criterio INTEGER NOT NULL REFERENCES CriterioParametroCurso ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Peso TEXT NOT NULL,
+    PRIMARY KEY (FK_Criterio, FK_NomeAnoEscolar)
+);
+
+-- A course's mention and its abbreviation for each level (1 to 5) in a school year.
+CREATE TABLE CriterioMencaoCurso (
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    AnoLectivo INTEGER NOT NULL,
+    Valor INTEGER NOT NULL,
+    Qualitativa TEXT NOT NULL DEFAULT '',
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_Curso, AnoLectivo, Valor)
+);

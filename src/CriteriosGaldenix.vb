@@ -581,7 +581,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
     ''' </summary>
     Private Sub AtualizaListaDominio(drow As DALDTOs.DTOAreasParametrosCurriculos)
         Dim dCriterio As New GestaoCriteriosDominioCurso.CriteriosPorDominioCursoEscola With {
-            .AnoLetivo = drow.AnoLectivoAreaParametro,
+            .AnoLetivo = drow.AnoLectivo,
             .IDCurso = idCurso,
             .Pesos = New Dictionary(Of Integer, String),
             .IDDominio = drow.Pk_AreaParametroCurriculoDisciplina

@@ -75,7 +75,7 @@ Public Class JInserirParametros
         Me.dto.FK_AreaParametroCurriculoDisciplina = CInt(Me.cbxDominio.SelectedValue)
         Me.dto.OrdemParametro = CInt(Me.txtOrdem.Text)
 
-        Dim sParametros = New InovarServices.EnsinoBasico.ParametroAvaliacaoService
+        Dim sParametros = New InovarServices.EnsinoBasico.ParametroAvaliacao.ParametroAvaliacaoService
         ' The DTO returned by the save replaces the local one, so the event passes on the stored
         ' values.
         Me.dto = sCurriculoBasico.GravaParametro(Me.dto, SessionHelper.GetFromSession.User.Nome, GetCallerIP(Me))
