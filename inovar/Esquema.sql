@@ -1334,3 +1334,116 @@ CREATE TABLE CorrespondenciaNiveisQualit (
     Fim TEXT NOT NULL DEFAULT '',
     PRIMARY KEY (IDCurriculo, AnoLetivo, Nivel)
 );
+
+-- area J: assessment parameters and domains (issue 11), difficulties and support (issue 14)
+
+-- A subject's assessment parameters: of a course's matrix subject (FK_MatrizCurricular; a professional offer's with
+-- NumeroOfertaCurso and school year 0), the course-wide ones (FK_Curso with FK_Disciplina 0: the "<Global>" row) and
+-- the secondary ones by subject, option group and type (Secundario = 1). FK_Area: its domain (0: none); for a
+-- professional offer a DominiosParaCriteriosProfissional.
+CREATE TABLE ParametroAvaliacao (
+    PK_ParametroAvaliacao INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_MatrizCurricular INTEGER NOT NULL DEFAULT 0,
+    NumeroOfertaCurso INTEGER NOT NULL DEFAULT 0,
+    FK_Curso INTEGER NOT NULL DEFAULT 0,
+    FK_Disciplina INTEGER NOT NULL DEFAULT 0,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    FK_TipoDisciplina INTEGER NOT NULL DEFAULT 0,
+    Secundario INTEGER NOT NULL DEFAULT 0,
+    TipoParametro TEXT NOT NULL DEFAULT '',
+    AnoLectivo INTEGER NOT NULL,
+    Parametro TEXT NOT NULL,
+    Ordem INTEGER NOT NULL DEFAULT 0,
+    FK_Area INTEGER NOT NULL DEFAULT 0,
+    App INTEGER NOT NULL DEFAULT 0,
+    Utilizador TEXT
+);
+CREATE INDEX IX_ParametroAvaliacao ON ParametroAvaliacao (FK_MatrizCurricular, NumeroOfertaCurso, AnoLectivo);
+
+-- The years of study a parameter applies to.
+CREATE TABLE ParametroAvaliacaoAno (
+    FK_ParametroAvaliacao INTEGER NOT NULL REFERENCES ParametroAvaliacao ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Disponivel INTEGER NOT NULL DEFAULT 1,
+    PRIMARY KEY (FK_ParametroAvaliacao, FK_NomeAnoEscolar)
+);
+
+-- The students' marks in a parameter (entered by the assessment module).
+CREATE TABLE NotaParametro (
+    FK_ParametroAvaliacao INTEGER NOT NULL REFERENCES ParametroAvaliacao,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    Periodo INTEGER NOT NULL DEFAULT 0,
+    Nota TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_ParametroAvaliacao, FK_Aluno, Periodo)
+);
+
+-- The secondary level's subjects take their parameters by 10.º/11.º/12.º year (ParametrosSecundario).
+UPDATE NivelEnsino SET Tipos = Tipos || ',CreditosExtensaoEducativa' WHERE PK_NivelEnsino = 5;
+
+-- The categories of learning difficulties of a course's subject in a school year, and their difficulties ("Apoios").
+CREATE TABLE CategoriaDificuldade (
+    PK_CategoriaDificuldade INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL REFERENCES Disciplina,
+    AnoLectivo INTEGER NOT NULL,
+    Descricao TEXT NOT NULL
+);
+
+CREATE TABLE Dificuldade (
+    PK_Dificuldade INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_CategoriaDificuldade INTEGER NOT NULL REFERENCES CategoriaDificuldade,
+    Descricao TEXT NOT NULL
+);
+
+-- The students' support processes that name a difficulty (entered by the support module).
+CREATE TABLE ProcessoApoioDificuldade (
+    FK_Dificuldade INTEGER NOT NULL REFERENCES Dificuldade,
+    FK_Aluno INTEGER NOT NULL REFERENCES Aluno,
+    PRIMARY KEY (FK_Dificuldade, FK_Aluno)
+);
+
+-- area 8j: a course's special criteria (CriteriosGaldenix)
+
+-- A parameter's subdomain (entered by the module that groups parameters into subdomains; '' when none).
+ALTER TABLE ParametroAvaliacao ADD COLUMN SubDominio TEXT NOT NULL DEFAULT '';
+
+-- A course's domain (AreaParametroCurriculoDisciplina) in a school year, with its weight in each year of study.
+CREATE TABLE CriterioDominioCurso (
+    PK_CriterioDominioCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    AnoLectivo INTEGER NOT NULL,
+    FK_Area INTEGER NOT NULL
+);
+CREATE TABLE CriterioDominioCursoPeso (
+    FK_Criterio INTEGER NOT NULL REFERENCES CriterioDominioCurso ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Peso TEXT NOT NULL,
+    PRIMARY KEY (FK_Criterio, FK_NomeAnoEscolar)
+);
+
+-- A parameter (ParametroAvaliacao) of a course's subject and option group in a school year, with its weight in
+-- each year of study.
+CREATE TABLE CriterioParametroCurso (
+    PK_CriterioParametroCurso INTEGER PRIMARY KEY AUTOINCREMENT,
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    FK_Disciplina INTEGER NOT NULL,
+    FK_GrupoOpcaoDisciplinar INTEGER NOT NULL DEFAULT 0,
+    AnoLectivo INTEGER NOT NULL,
+    FK_ParametroAvaliacao INTEGER NOT NULL
+);
+CREATE TABLE CriterioParametroCursoPeso (
+    FK_Criterio INTEGER NOT NULL REFERENCES CriterioParametroCurso ON DELETE CASCADE,
+    FK_NomeAnoEscolar INTEGER NOT NULL,
+    Peso TEXT NOT NULL,
+    PRIMARY KEY (FK_Criterio, FK_NomeAnoEscolar)
+);
+
+-- A course's mention and its abbreviation for each level (1 to 5) in a school year.
+CREATE TABLE CriterioMencaoCurso (
+    FK_Curso INTEGER NOT NULL REFERENCES Curso,
+    AnoLectivo INTEGER NOT NULL,
+    Valor INTEGER NOT NULL,
+    Qualitativa TEXT NOT NULL DEFAULT '',
+    Abreviatura TEXT NOT NULL DEFAULT '',
+    PRIMARY KEY (FK_Curso, AnoLectivo, Valor)
+);

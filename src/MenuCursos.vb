@@ -46,6 +46,12 @@ Class MenuCursos
         Regista(Of ControloDeManuais)("Manuais", Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New ManuaisEscolares.Models.DadosInformativosJanela With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                                   .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId, .Profissional = Not c.IsRegular}))
+        ' The parameters of the course's subjects: a regular course's by school year, a professional offer's by offer.
+        Regista(Of Parametros)("Parâmetros", Function(c) True,
+            Sub(ecra, c) ecra.PopulateForm(If(c.IsRegular, InovarMais.Core.Shared.AppItem.EnsinoBasico, InovarMais.Core.Shared.AppItem.Profissional),
+                                           AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo), vm, c, 0))
+        ' The categories of difficulties of a regular course's subjects (by its matrix); the tab fills itself on the bus.
+        Regista(Of dificuldadesPorDisciplina)("Apoios", Function(c) c.IsRegular, Nothing)
         Regista(Of CriarEditarInstrumntosDeAvaliacao)(CriarEditarInstrumntosDeAvaliacao.MENU_NAME, Function(c) True, Sub(ecra, c) ecra.PopulateForm())
         Regista(Of MenuPlanificacao)(MenuPlanificacao.MENU_NAME, Function(c) c.IsRegular, Sub(ecra, c) ecra.PopulateForm(c.CursoId))
         ' A professional offer's criteria: per module (Pro), or per competence (Sybenia) for a course organised by units of competence.
