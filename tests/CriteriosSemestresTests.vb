@@ -55,10 +55,6 @@ Public Class CriteriosSemestresTests
         Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of T)().Single()
     End Function
 
-    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
-        Return DirectCast(f.Controls.Find(nome, True).First(), T)
-    End Function
-
     Private Shared Sub Clica(f As SWF.Control, nome As String)
         Ctl(Of SWF.Button)(f, nome).PerformClick()
     End Sub
@@ -66,16 +62,6 @@ Public Class CriteriosSemestresTests
     Private Shared Function Aberta(Of T As SWF.Form)() As T
         Return SWF.Application.OpenForms.OfType(Of T)().Last()
     End Function
-
-    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
-        Dim t = o.GetType()
-        Dim m As Reflection.MethodInfo = Nothing
-        While m Is Nothing
-            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        End While
-        m.Invoke(o, args)
-    End Sub
 
     Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
         dg.CurrentCell = dg.Rows(linha).Cells(coluna)

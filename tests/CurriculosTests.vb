@@ -8,6 +8,17 @@ Friend Module Ecras
         Return pai.Controls.Find(nome, True).OfType(Of T)().First()
     End Function
 
+    ''' <summary>Calls a member of the object (or of its bases), public or not.</summary>
+    Public Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
+        Dim t = o.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(o, args)
+    End Sub
+
     ''' <summary>The open dialog of that class (the last one opened).</summary>
     Public Function Janela(Of T As SWF.Form)() As T
         SWF.Application.DoEvents()

@@ -123,10 +123,6 @@ Public Class PlanificacaoProfissionalTests
             Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
     End Function
 
-    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
-        Return DirectCast(f.Controls.Find(nome, True).First(), T)
-    End Function
-
     Private Shared Sub Clica(f As SWF.Control, nome As String)
         Dim b = Ctl(Of SWF.Button)(f, nome)
         Assert.True(b.Visible AndAlso b.Enabled, nome & " não está disponível")
@@ -143,16 +139,6 @@ Public Class PlanificacaoProfissionalTests
         m.Press(resposta)
         Return m.Message
     End Function
-
-    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
-        Dim t = o.GetType()
-        Dim m As Reflection.MethodInfo = Nothing
-        While m Is Nothing
-            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        End While
-        m.Invoke(o, args)
-    End Sub
 
     Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
         Return CStr(If(BaseDados.Escalar(sql, p), ""))

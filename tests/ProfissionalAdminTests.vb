@@ -38,10 +38,6 @@ Public Class ProfissionalAdminTests
         Return ecra.tabSeparadores.TabPages(0).Controls.OfType(Of SelecaoDisciplinaAdicionarModuloProfissional)().Single()
     End Function
 
-    Private Shared Function Ctl(Of T As SWF.Control)(f As SWF.Control, nome As String) As T
-        Return DirectCast(f.Controls.Find(nome, True).First(), T)
-    End Function
-
     Private Shared Sub Clica(f As SWF.Control, nome As String)
         Dim b = Ctl(Of SWF.Control)(f, nome)
         Assert.True(b.Visible AndAlso b.Enabled, nome & " não está disponível")
@@ -60,16 +56,6 @@ Public Class ProfissionalAdminTests
         m.Press(resposta)
         Return m.Message
     End Function
-
-    Private Shared Sub Invoca(o As Object, metodo As String, ParamArray args As Object())
-        Dim t = o.GetType()
-        Dim m As Reflection.MethodInfo = Nothing
-        While m Is Nothing
-            m = t.GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        End While
-        m.Invoke(o, args)
-    End Sub
 
     ''' <summary>Clicks a grid's cell, as the user does.</summary>
     Private Shared Sub CliqueCelula(dg As SWF.DataGridView, linha As Integer, coluna As String)
