@@ -5,15 +5,7 @@ Namespace InovarMais.Core.Web
     Partial Public Class MyMsg
         ''' <summary>A choice between two options, each a button with its own text; the chosen one's action runs.</summary>
         Public Shared Sub Op(texto As String, titulo As String, opcao1 As String, opcao2 As String, accao1 As Action, accao2 As Action)
-            Dim caixa As New MessageBoxForm(texto, titulo, MessageBoxButtons.YesNo, MessageBoxIcon.Question,
-                                            Sub(sender, e)
-                                                Dim r = DirectCast(sender, System.Windows.Forms.Form).DialogResult
-                                                If r = System.Windows.Forms.DialogResult.Yes Then
-                                                    accao1?.Invoke()
-                                                ElseIf r = System.Windows.Forms.DialogResult.No Then
-                                                    accao2?.Invoke()
-                                                End If
-                                            End Sub)
+            Dim caixa As New MessageBoxForm(texto, titulo, MessageBoxButtons.YesNo, MessageBoxIcon.Question, Resposta(accao1, accao2))
             RotulaBotoes(caixa, opcao1, opcao2)
             caixa.Show()
         End Sub

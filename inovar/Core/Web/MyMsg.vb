@@ -12,16 +12,20 @@ Namespace InovarMais.Core.Web
             MessageBox.Show(texto, titulo, MessageBoxButtons.OK, MessageBoxIcon.Warning, Nothing)
         End Sub
 
+        ''' <summary>What a box's answer runs: sim on Yes, nao on No, nothing otherwise.</summary>
+        Private Shared Function Resposta(sim As Action, nao As Action) As EventHandler
+            Return Sub(sender, e)
+                       Dim r = DirectCast(sender, System.Windows.Forms.Form).DialogResult
+                       If r = System.Windows.Forms.DialogResult.Yes Then
+                           sim?.Invoke()
+                       ElseIf r = System.Windows.Forms.DialogResult.No Then
+                           nao?.Invoke()
+                       End If
+                   End Sub
+        End Function
+
         Private Shared Sub Pergunta(texto As String, titulo As String, sim As Action, nao As Action)
-            MessageBox.Show(texto, titulo, MessageBoxButtons.YesNo, MessageBoxIcon.Question,
-                            Sub(sender, e)
-                                Dim r = DirectCast(sender, System.Windows.Forms.Form).DialogResult
-                                If r = System.Windows.Forms.DialogResult.Yes Then
-                                    sim?.Invoke()
-                                ElseIf r = System.Windows.Forms.DialogResult.No Then
-                                    nao?.Invoke()
-                                End If
-                            End Sub)
+            MessageBox.Show(texto, titulo, MessageBoxButtons.YesNo, MessageBoxIcon.Question, Resposta(sim, nao))
         End Sub
 
         Public Shared Sub YN(texto As String, sim As Action)

@@ -95,15 +95,7 @@ Namespace InovarMais.Core.Web
         ''' <summary>A yes/no question; comCancelar adds a Cancel button, which (like closing the box) runs neither.</summary>
         Public Shared Sub YN(texto As String, titulo As String, comCancelar As Boolean, sim As Action, nao As Action)
             Gizmox.WebGUI.Forms.MessageBox.Show(texto, titulo, If(comCancelar, Gizmox.WebGUI.Forms.MessageBoxButtons.YesNoCancel, Gizmox.WebGUI.Forms.MessageBoxButtons.YesNo),
-                                                Gizmox.WebGUI.Forms.MessageBoxIcon.Question,
-                                                Sub(sender, e)
-                                                    Dim r = DirectCast(sender, System.Windows.Forms.Form).DialogResult
-                                                    If r = System.Windows.Forms.DialogResult.Yes Then
-                                                        sim?.Invoke()
-                                                    ElseIf r = System.Windows.Forms.DialogResult.No Then
-                                                        nao?.Invoke()
-                                                    End If
-                                                End Sub)
+                                                Gizmox.WebGUI.Forms.MessageBoxIcon.Question, Resposta(sim, nao))
         End Sub
     End Class
 
