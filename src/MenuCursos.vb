@@ -37,9 +37,9 @@ Class MenuCursos
         InitializeComponent()
         ' The panels of the kinds of course fill themselves on the course message published after the tabs.
         Regista(Of SelecaoDisciplinaAdicionarModuloProfissional)("Currículo", Function(c) Not c.IsRegular, Nothing)
-        Regista(Of DisciplinasCEF)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.CEF), Nothing)
-        Regista(Of DisciplinasVocacional)("Currículo", Function(c) c.IsRegular AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
-        Regista(Of DisciplinasLicenciatura)("Currículo", Function(c) c.IsRegular AndAlso vm.GetNiveis(c)(NivelEnsino.ENSINO_SUPERIOR) AndAlso Not vm.GetNiveis(c)(NivelEnsino.CEF) AndAlso Not vm.GetNiveis(c)(NivelEnsino.Vocacional), Nothing)
+        Regista(Of DisciplinasCEF)("Currículo", Function(c) c.IsRegular AndAlso NiveisDe(c)(NivelEnsino.CEF), Nothing)
+        Regista(Of DisciplinasVocacional)("Currículo", Function(c) c.IsRegular AndAlso Not NiveisDe(c)(NivelEnsino.CEF) AndAlso NiveisDe(c)(NivelEnsino.Vocacional), Nothing)
+        Regista(Of DisciplinasLicenciatura)("Currículo", Function(c) c.IsRegular AndAlso NiveisDe(c)(NivelEnsino.ENSINO_SUPERIOR) AndAlso Not NiveisDe(c)(NivelEnsino.CEF) AndAlso Not NiveisDe(c)(NivelEnsino.Vocacional), Nothing)
         Regista(Of TabCaracterizacaoTurma)(TabCaracterizacaoTurma.DefineAcesso.MENU_NAME, Function(c) True,
             Sub(ecra, c) ecra.PopulateForm(New GUICaracterizacao.AppHelper With {.IDEscola = ApplicationHelper.GetFromApplication.Escola.ID,
                                                                                  .AnoLectivo = SessionHelper.GetFromSession.AnoLectivo.Inteiro, .IDCurso = c.CursoId}))
@@ -78,7 +78,7 @@ Class MenuCursos
         Regista(Of CriteriosV2)("Critérios de avaliação", Function(c) c.IsRegular AndAlso InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
             Sub(ecra, c)
                 ecra.SetState(AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(ecra.Grupo, ecra.NomeDescritivo).Gravar)
-                ecra.PopulateForm(c.CursoId, If(vm.GetNiveis(c)(NivelEnsino.CEF) OrElse vm.GetNiveis(c)(NivelEnsino.Vocacional), InovarMais.Core.Shared.AppItem.INOVARMAIS, InovarMais.Core.Shared.AppItem.GECAM))
+                ecra.PopulateForm(c.CursoId, If(NiveisDe(c)(NivelEnsino.CEF) OrElse NiveisDe(c)(NivelEnsino.Vocacional), InovarMais.Core.Shared.AppItem.INOVARMAIS, InovarMais.Core.Shared.AppItem.GECAM))
             End Sub)
         Regista(Of CriteriosSemestres)("Critérios de avaliação", Function(c) c.IsRegular AndAlso Not InovarDal.DataAcessFactorys.CriteriosV2Factory.UsaCriteriosV2(SessionHelper.GetFromSession.AnoLectivo.Inteiro) AndAlso
                                                                   Vars.SingularCases.EscolaUsaSemestres(SessionHelper.GetFromSession.AnoLectivo.Inteiro),
@@ -88,6 +88,14 @@ Class MenuCursos
             End Sub)
         CriaBotoesCursos()
     End Sub
+
+    Private niveisLidos As Tuple(Of MenuCursosVM.Curso, Dictionary(Of NivelEnsino, Boolean))
+
+    ''' <summary>The course's level kinds, read once for each course selected.</summary>
+    Private Function NiveisDe(curso As MenuCursosVM.Curso) As Dictionary(Of NivelEnsino, Boolean)
+        If niveisLidos Is Nothing OrElse niveisLidos.Item1 IsNot curso Then niveisLidos = Tuple.Create(curso, vm.GetNiveis(curso))
+        Return niveisLidos.Item2
+    End Function
 
     ''' <summary>
     ''' Registers a screen for the courses it serves; mostra populates it for the selected course (Nothing for a
@@ -149,7 +157,7 @@ Class MenuCursos
         End If
 
         Bus.Publish(New Msg.MenuCurso.ClicouNoCurso(SessionId, curso.CursoId, curso.NivelEnsinoId))
-        Dim niveis = vm.GetNiveis(curso)
+        Dim niveis = NiveisDe(curso)
         If niveis(NivelEnsino.CEF) Then
             Bus.Publish(New Msg.MenuCursoCEF.ClicouNoCurso(SessionId, curso.CursoId, curso.NivelEnsinoId))
         ElseIf niveis(NivelEnsino.Vocacional) Then
