@@ -83,13 +83,6 @@ Public Class CriteriosSemestresTests
             Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))).ToArray()).TrimEnd()).ToList()
     End Function
 
-    Private Shared Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
-        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
-        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", Mensagens()))
-        m.Press(resposta)
-        Return m.Message
-    End Function
-
     Private Shared Function Mensagens() As List(Of String)
         Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
     End Function

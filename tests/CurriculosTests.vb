@@ -34,6 +34,14 @@ Friend Module Ecras
         Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(m) m.Message).ToList()
     End Function
 
+    ''' <summary>The last open message that says this, answered; its whole text is returned.</summary>
+    Public Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
+        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
+        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", Mensagens()))
+        m.Press(resposta)
+        Return m.Message
+    End Function
+
     Public Sub FechaMensagens()
         For Each m In SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().ToList()
             m.Press(Gizmox.WebGUI.Forms.DialogResult.OK)

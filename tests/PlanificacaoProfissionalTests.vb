@@ -133,13 +133,6 @@ Public Class PlanificacaoProfissionalTests
         Return SWF.Application.OpenForms.OfType(Of T)().Last()
     End Function
 
-    Private Shared Function Mensagem(texto As String, Optional resposta As DR = DR.OK) As String
-        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
-        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message)))
-        m.Press(resposta)
-        Return m.Message
-    End Function
-
     Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
         Return CStr(If(BaseDados.Escalar(sql, p), ""))
     End Function

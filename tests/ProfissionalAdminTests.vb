@@ -49,14 +49,6 @@ Public Class ProfissionalAdminTests
         Return SWF.Application.OpenForms.OfType(Of T)().Last()
     End Function
 
-    ''' <summary>The message box showing this text (it must be there), answered.</summary>
-    Private Shared Function Mensagem(texto As String, Optional resposta As MB = MB.OK) As String
-        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
-        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message)))
-        m.Press(resposta)
-        Return m.Message
-    End Function
-
     ''' <summary>Clicks a grid's cell, as the user does.</summary>
     Private Shared Sub CliqueCelula(dg As SWF.DataGridView, linha As Integer, coluna As String)
         dg.CurrentCell = dg.Rows(linha).Cells(coluna)

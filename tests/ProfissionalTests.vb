@@ -60,14 +60,6 @@ Public Class ProfissionalTests
         Return SWF.Application.OpenForms.OfType(Of T)().Last()
     End Function
 
-    ''' <summary>The message box showing this text (it must be there), answered.</summary>
-    Private Shared Function Mensagem(texto As String, Optional resposta As Gizmox.WebGUI.Forms.DialogResult = Gizmox.WebGUI.Forms.DialogResult.OK) As String
-        Dim m = SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().LastOrDefault(Function(x) x.Message.Contains(texto))
-        Assert.True(m IsNot Nothing, "Falta a mensagem '" & texto & "'; há: " & String.Join(" | ", SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message)))
-        m.Press(resposta)
-        Return m.Message
-    End Function
-
     ''' <summary>Types a value into a grid cell, as the user does.</summary>
     Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
         If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell OrElse TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewComboBoxCell Then
