@@ -8,6 +8,8 @@ Public Class JanelaPrincipal
         Dim sh = InovarMais.Core.Web.SessionHelper.GetFromSession()
         Text = EnsinoBasico.MenuCursos.MENU_NAME & " - " & sh.AnoLectivo.Texto & " - " & sh.User.Nome
         Size = New System.Drawing.Size(1280, 720)
+        ' As the toolkit's screens fill the browser window, the main window fills the screen.
+        WindowState = System.Windows.Forms.FormWindowState.Maximized
         Controls.Add(New EnsinoBasico.MenuCursos With {.Dock = System.Windows.Forms.DockStyle.Fill})
         Dim menu As New System.Windows.Forms.MenuStrip
         menu.Items.Add(PLANIFICACAO_PROFISSIONAL, Nothing, Sub() AbrePlanificacaoCursoProfissional())

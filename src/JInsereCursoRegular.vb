@@ -67,7 +67,7 @@ Public Class JInsereCursoRegular
         cmbCurso.Enabled = cursoId = 0
 
         Dim currCurso = svc.DaCurso(cursoId)
-        TrataCurso(cursoId)
+        TrataCurso(CurriculosService.GetCodigoInternoCurso(cursoId))
 
         If pTemNivel(NivelEnsino.Profissional) Then
             chkOfertaUC.Visible = True
@@ -386,15 +386,15 @@ Public Class JInsereCursoRegular
     Private Sub cmbCurso_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCurso.SelectedValueChanged
         SetNomeCurso()
 
-        TrataCurso(CInt(cmbCurso.SelectedValue))
+        TrataCurso(cmbCurso.GetSelectedItem(Of Integer)("CodInterno", 0))
     End Sub
 
     ''' <summary>
-    ''' Works out the internal code and artistic status of a course id, shows the area combo only
+    ''' Works out the artistic status of a course's internal code, shows the area combo only
     ''' for artistic courses, and preselects any area already stored.
     ''' </summary>
-    Private Sub TrataCurso(idCurso As Integer)
-        _codigoInterno = CurriculosService.GetCodigoInternoCurso(idCurso)
+    Private Sub TrataCurso(codigoInterno As Integer)
+        _codigoInterno = codigoInterno
         _isArtistico = CursoArtisticoHelper.isArtistico(_codigoInterno)
         _isArtistico = InovarServices.EnsinoSecundario.CodigosCursoSecundario.IsArtistico(_codigoInterno)
 

@@ -123,6 +123,8 @@ Class MenuCursos
         confp = AcessoPorJanelaHelper.GetFromAppState.DaConfiguracao(MENU_NAME, NOME_DESCRITIVO)
         cursoActual = Nothing
         vm.SetCursos(dgCursos, confp.Gravar, SubSistema.TemProfissional(False), SessionHelper.GetFromSession.User.IDProfessor)
+        ' The row made current as it was added had no course yet: the selected row's course is shown now.
+        dgCursos_SelectionChanged(dgCursos, EventArgs.Empty)
     End Sub
 
     Private Sub dgCursos_SelectionChanged(sender As Object, e As EventArgs) Handles dgCursos.SelectionChanged

@@ -60,6 +60,21 @@ Public Class CursosTests
     End Function
 
     <Fact>
+    Public Sub DepoisDeGravarUmCursoOsSeparadoresMostramOCursoSelecionado()
+        Ambiente.Novo()
+        Catalogo()
+        Sql("INSERT INTO OfertaCurso (PK_OfertaCurso, FK_Curso) VALUES (1, 40)")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, FK_OfertaCurso, AnoLectivo, Ano, Nome) VALUES (10, 1, 40, 1, 2026, 1, 'TI1')")
+        Sessao()
+        Dim ecra = Mostra(New MenuCursos())
+        Assert.IsType(Of SelecaoDisciplinaAdicionarModuloProfissional)(EscolheCurso(ecra, "Técnico"))
+        Ctl(Of SWF.TextBox)(NovoCurso(ecra, 16), "txtCurriculo").Text = "Cozinha e Restauração"
+        Clica(Janela(Of JInsereCurso)(), "btnSave")
+        Assert.Equal(0, ecra.dgCursos.CurrentRow.Index)
+        Assert.IsType(Of DisciplinasCEF)(ecra.tabSeparadores.TabPages.Cast(Of SWF.TabPage).First(Function(p) p.Text = "Currículo").Controls(0))
+    End Sub
+
+    <Fact>
     Public Sub UmaOfertaDeUmCursoProfissionalECriadaComAsSuasTurmasEListada()
         Ambiente.Novo()
         Catalogo()
@@ -130,6 +145,28 @@ Public Class CursosTests
             "SELECT d.NomeExtenso, m.FK_GrupoOpcaoDisciplinar, t.FK_TipoDisciplina, (SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM (SELECT FK_NomeAnoEscolar FROM DistribuicaoCurricular WHERE FK_MatrizCurricular = m.PK_MatrizCurricular ORDER BY 1)) " &
             "FROM MatrizCurricular m JOIN Curso c ON c.PK_Curso = m.FK_Curso AND c.Codigo_Interno = 9128 JOIN Disciplina d ON d.PK_Disciplina = m.FK_Disciplina " &
             "JOIN CorrespondenciaTipoDisciplinasSecundario t ON t.FK_MatrizCurricular = m.PK_MatrizCurricular").Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{r(1)}|{r(2)}|{r(3)}"))
+    End Sub
+
+    <Fact>
+    Public Sub UmCursoArtisticoGuardaASuaAreaDeEducacaoEFormacao()
+        Ambiente.Novo()
+        Sql("INSERT INTO CursoClasse (Codigo_Interno, Nome, FK_NivelEnsino, Artistico) VALUES (7001, 'Curso Artístico de Dança', 5, 1)")
+        Sql("INSERT INTO CursoArtistico (Codigo_Interno) VALUES (7001)")
+        Sessao()
+        Dim ecra = Mostra(New MenuCursos())
+        Dim forma = NovoCurso(ecra, 5)
+        Dim combo = Ctl(Of SWF.ComboBox)(forma, "cmbCurso")
+        combo.SelectedIndex = combo.FindStringExact("Curso Artístico de Dança")
+        Dim area = Ctl(Of SWF.ComboBox)(forma, "ComboBox1")
+        Assert.True(area.Visible)
+        area.SelectedValue = "212"
+        Clica(Janela(Of JInsereCurso)(), "btnSave")
+        Assert.Equal("7001|212|212 - Artes do espetáculo", String.Join("|", BaseDados.Consulta("SELECT * FROM CursoAreaEducacaoFormacaoArtistico").Rows(0).ItemArray))
+
+        Clica(ecra, "btEditarCurso")
+        area = Ctl(Of SWF.ComboBox)(Ctl(Of SWF.Panel)(Janela(Of JInsereCurso)(), "pnlContainer").Controls(0), "ComboBox1")
+        Assert.True(area.Visible)
+        Assert.Equal("212", area.SelectedValue)
     End Sub
 
     <Fact>

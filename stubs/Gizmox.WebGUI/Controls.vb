@@ -151,6 +151,13 @@ Namespace Gizmox.WebGUI.Forms
         Implements Control
         Public Property CustomTemplate As String
         Public Property CustomStyle As String
+        ' Mono draws no text in a button whose box, 4 px in from each edge, is not taller than a line (a text-only
+        ' button in a table's row of 25 px, less its margins): a shorter button takes the room it lacks from its padding.
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            Dim falta = Math.Max(0, Font.Height + 9 - Height)
+            If falta > 0 OrElse Padding.Top < 0 Then Padding = New SWF.Padding(Padding.Left, -((falta + 1) \ 2), Padding.Right, -((falta + 1) \ 2))
+            MyBase.OnSizeChanged(e)
+        End Sub
         Private Property IText As String Implements Control.Text
             Get
                 Return Text
