@@ -475,8 +475,8 @@ Public Class CriteriosProfissionalTests
         dt.Rows.Add("", "", "", "", "", "")
         Assert.Equal(String.Join(vbLf, {"Linha 4: a disciplina 'Inglês' não é da oferta.", "Linha 5: o módulo 'X9' não é de Português.",
                                                        "Linha 6: o domínio 'Projeto' não é da oferta.", "Linha 7: o peso do domínio tem que ser um número de 0 a 100.",
-                                                       "Português » Conhecimentos: o somatório do peso dos objetivos não pode ultrapassar o peso do domínio.",
-                                                       "Matemática » Atitudes: tem que introduzir o peso do domínio."}),
+                                                       "Linhas 2, 3: Português » P1 » Conhecimentos: o somatório do peso dos objetivos não pode ultrapassar o peso do domínio.",
+                                                       "Linha 8: Matemática » A1 » Atitudes: tem que introduzir o peso do domínio."}),
                      InovarServices.ImportacaoCriteriosSybenia.ImportarCenas(1, dt, 2026))
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CriteriosSemestre"))
         Assert.Equal("O ficheiro não tem critérios para importar.", InovarServices.ImportacaoCriteriosSybenia.ImportarCenas(1, dt.Clone(), 2026))

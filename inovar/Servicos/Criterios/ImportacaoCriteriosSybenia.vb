@@ -67,7 +67,7 @@ Namespace InovarServices
             Dim dominios = New Profissional.DominiosService().GetDominios(oferta)
             Dim modulos As New Dictionary(Of Integer, List(Of InovarProfissionalDAL.DAL.ModuloCurricular))
             Dim erros As New List(Of String)
-            Dim linhas As New List(Of Tuple(Of DominiosCriteriosAvaliacaoSemestres, Double?, String, Double, AnosCriteriosAvaliacaoSemestres))
+            Dim linhas As New List(Of Tuple(Of DominiosCriteriosAvaliacaoSemestres, Double?, String, Double, AnosCriteriosAvaliacaoSemestres, Integer, String))
 
             For n = 0 To dt.Rows.Count - 1
                 Dim r = dt.Rows(n)
@@ -89,14 +89,14 @@ Namespace InovarServices
                 If c(3) <> "" AndAlso Not pesoDominio.HasValue Then erros.Add(linha & "o peso do domínio tem que ser um número de 0 a 100.") : Continue For
                 If c(5) <> "" AndAlso Not pesoObjetivo.HasValue Then erros.Add(linha & "o peso do objetivo tem que ser um número de 0 a 100.") : Continue For
                 Dim criterio = criterios.First(Function(x) x.IDDisciplina = disciplina.IDDisciplina AndAlso x.IDModulo = modulo.Pk_ModuloCurricular)
-                linhas.Add(Tuple.Create(criterio.Dominios.First(Function(x) x.IDDominio = dominio.Pk_DominiosParaCriteriosProfissional), pesoDominio, c(4), If(pesoObjetivo, 0), criterio))
+                linhas.Add(Tuple.Create(criterio.Dominios.First(Function(x) x.IDDominio = dominio.Pk_DominiosParaCriteriosProfissional), pesoDominio, c(4), If(pesoObjetivo, 0), criterio, n + 1, modulo.Codigo))
             Next
 
             For Each g In linhas.GroupBy(Function(x) x.Item1)
                 Dim dominio = g.Key
                 Dim peso = If(g.LastOrDefault(Function(x) x.Item2.HasValue)?.Item2, dominio.Peso)
                 Dim objetivos = g.Where(Function(x) x.Item3 <> "").ToList()
-                Dim nome = g.First().Item5.Disciplina & " » " & dominio.Dominio & ": "
+                Dim nome = If(objetivos.Count > 1, "Linhas ", "Linha ") & String.Join(", ", objetivos.Select(Function(x) x.Item6)) & ": " & g.First().Item5.Disciplina & " » " & g.First().Item7 & " » " & dominio.Dominio & ": "
                 If objetivos.Count > 0 AndAlso peso = 0 Then
                     erros.Add(nome & "tem que introduzir o peso do domínio.")
                 ElseIf Math.Round(objetivos.Sum(Function(x) x.Item4), 2)  > Math.Round(peso, 2) Then
