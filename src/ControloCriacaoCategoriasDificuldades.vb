@@ -254,7 +254,7 @@ Public Class ControloCriacaoCategoriasDificuldades
         ' The confirmation callback gets no row, so the clicked row must still be the current row
         ' when it runs.
         Dim nCurRow As DataGridViewRow = DGVDificuldades.CurrentRow
-        Dim nID As Integer = CInteger(nCurRow.Cells(dgtId.Index).Value)
+        Dim nID As Integer = DirectCast(nCurRow.Tag, InovarServices.DALDTOs.DtoDificuldadesCursos).idDificuldade
 
         ' A row with id 0 was never saved, so it is only removed from the grid.
         If nID > 0 Then

@@ -289,6 +289,7 @@ Public Class DisciplinasCEF
             dg.CellSelect(dgtDisciplinas.Index, 0)
             DGCellClick(0)
         End If
+        dirtyWarning.IsInEditMode = False
 
         Cursor = Cursors.Default
     End Sub
@@ -550,6 +551,7 @@ Public Class DisciplinasCEF
             Dim service = New Service(.User.Nome, General.GetCallerIP(Me))
             service.GravarDetalhesDaMatrizDoCurso(savedMatrix, pkCurso, .AnoLectivo.Inteiro)
         End With
+        dirtyWarning.IsInEditMode = False
     End Sub
 
     Private Sub SaveNewMatrixOnClasses(ByVal pksTurmas As IEnumerable(Of Integer))

@@ -196,6 +196,7 @@ Public Class DisciplinasVocacional
             DG.CellSelect(dgtDisciplinas.Index, 0)
             DGCellClick(0)
         End If
+        dirtyWarning.IsInEditMode = False
         Me.Cursor = Cursors.Default
     End Sub
     ''' <summary>
@@ -428,6 +429,7 @@ Public Class DisciplinasVocacional
         Dim mServ As New InovarServices.EnsinoBasico.MatrizCurricular.Curso.Service(oSessao.User.Nome, UI.General.GetCallerIP(Me))
         mServ.GravarDetalhesDaMatrizDoCurso(savedMatrix, pkCurso, oSessao.AnoLectivo.Inteiro)
         Bus.Publish(New Msg.MenuCurso.AlterouDistribuicaoCurricular(SessionId))
+        dirtyWarning.IsInEditMode = False
     End Sub
 
     ''' <summary>

@@ -314,6 +314,7 @@ Partial Class JConfigurarAvaliacaoQualitativa
         'DGNiveis
         '
         Me.DGNiveis.AllowDrag = False
+        Me.DGNiveis.AllowUserToAddRows = False
         Me.DGNiveis.Anchor = CType((((Gizmox.WebGUI.Forms.AnchorStyles.Top Or Gizmox.WebGUI.Forms.AnchorStyles.Bottom) _
             Or Gizmox.WebGUI.Forms.AnchorStyles.Left) _
             Or Gizmox.WebGUI.Forms.AnchorStyles.Right), Gizmox.WebGUI.Forms.AnchorStyles)

@@ -117,7 +117,7 @@ Public Class JDefinirIntervalos
 
         Dim w As New List(Of String)
         Dim l As New List(Of Double)
-        For Each n As CorrespondenciaNiveisBasico.Nivel In Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim)
+        For Each n As CorrespondenciaNiveisBasico.Nivel In Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "")
             ' Samples each range in steps of 1 from Inicio, so ranges 0–49 and 49–100 both yield
             ' 49 and count as overlapping. Levels with Inicio equal to Fim are left out of this
             ' check.

@@ -83,7 +83,7 @@ Public Class JDefinirIntervalosPro
         Dim mensagens As List(Of String) = New List(Of String)
 
         Dim intervalocompleto As New List(Of Double)
-        For Each gama As CorrespondenciaNiveisBasico.Nivel In (From x As CorrespondenciaNiveisBasico.Nivel In Niveis.Niveis Where x.Inicio <> x.Fim)
+        For Each gama As CorrespondenciaNiveisBasico.Nivel In (From x As CorrespondenciaNiveisBasico.Nivel In Niveis.Niveis Where x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "")
             ' Collects every value stepping by 1 from Inicio up to Fim, so 0 To 49 and 49 To 100
             ' both add 49 and count as intersecting. Levels with Inicio = Fim are left out of this
             ' check.

@@ -105,7 +105,7 @@ Public Class JDefinirIntervalosQualitativo : Inherits InovarMais.Core.Web.FormBa
         'get all repetidos
         Dim niveisRepetidos As New List(Of Double)
         ' Levels whose start equals their end are left out of the overlap check.
-        For Each nivel In (From c In Niveis.Niveis Where c.Inicio <> c.Fim)
+        For Each nivel In (From c In Niveis.Niveis Where c.Inicio <> c.Fim AndAlso c.Inicio.Trim <> "" AndAlso c.Fim.Trim <> "")
             Dim inicio As Double = CDbl(nivel.Inicio)
             Dim fim As Double = CDbl(nivel.Fim)
 

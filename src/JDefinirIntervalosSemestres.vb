@@ -103,7 +103,7 @@ Public Class JDefinirIntervalosSemestres
 
         ' Levels whose start equals their end are skipped, so they never take part in the overlap
         ' check.
-        For Each nivel In Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim)
+        For Each nivel In Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "")
             Dim inicio As Double = CDbl(nivel.Inicio)
             Dim fim As Double = CDbl(nivel.Fim)
             ' Steps by 1 from the start, so 10 to 12.5 adds 10, 11 and 12; a clash is any value

@@ -101,6 +101,18 @@ Public Class ApoiosTests
     End Sub
 
     <Fact>
+    Public Sub UmaDificuldadeGravadaEApagadaNaMesmaVisitaSaiDaBaseDeDados()
+        Dados()
+        Dim c = Categoria(Ecra("DL 55", 1), "Escrita")
+        Clica(c, "btnNovalinha")
+        Escreve(Grelha(c), "dgtNomeDificuldade", 0, "Ortografia")
+        Clica(c, "btnGravar")
+        ClicaCelula(Grelha(c), "dgvBtnColApaga", 0)
+        Responde()
+        Assert.Equal({"1|901|2026|Leitura|Fluência", "1|901|2026|Escrita|"}, Guardadas())
+    End Sub
+
+    <Fact>
     Public Sub RecusaLinhasEmBrancoEApagarODificuldadeEmUsoOuACategoriaComDificuldades()
         Dados()
         Dim a = Ecra("DL 55", 1)

@@ -204,7 +204,7 @@ Public Class CriteriosSemestresTests
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Abre(Of CriteriosSemestres)(), "btnDefinirIntevalos")
         Dim j = Aberta(Of JDefinirIntervalosSemestres)()
-        Intervalos(j, "dgtInicio", "0", "20")
+        Intervalos(j, "dgtInicio", "0", "20", "50")
         Intervalos(j, "dgtFim", "20", "49")
         Clica(j, "btnGravar")
         Dim m = Mensagem("Os intervalos das menções não se podem intersetar.")

@@ -416,6 +416,45 @@ Public Class CurriculosTests
     End Sub
 
     <Fact>
+    Public Sub AsOpcoesDosNiveisSaoGravadasEMostradasDeNovo()
+        Ambiente.Novo()
+        CursoCEF()
+        Sessao()
+        Dim painel = PainelCEF()
+        Clica(painel, "btConfigurarAvaliacaoQualitativa")
+        Dim j = Janela(Of JConfigurarAvaliacaoQualitativa)()
+        Ctl(Of SWF.TabControl)(j, "tab").SelectedTab = Ctl(Of SWF.TabPage)(j, "tabNiveis")
+        Escreve(Ctl(Of SWF.DataGridView)(j, "DGNiveis"), "dgtOpcoes", 1, "NS, Insuficiente")
+        Clica(j, "btGuardarNiveis")
+        j.Close()
+        Clica(painel, "btConfigurarAvaliacaoQualitativa")
+        Assert.Equal({"1|", "2|NS,Insuficiente", "3|", "4|", "5|"}, Linhas(Ctl(Of SWF.DataGridView)(Janela(Of JConfigurarAvaliacaoQualitativa)(), "DGNiveis"), "dgtNiveis", "dgtOpcoes"))
+    End Sub
+
+    ''' <summary>Each panel (course, grid, "+" button): an edit asks for a save; after "G" and the refill of "Configurar" it no longer does.</summary>
+    <Fact>
+    Public Sub DepoisDeGravarOsPaineisCEFEVocacionalJaNaoPedemParaGravar()
+        For Each p In {({"Cozinha", "dg", "btNovaDisciplina"}), ({"Informática", "DG", "btnAdd"})}
+            Ambiente.Novo()
+            If p(0) = "Cozinha" Then CursoCEF() Else CursoVocacional()
+            Sessao()
+            Dim painel = EscolheCurso(Mostra(New MenuCursos()), p(0))
+            Escreve(Ctl(Of SWF.DataGridView)(painel, p(1)), "dgtOrdem", 0, "5")
+            Clica(painel, p(2))
+            Mensagem("Precisa gravar as alterações")
+            Clica(painel, "btGravar")
+            Clica(Janela(Of JGravarOpcoesDisciplinasCursos)(), "btnSave")
+            Clica(painel, "btnConfDiscp")
+            Dim j = Janela(Of JConfigurarDisciplinasCurriculo)()
+            Escreve(Ctl(Of SWF.DataGridView)(j, "DGConfigCurriculos"), "dgtSigla", 0, "LP")
+            Clica(j, "BtGravar")
+            Clica(painel, p(2))
+            Assert.Empty(Mensagens())
+            FechaTudo()
+        Next
+    End Sub
+
+    <Fact>
     Public Sub AsDefinicoesDasDisciplinasDoCurriculoSaoGravadas()
         Ambiente.Novo()
         CursoCEF()
