@@ -67,7 +67,7 @@ Public Class JInsereCursoRegular
         cmbCurso.Enabled = cursoId = 0
 
         Dim currCurso = svc.DaCurso(cursoId)
-        TrataCurso(CurriculosService.GetCodigoInternoCurso(cursoId))
+        TrataCurso(currCurso.Codigo_Interno)
 
         If pTemNivel(NivelEnsino.Profissional) Then
             chkOfertaUC.Visible = True
