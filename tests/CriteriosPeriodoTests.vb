@@ -48,43 +48,11 @@ Public Class CriteriosPeriodoTests
         Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of ConfigurarCriteriosDisciplinaPeriodo)().Single()
     End Function
 
-    Private Shared Sub Clica(f As SWF.Control, nome As String)
-        Ctl(Of SWF.Button)(f, nome).PerformClick()
-        SWF.Application.DoEvents()
-    End Sub
-
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
-        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
-        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
-    End Sub
-
     ''' <summary>Clicks the year and subject row whose text starts with this.</summary>
     Private Shared Sub Escolhe(ecra As SWF.Control, texto As String)
         Dim dg = Ctl(Of SWF.DataGridView)(ecra, "DGAnoDisciplina")
-        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(texto)).Index, dg.Columns(0).Name)
+        ClicaCelula(dg, dg.Columns(0).Name, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(texto)).Index)
     End Sub
-
-    Private Shared Sub Enter(t As SWF.Control, texto As String)
-        t.Text = texto
-        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-    End Sub
-
-    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
-        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
-            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
-    End Function
-
-    Private Shared Function Mensagens() As List(Of String)
-        Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return Convert.ToString(BaseDados.Escalar(sql, p))
-    End Function
 
     Private Shared Function Dominio(ecra As SWF.Control, nome As String) As ConfigurarCriteriosDominio
         Return Ctl(Of SWF.FlowLayoutPanel)(ecra, "pnlControls").Controls.OfType(Of ConfigurarCriteriosDominio)().Single(Function(x) Ctl(Of SWF.Label)(x, "lblDominio").Text = nome)
@@ -93,7 +61,7 @@ Public Class CriteriosPeriodoTests
     ''' <summary>Ticks instruments in the picker opened by a domain's "+".</summary>
     Private Shared Sub Instrumentos(dominio As SWF.Control, ParamArray nomes As String())
         Clica(dominio, "btnAdd")
-        Dim j = Aberta(Of JSelecionarInstrumentosDeAvaliacao)()
+        Dim j = Janela(Of JSelecionarInstrumentosDeAvaliacao)()
         For Each i In j.lvpesos.Items.Cast(Of GListViewItem)().Where(Function(x) x.SubItems.Cast(Of SWF.ListViewItem.ListViewSubItem).Any(Function(s) nomes.Contains(s.Text)))
             i.Checked = True
         Next
@@ -102,8 +70,8 @@ Public Class CriteriosPeriodoTests
 
     ''' <summary>Types the weights, one Enter each, in the weight popup opened on a cell of a domain's grid.</summary>
     Private Shared Sub Pesos(dominio As SWF.Control, linha As Integer, coluna As String, ParamArray pesos As String())
-        Celula(Ctl(Of SWF.DataGridView)(dominio, "DGInstrumentosDeAvaliacao"), linha, coluna)
-        Dim j = Aberta(Of JInserirPesosEspecial)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(dominio, "DGInstrumentosDeAvaliacao"), coluna, linha)
+        Dim j = Janela(Of JInserirPesosEspecial)()
         For Each p In pesos
             Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), p)
         Next
@@ -126,7 +94,7 @@ Public Class CriteriosPeriodoTests
     ''' <summary>Picks a date on the calendar that a click on a date of the dates dialog opens.</summary>
     Private Shared Sub Data(datas As SWF.Form, rotulo As String, d As Date)
         Invoca(Ctl(Of SWF.Label)(datas, rotulo), "OnClick", EventArgs.Empty)
-        Invoca(Aberta(Of InovarMais.Core.Web.EscolherData)().Calendario, "OnDateSelected", New SWF.DateRangeEventArgs(d, d))
+        Invoca(Janela(Of InovarMais.Core.Web.EscolherData)().Calendario, "OnDateSelected", New SWF.DateRangeEventArgs(d, d))
     End Sub
 
     <Fact>
@@ -135,8 +103,8 @@ Public Class CriteriosPeriodoTests
         Dim ecra = Abre()
         Assert.Equal({"7.º Ano   Português ", "7.º Ano   Matemática ", "7.º Ano   Educação Física ", "8.º Ano   Português "}, Grelha(ecra, "DGAnoDisciplina", 0))
         Dim d = Configura(ecra)
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgtIntervaloDeDatas")
-        Dim datas = Aberta(Of JSelecionarDatas)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgtIntervaloDeDatas", 0)
+        Dim datas = Janela(Of JSelecionarDatas)()
         Data(datas, "lblDataInicio", New Date(2026, 9, 15)) : Data(datas, "lblDataFim", New Date(2026, 12, 18))
         Clica(datas, "btnGravar")
         Clica(ecra, "btnGuardar")
@@ -181,7 +149,7 @@ Public Class CriteriosPeriodoTests
         Configura(ecra)
         Clica(ecra, "btnGuardar")
         Dim d = Dominio(ecra, "Conhecimentos")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgcApagar")
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgcApagar", 0)
         Mensagem("Deseja remover o instrumento de avaliação selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Clica(ecra, "btnGuardar")
         Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
@@ -196,7 +164,7 @@ Public Class CriteriosPeriodoTests
         Configura(ecra)
         Clica(ecra, "btnGuardar")
         Clica(ecra, "btnCopiar")
-        Dim j = Aberta(Of JCopiarPara)()
+        Dim j = Janela(Of JCopiarPara)()
         Dim itens = j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).ToList()
         Assert.Equal(3, itens.Count)
         itens.Where(Function(x) Not x.SubItems.Cast(Of SWF.ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains("Educação Física"))).ToList().ForEach(Sub(x) x.Checked = True)
@@ -220,7 +188,7 @@ Public Class CriteriosPeriodoTests
         Dim ecra = Abre()
         Assert.True(Ctl(Of SWF.Button)(ecra, "btnMigrar").Visible)
         Clica(ecra, "btnMigrar")
-        Dim j = Aberta(Of JMapearInstrumentos)()
+        Dim j = Janela(Of JMapearInstrumentos)()
         Assert.Equal({"Portefólio|", "Teste|Teste"}, Grelha(j, "DG", 0, 1).Select(Function(x) x.Replace("101", "Teste").Replace("|0", "|")).ToList())
         Ctl(Of SWF.DataGridView)(j, "DG").Rows(0).Cells(1).Value = 9999
         Clica(j, "btnGravar")
@@ -239,11 +207,11 @@ Public Class CriteriosPeriodoTests
         Dim ecra = Abre()
         Assert.True(Ctl(Of SWF.Button)(ecra, "btnDefinirIntevalos").Visible)
         Clica(ecra, "btnDefinirIntevalos")
-        Dim j = Aberta(Of JDefinirIntervalos)()
+        Dim j = Janela(Of JDefinirIntervalos)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
         For Each col In {"dgtInicio", "dgtFim"}
-            Celula(dg, 0, col)
-            Dim p = Aberta(Of JInserirPesosDecimaisComCasasDecimais)()
+            ClicaCelula(dg, col, 0)
+            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
             For Each v In If(col = "dgtInicio", {"0", "20", "50", "70", "90"}, {"19", "49", "69", "89", "100"})
                 p.txtPeso.Text = v
                 Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
@@ -264,8 +232,8 @@ Public Class CriteriosPeriodoTests
         Dim d = Dominio(ecra, "Conhecimentos")
         PesoDominio(d, "60")
         Instrumentos(d, "Teste")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt1P")
-        Dim j = Aberta(Of JInserirPesosEspecial)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgt1P", 0)
+        Dim j = Janela(Of JInserirPesosEspecial)()
         Assert.Equal("% Da nota final", Ctl(Of SWF.Label)(j, "Label2").Text)
         Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "30")
         Assert.Equal({"50% (30,00%)"}, Grelha(d, "DGInstrumentosDeAvaliacao", 2))
@@ -327,7 +295,7 @@ Public Class CriteriosPeriodoTests
         Instrumentos(d, "Teste")
         Pesos(d, 0, "dgt1P", "60")
         Invoca(Ctl(Of SWF.Label)(d, "lblRemaningPeriodoUm"), "OnClick", EventArgs.Empty)
-        Dim j = Aberta(Of JInserirPesosEspecial)()
+        Dim j = Janela(Of JInserirPesosEspecial)()
         Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "50")
         Mensagem("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
         Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "40")
@@ -349,12 +317,12 @@ Public Class CriteriosPeriodoTests
         Sql("INSERT INTO CorrespondenciaNiveis (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (5, 2025, 1, '0', '19'), (5, 2026, 1, '0', '29')")
         Dim ecra = Abre()
         Clica(ecra, "btnMigrar")
-        Dim jd = Aberta(Of JMapearDominios)()
+        Dim jd = Janela(Of JMapearDominios)()
         Clica(jd, "btnGravar")
         Mensagem("Existem dominios sem correspondencia")
         Ctl(Of SWF.DataGridView)(jd, "DG").Rows(0).Cells(1).Value = 1
         Clica(jd, "btnGravar")
-        Clica(Aberta(Of JMapearInstrumentos)(), "btnGravar")
+        Clica(Janela(Of JMapearInstrumentos)(), "btnGravar")
         Mensagem("Existem instrumentos sem correspondência.", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Assert.Equal({"Teste"}, Grelha(Dominio(ecra, "Conhecimento e compreensão"), "DGInstrumentosDeAvaliacao", 0))
         Assert.Equal("29", Valor("SELECT Fim FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 AND Nivel = 1"))
@@ -364,11 +332,11 @@ Public Class CriteriosPeriodoTests
     Public Sub IntervalosQueSeIntersetamOuVaziosNaoSaoGravados()
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Abre(), "btnDefinirIntevalos")
-        Dim j = Aberta(Of JDefinirIntervalos)()
+        Dim j = Janela(Of JDefinirIntervalos)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
         For Each col In {"dgtInicio", "dgtFim"}
-            Celula(dg, 0, col)
-            Dim p = Aberta(Of JInserirPesosDecimaisComCasasDecimais)()
+            ClicaCelula(dg, col, 0)
+            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
             For Each v In If(col = "dgtInicio", {"0", "15"}, {"20", "49"})
                 p.txtPeso.Text = v
                 Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))

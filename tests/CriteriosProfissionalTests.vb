@@ -48,43 +48,11 @@ Public Class CriteriosProfissionalTests
         Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of T)().Single()
     End Function
 
-    Private Shared Sub Clica(f As SWF.Control, nome As String)
-        Ctl(Of SWF.Button)(f, nome).PerformClick()
-    End Sub
-
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    ''' <summary>Clicks a grid's cell, as the user does.</summary>
-    Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
-        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
-        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
-    End Sub
-
     ''' <summary>Clicks the row of a grid's first column whose text is this.</summary>
     Private Shared Sub Escolhe(f As SWF.Control, grelha As String, texto As String)
         Dim dg = Ctl(Of SWF.DataGridView)(f, grelha)
-        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = texto).Index, dg.Columns(0).Name)
+        ClicaCelula(dg, dg.Columns(0).Name, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = texto).Index)
     End Sub
-
-    Private Shared Sub Enter(t As SWF.TextBox, texto As String)
-        t.Text = texto
-        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-    End Sub
-
-    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
-        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
-            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
-    End Function
-
-    Private Shared Function Mensagens() As List(Of String)
-        Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return CStr(If(BaseDados.Escalar(sql, p), ""))
-    End Function
 
     ''' <summary>The domains' panels of the screen (Pro or Sybenia), by the domain's name.</summary>
     Private Shared Function Dominio(Of T As SWF.Control)(ecra As SWF.Control, nome As String) As T
@@ -93,8 +61,8 @@ Public Class CriteriosProfissionalTests
 
     ''' <summary>Types the weights, one Enter each, in the weight popup opened on a domain's row.</summary>
     Private Shared Sub Pesos(Of T As SWF.Form)(dominio As SWF.Control, linha As Integer, ParamArray pesos As String())
-        Celula(Ctl(Of SWF.DataGridView)(dominio, "DGInstrumentosDeAvaliacao"), linha, "dgtPeso")
-        Dim j = Aberta(Of T)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(dominio, "DGInstrumentosDeAvaliacao"), "dgtPeso", linha)
+        Dim j = Janela(Of T)()
         For Each p In pesos
             Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), p)
         Next
@@ -104,7 +72,7 @@ Public Class CriteriosProfissionalTests
     ''' <summary>Ticks instruments of the professional level in the picker opened by a domain's "+".</summary>
     Private Shared Sub Instrumentos(dominio As SWF.Control, ParamArray nomes As String())
         Clica(dominio, "btnAdd")
-        Dim j = Aberta(Of JSelecionarInstrumentosDeAvaliacaoPro)()
+        Dim j = Janela(Of JSelecionarInstrumentosDeAvaliacaoPro)()
         For Each i In j.lvpesos.Items.Cast(Of GListViewItem)().Where(Function(x) nomes.Contains(x.Text))
             i.Checked = True
         Next
@@ -115,7 +83,7 @@ Public Class CriteriosProfissionalTests
     Private Shared Function Modulo(Of T As SWF.Control)(ecra As T, disciplina As String, codigo As String) As T
         Escolhe(ecra, "DGAnoDisciplina", " » " & disciplina)
         Dim dg = Ctl(Of SWF.DataGridView)(ecra, "DGModulo")
-        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(codigo & " » ")).Index, dg.Columns(0).Name)
+        ClicaCelula(dg, dg.Columns(0).Name, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(codigo & " » ")).Index)
         Return ecra
     End Function
 
@@ -164,7 +132,7 @@ Public Class CriteriosProfissionalTests
         Instrumentos(d, "Teste")
         Pesos(Of JInserirPesosEspecial)(d, 0, "100")
         Clica(ecra, "btnCopiar")
-        Dim j = Aberta(Of JCopiarParaPro)()
+        Dim j = Janela(Of JCopiarParaPro)()
         Dim itens = j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).ToList()
         Assert.Equal({"» Português  Técnico de Informática - Módulo: P2 » Português 2", "» Matemática  Técnico de Informática - Módulo: A1 » Matemática A1"}, itens.Select(Function(x) x.Text))
         itens(1).Checked = True
@@ -211,7 +179,7 @@ Public Class CriteriosProfissionalTests
         Pesos(Of JInserirPesosEspecialSybenia)(d, 0, "20")
         Clica(ecra, "btnGuardar")
         Clica(ecra, "btnCopiar")
-        Dim j = Aberta(Of JCopiarParaSybenia)()
+        Dim j = Janela(Of JCopiarParaSybenia)()
         j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).Single(Function(x) x.Text.EndsWith("Módulo: P2 » Português 2")).Checked = True
         Invoca(j.lvAnosDisciplinas, "OnClick", EventArgs.Empty)
         Clica(j, "btnGravar")
@@ -225,7 +193,7 @@ Public Class CriteriosProfissionalTests
         Ambiente.Novo() : Oferta(uc:=True) : Sessao()
         Dim ecra = Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)()
         Clica(ecra, "btDominios")
-        Dim j = Aberta(Of JConfigDominiosSybenia)()
+        Dim j = Janela(Of JConfigDominiosSybenia)()
         Assert.Equal({"1|C|Conhecimentos|False", "2|A|Atitudes|False"}, Grelha(j, "DG", 0, 1, 2, 3))
         Clica(j, "BtNovo")
         j.txtOrdem.Text = "2" : j.txtAbrev.Text = "P" : j.txtDesignacao.Text = "Projeto" : j.ckbGlobal.Checked = True
@@ -234,7 +202,7 @@ Public Class CriteriosProfissionalTests
         j.txtOrdem.Text = "3"
         Clica(j, "BtGravar")
         Assert.Equal({"1|C|Conhecimentos|False", "2|A|Atitudes|False", "3|P|Projeto|True"}, Grelha(j, "DG", 0, 1, 2, 3))
-        Celula(j.DG, 1, "dgtOrdem")
+        ClicaCelula(j.DG, "dgtOrdem", 1)
         Clica(j, "BtApagar")
         Mensagem("Deseja apagar o dominio selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         j.Close()
@@ -246,12 +214,12 @@ Public Class CriteriosProfissionalTests
         Ambiente.Novo() : Oferta(uc:=True) : Sessao()
         Dim ecra = Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)()
         Clica(ecra, "btNiveis")
-        Dim j = Aberta(Of JNiveisDesempenho)()
+        Dim j = Janela(Of JNiveisDesempenho)()
         Clica(j, "btCriar")
         j.DG.Rows(0).Cells("dgtNiveis").Value = "Muito bom"
         j.DG.Rows(0).Cells("ckbPositivo").Value = True
-        Celula(j.DG, 0, "dgtReferencia")
-        Dim notas = Aberta(Of JNotasSybeniaNiveis)()
+        ClicaCelula(j.DG, "dgtReferencia", 0)
+        Dim notas = Janela(Of JNotasSybeniaNiveis)()
         Clica(notas, "btSave")
         Mensagem("Tem que escolher pelo menos uma nota.")
         Ctl(Of SWF.CheckBox)(notas, "ckb18").Checked = True
@@ -262,10 +230,10 @@ Public Class CriteriosProfissionalTests
         Assert.False(j.Visible)
 
         Clica(ecra, "btNiveis")
-        j = Aberta(Of JNiveisDesempenho)()
+        j = Janela(Of JNiveisDesempenho)()
         Assert.Equal({"Muito bom|[18-20]|True"}, Grelha(j, "DG", 0, 1, 2))
-        Celula(j.DG, 0, "dgtReferencia")
-        Assert.Equal({"ckb18", "ckb19", "ckb20"}, Aberta(Of JNotasSybeniaNiveis)().Controls.Cast(Of SWF.Control).SelectMany(Function(p) p.Controls.OfType(Of SWF.CheckBox)).Where(Function(c) c.Checked).Select(Function(c) c.Name).OrderBy(Function(x) x))
+        ClicaCelula(j.DG, "dgtReferencia", 0)
+        Assert.Equal({"ckb18", "ckb19", "ckb20"}, Janela(Of JNotasSybeniaNiveis)().Controls.Cast(Of SWF.Control).SelectMany(Function(p) p.Controls.OfType(Of SWF.CheckBox)).Where(Function(c) c.Checked).Select(Function(c) c.Name).OrderBy(Function(x) x))
     End Sub
 
     <Fact>
@@ -273,7 +241,7 @@ Public Class CriteriosProfissionalTests
         Ambiente.Novo() : Oferta(uc:=True) : Sessao()
         Dim ecra = Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)()
         Clica(ecra, "btImp")
-        Dim j = Aberta(Of JImpCriteriosSybenia)()
+        Dim j = Janela(Of JImpCriteriosSybenia)()
         j.txtNumObj.Text = "1"
         Clica(j, "btModelo")
         Dim ficheiro = Mensagem("O ficheiro foi gravado em ").Substring("O ficheiro foi gravado em ".Length)
@@ -405,8 +373,8 @@ Public Class CriteriosProfissionalTests
         Dim d = Dominio(Of ConfigurarCriteriosDominioPro)(ecra, "Conhecimentos")
         d.txtPesoDminio.Text = "40"
         Instrumentos(d, "Teste", "Trabalho")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgtPeso")
-        Dim j = Aberta(Of JInserirPesosEspecial)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgtPeso", 0)
+        Dim j = Janela(Of JInserirPesosEspecial)()
         Assert.Equal("% Da nota final", j.Label2.Text)
         Enter(j.txtPeso, "10") : Enter(j.txtPeso, "35")
         Mensagem("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
@@ -417,7 +385,7 @@ Public Class CriteriosProfissionalTests
         Mensagem("O somatório do peso dos dominios ultrapassa os 100%, atingindo os 110%", Gizmox.WebGUI.Forms.DialogResult.No)
         Assert.Equal("0", Dominio(Of ConfigurarCriteriosDominioPro)(ecra, "Atitudes").txtPesoDminio.Text)
 
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 1, "dgcApagar")
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgcApagar", 1)
         Mensagem("Deseja remover o instrumento de avaliação selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Clica(ecra, "btnGuardar")
         Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
@@ -489,13 +457,13 @@ Public Class CriteriosProfissionalTests
             New InovarServices.NiveisDesempenhoService.NivelDesempenho With {.Nivel = "Médio", .Inicio = 10, .Fim = 13},
             New InovarServices.NiveisDesempenhoService.NivelDesempenho With {.Nivel = "Bom", .Inicio = 14, .Fim = 17}})
         Clica(Abre(Of ConfigurarCriteriosDisciplinaPeriodoSybenia)(), "btNiveis")
-        Dim j = Aberta(Of JNiveisDesempenho)()
+        Dim j = Janela(Of JNiveisDesempenho)()
         Clica(j, "btCriar")
         j.DG.Rows(2).Cells("dgtNiveis").Value = "medio"
         Clica(j, "btSave")
         Mensagem("Existe níveis de desempenho repetidos.")
-        Celula(j.DG, 2, "dgtApagar")
-        Celula(j.DG, 0, "dgtApagar")
+        ClicaCelula(j.DG, "dgtApagar", 2)
+        ClicaCelula(j.DG, "dgtApagar", 0)
         Clica(j, "btSave")
         Assert.Equal({"Bom[14-17]"}, InovarServices.NiveisDesempenhoService.Get().Select(Function(x) x.Nivel & x.Valores()))
     End Sub

@@ -55,40 +55,14 @@ Public Class CriteriosSemestresTests
         Return menu.tabSeparadores.SelectedTab.Controls.OfType(Of T)().Single()
     End Function
 
-    Private Shared Sub Clica(f As SWF.Control, nome As String)
-        Ctl(Of SWF.Button)(f, nome).PerformClick()
-    End Sub
-
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    Private Shared Sub Celula(dg As SWF.DataGridView, linha As Integer, coluna As String)
-        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
-        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
-    End Sub
-
     Private Shared Sub Escolhe(f As SWF.Control, texto As String)
         Dim dg = Ctl(Of SWF.DataGridView)(f, "DGAnoDisciplina")
-        Celula(dg, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Contains(texto)).Index, dg.Columns(0).Name)
-    End Sub
-
-    Private Shared Sub Enter(t As SWF.TextBox, texto As String)
-        t.Text = texto
-        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+        ClicaCelula(dg, dg.Columns(0).Name, dg.Rows.Cast(Of SWF.DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).Contains(texto)).Index)
     End Sub
 
     Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
         Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
             Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))).ToArray()).TrimEnd()).ToList()
-    End Function
-
-    Private Shared Function Mensagens() As List(Of String)
-        Return SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Select(Function(x) x.Message).ToList()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return CStr(If(BaseDados.Escalar(sql, p), ""))
     End Function
 
     Private Shared Function Dominio(Of T As SWF.Control)(ecra As SWF.Control, nome As String) As T
@@ -98,7 +72,7 @@ Public Class CriteriosSemestresTests
     ''' <summary>Ticks instruments in the picker opened by a semester domain's "+".</summary>
     Private Shared Sub Instrumentos(dominio As SWF.Control, ParamArray nomes As String())
         Clica(dominio, "btnAdd")
-        Dim j = Aberta(Of JSelecionarInstrumentosDeAvaliacaoSemestre)()
+        Dim j = Janela(Of JSelecionarInstrumentosDeAvaliacaoSemestre)()
         For Each i In j.lvpesos.Items.Cast(Of GListViewItem)().Where(Function(x) nomes.Contains(x.SubItems(x.SubItems.Count - 1).Text))
             i.Checked = True
         Next
@@ -108,8 +82,8 @@ Public Class CriteriosSemestresTests
 
     ''' <summary>Types weights, one Enter each, in the popup opened on a grid's cell.</summary>
     Private Shared Sub Pesos(dg As SWF.DataGridView, linha As Integer, coluna As String, ParamArray pesos As String())
-        Celula(dg, linha, coluna)
-        Dim j = Aberta(Of JInserirPesosEspecialSemestre)()
+        ClicaCelula(dg, coluna, linha)
+        Dim j = Janela(Of JInserirPesosEspecialSemestre)()
         For Each p In pesos
             Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), p)
         Next
@@ -128,8 +102,8 @@ Public Class CriteriosSemestresTests
         Instrumentos(d, "Teste", "Trabalho")
         Pesos(dg, 0, "dgt1P", "70", "30")
         Pesos(dg, 0, "dgt2P", "50", "50")
-        Celula(dg, 0, "dgtIntervaloDeDatas")
-        Dim datas = Aberta(Of JSelecionarDatasSemestre)()
+        ClicaCelula(dg, "dgtIntervaloDeDatas", 0)
+        Dim datas = Janela(Of JSelecionarDatasSemestre)()
         Dim momentos = Ctl(Of SWF.ComboBox)(datas, "cmbMomentos")
         momentos.SelectedIndex = 2
         Clica(datas, "btnGravar")
@@ -162,7 +136,7 @@ Public Class CriteriosSemestresTests
         Ambiente.Novo() : Curso() : Sessao()
         Dim ecra = CriteriosDePortugues()
         Clica(ecra, "btnCopiar")
-        Dim j = Aberta(Of JCopiarParaSemestres)()
+        Dim j = Janela(Of JCopiarParaSemestres)()
         Dim itens = j.lvAnosDisciplinas.Items.Cast(Of GListViewItem).ToList()
         Assert.Equal({"7.º Ano  Matemática  Ensino Básico"}, itens.Select(Function(x) x.SubItems(x.SubItems.Count - 1).Text.Trim().Replace("   ", " ")))
         itens(0).Checked = True
@@ -178,8 +152,8 @@ Public Class CriteriosSemestresTests
 
     ''' <summary>Types the column's values (from the first row) in the intervals' entry box.</summary>
     Private Shared Sub Intervalos(j As SWF.Form, coluna As String, ParamArray valores As String())
-        Celula(Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis"), 0, coluna)
-        Dim caixa = Aberta(Of JInserirPesosDecimaisSemestres)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis"), coluna, 0)
+        Dim caixa = Janela(Of JInserirPesosDecimaisSemestres)()
         For Each v In valores
             caixa.txtPeso.Text = v
             Invoca(caixa.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
@@ -191,7 +165,7 @@ Public Class CriteriosSemestresTests
     Public Sub OsIntervalosDosNiveisSaoGravados()
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Abre(Of CriteriosSemestres)(), "btnDefinirIntevalos")
-        Dim j = Aberta(Of JDefinirIntervalosSemestres)()
+        Dim j = Janela(Of JDefinirIntervalosSemestres)()
         Intervalos(j, "dgtInicio", "0", "20", "50", "70", "90")
         Intervalos(j, "dgtFim", "19", "49", "69", "89", "100")
         Clica(j, "btnGravar")
@@ -203,7 +177,7 @@ Public Class CriteriosSemestresTests
     Public Sub IntervalosQueSeIntersetamOuVaziosNaoSaoGravados()
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Abre(Of CriteriosSemestres)(), "btnDefinirIntevalos")
-        Dim j = Aberta(Of JDefinirIntervalosSemestres)()
+        Dim j = Janela(Of JDefinirIntervalosSemestres)()
         Intervalos(j, "dgtInicio", "0", "20", "50")
         Intervalos(j, "dgtFim", "20", "49")
         Clica(j, "btnGravar")
@@ -234,11 +208,11 @@ Public Class CriteriosSemestresTests
         Dim ecra = Abre(Of CriteriosSemestres)()
         Assert.True(ecra.btnMigrar.Visible)
         Clica(ecra, "btnMigrar")
-        Dim jd = Aberta(Of JMapearDominiosSemestre)()
+        Dim jd = Janela(Of JMapearDominiosSemestre)()
         Assert.Equal({"Conhecimentos", "Atitudes"}, Grelha(jd, "DGIntevalosNiveis", 0))
         Ctl(Of SWF.DataGridView)(jd, "DGIntevalosNiveis").Rows(1).Cells("dgtComboDominios").Value = CInt(Valor("SELECT PK_AreaParametroCurriculoDisciplina FROM AreaParametroCurriculoDisciplina WHERE AnoLectivo = 2026 AND Descricao = 'Valores'"))
         Clica(jd, "btnGravar")
-        Dim ji = Aberta(Of JMapearInstrumentosSemestre)()
+        Dim ji = Janela(Of JMapearInstrumentosSemestre)()
         Assert.Equal({"Teste", "Trabalho"}, Grelha(ji, "DG", 0))
         Ctl(Of SWF.DataGridView)(ji, "DG").Rows(1).Cells("dgtComboDominios").Value = 9999
         Clica(ji, "btnGravar")
@@ -261,7 +235,7 @@ Public Class CriteriosSemestresTests
     ''' <summary>Ticks subdomains in the dialog opened by a domain's "Adicionar subdomínio".</summary>
     Private Shared Sub Subdominios(dominio As SWF.Control, ParamArray nomes As String())
         Clica(dominio, "btnAdd")
-        Dim j = Aberta(Of JAddSubdominio)()
+        Dim j = Janela(Of JAddSubdominio)()
         For Each r In Ctl(Of SWF.DataGridView)(j, "DG").Rows.Cast(Of SWF.DataGridViewRow).Where(Function(x) nomes.Contains(CStr(x.Cells(1).Value)))
             r.Cells(0).Value = True
         Next
@@ -309,9 +283,9 @@ Public Class CriteriosSemestresTests
         Dim ecra = CriteriosV2DePortugues()
         Sql("INSERT INTO AvaliacaoSubDominio (FK_CriterioV2, FK_Aluno, Valor) SELECT PK_CriterioV2, 1, 80 FROM CriterioV2 WHERE IDSubDominio = 1")
         Dim d = Dominio(Of CriteriosDominioV2)(ecra, "Conhecimentos")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgcApagar")
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DG"), "dgcApagar", 0)
         Mensagem("Este subdomínio encontra-se em uso, pelo que não pode ser apagado.")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DG"), 1, "dgcApagar")
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DG"), "dgcApagar", 1)
         Mensagem("Deseja remover o subdomínio selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Assert.Equal({"Compreensão"}, Grelha(d, "DG", 0))
         Assert.Equal("1", Valor("SELECT group_concat(IDSubDominio) FROM CriterioV2"))
@@ -322,7 +296,7 @@ Public Class CriteriosSemestresTests
         Ambiente.Novo() : CursoV2() : Sessao()
         Dim ecra = CriteriosV2DePortugues()
         Clica(ecra, "btnCopiar")
-        Dim j = Aberta(Of JCopyCriteriosV2)()
+        Dim j = Janela(Of JCopyCriteriosV2)()
         Dim lista = Ctl(Of SWF.ListView)(j, "lvAnosDisciplinas")
         Assert.Equal({"7.º Ano  Matemática"}, lista.Items.Cast(Of SWF.ListViewItem).Select(Function(x) x.Text))
         Clica(j, "btnGravar")
@@ -353,7 +327,7 @@ Public Class CriteriosSemestresTests
         Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, Ordem) VALUES (1, 2, 'I', 'Insuficiente', 1), (1, 2, 'S', 'Suficiente', 2), (1, 2, 'B', 'Bom', 3)")
         Sessao()
         Clica(Abre(Of CriteriosV2)(), "btnDefinirIntevalos")
-        Dim j = Aberta(Of JDefinirIntervalosQualitativo)()
+        Dim j = Janela(Of JDefinirIntervalosQualitativo)()
         Assert.Equal({"Insuficiente", "Suficiente", "Bom"}, Grelha(j, "DGIntevalosNiveis", 0))
         Intervalos(j, "dgtInicio", "0", "50", "70")
         Intervalos(j, "dgtFim", "49", "69", "100")
@@ -406,8 +380,8 @@ Public Class CriteriosSemestresTests
         Dim d = Dominio(Of CriteriosDominioSemestre)(ecra, "Atitudes")
         d.txtPesoDminio.Text = "40"
         Instrumentos(d, "Trabalho")
-        Celula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), 0, "dgt1P")
-        Dim j = Aberta(Of JInserirPesosEspecialSemestre)()
+        ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgt1P", 0)
+        Dim j = Janela(Of JInserirPesosEspecialSemestre)()
         Assert.Equal("% Da nota final", Ctl(Of SWF.Label)(j, "Label2").Text)
         Enter(Ctl(Of SWF.TextBox)(j, "txtPeso"), "10")
         j.Close()
@@ -458,7 +432,7 @@ Public Class CriteriosSemestresTests
         Sessao()
         Dim ecra = Abre(Of CriteriosV2)()
         Assert.Equal({"Cozinha", "   » 8260 Higiene"}, Grelha(ecra, "DGAnoDisciplina", 0))
-        Celula(Ctl(Of SWF.DataGridView)(ecra, "DGAnoDisciplina"), 1, "dgtDisc")
+        ClicaCelula(Ctl(Of SWF.DataGridView)(ecra, "DGAnoDisciplina"), "dgtDisc", 1)
         Dim d = Dominio(Of CriteriosDominioV2Modulos)(ecra, "Saber fazer")
         Subdominios(d, "Técnicas")
         Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt1P", "100")

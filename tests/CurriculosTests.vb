@@ -93,6 +93,23 @@ Friend Module Ecras
         SWF.Application.DoEvents()
     End Sub
 
+    ''' <summary>A text box's text handed on with Enter, as the user does.</summary>
+    Public Sub Enter(t As SWF.Control, texto As String)
+        t.Text = texto
+        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+    End Sub
+
+    ''' <summary>A grid's rows as text: the values of the columns (by index) joined by "|".</summary>
+    Public Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
+        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
+            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
+    End Function
+
+    ''' <summary>The first value the query reads, as text ("" for none).</summary>
+    Public Function Valor(sql As String, ParamArray p As Object()) As String
+        Return Convert.ToString(BaseDados.Escalar(sql, p))
+    End Function
+
     ''' <summary>The grid's rows as text: the given columns' values joined by "|".</summary>
     Public Function Linhas(dg As SWF.DataGridView, ParamArray colunas As String()) As List(Of String)
         Return dg.Rows.Cast(Of SWF.DataGridViewRow).Select(Function(r) String.Join("|", colunas.Select(Function(c) Convert.ToString(r.Cells(c).Value)))).ToList()

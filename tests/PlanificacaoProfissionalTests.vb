@@ -58,7 +58,7 @@ Public Class PlanificacaoProfissionalTests
         principal.Show()
         principal.MainMenuStrip.Items.Cast(Of SWF.ToolStripItem).Single(Function(i) i.Text = "Planificação dos cursos profissionais").PerformClick()
         SWF.Application.DoEvents()
-        Return Aberta(Of SWF.Form)().Controls.OfType(Of MenuPlanificacaoCursoProfissional)().Single()
+        Return Janela(Of SWF.Form)().Controls.OfType(Of MenuPlanificacaoCursoProfissional)().Single()
     End Function
 
     ''' <summary>The planning with the course picked (and the scenario, when named).</summary>
@@ -77,7 +77,7 @@ Public Class PlanificacaoProfissionalTests
 
     ''' <summary>Ticks these subjects in the open subject picker and confirms.</summary>
     Private Shared Sub Escolhe(ParamArray disciplinas As String())
-        Dim j = Aberta(Of JEscolherDisciplinas)()
+        Dim j = Janela(Of JEscolherDisciplinas)()
         For Each r As SWF.DataGridViewRow In Ctl(Of SWF.DataGridView)(j, "DGDisciplinas").Rows
             If disciplinas.Contains(CStr(r.Cells("dgtDisciplina").Value)) Then r.Cells("dgtUsar").Value = True
         Next
@@ -92,7 +92,7 @@ Public Class PlanificacaoProfissionalTests
     Private Shared Function Horas(e As MenuPlanificacaoCursoProfissional, disciplina As String) As JConfigHoras
         Dim l = Ctl(Of SWF.FlowLayoutPanel)(e, "flpListaDisciplinas").Controls.OfType(Of ListaDisciplina).Single(Function(x) Ctl(Of SWF.Label)(x, "lblNomeDisciplina").Text.Trim() = disciplina)
         Clica(l, "btEditar")
-        Return Aberta(Of JConfigHoras)()
+        Return Janela(Of JConfigHoras)()
     End Function
 
     ''' <summary>Clicks a module's term cell (an empty module gets its reference hours there).</summary>
@@ -109,7 +109,7 @@ Public Class PlanificacaoProfissionalTests
     ''' <summary>Saves the scenario from the screen under the name typed.</summary>
     Private Shared Sub Grava(e As MenuPlanificacaoCursoProfissional, nome As String)
         Clica(e, "BtGravarCenario")
-        Dim j = Aberta(Of JNomePlanificacao)()
+        Dim j = Janela(Of JNomePlanificacao)()
         Ctl(Of SWF.TextBox)(j, "txtNome").Text = nome
         Clica(j, "BtGravar")
     End Sub
@@ -118,31 +118,18 @@ Public Class PlanificacaoProfissionalTests
         Return String.Join(" ", From a In {1, 2, 3} From p In {1, 2, 3} Select Ctl(Of SWF.TextBox)(e, "txt" & p & "PAno" & a & sufixo).Text)
     End Function
 
-    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
-        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
-            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
-    End Function
-
     Private Shared Sub Clica(f As SWF.Control, nome As String)
         Dim b = Ctl(Of SWF.Button)(f, nome)
         Assert.True(b.Visible AndAlso b.Enabled, nome & " não está disponível")
         b.PerformClick()
     End Sub
 
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return CStr(If(BaseDados.Escalar(sql, p), ""))
-    End Function
-
     <Fact>
     Public Sub EscolhidoUmCursoVeemSeAsSuasDisciplinasEAsHorasPrevistasPorPeriodo()
         Ambiente.Novo() : Curso() : Sessao()
         Dim e = Curso(Ecra())
         Assert.Equal({"Técnico de Informática - TI3 (2024/2027)"}, Grelha(e, "DGSeleccaoCursoCurriculo", 0))
-        Assert.Equal({"Português", "Matemática", "Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 1))
+        Assert.Equal({"Português", "Matemática", "Sistemas Operativos"}, Grelha(Janela(Of JEscolherDisciplinas)(), "DGDisciplinas", 1))
         Escolhe("Português", "Matemática")
         Assert.Equal({"Português", "Matemática"}, Disciplinas(e))
         Dim j = Horas(e, "Matemática")
@@ -158,12 +145,12 @@ Public Class PlanificacaoProfissionalTests
         Dim e = Curso(Ecra(), "Cenário A")
         Assert.Equal({"Português"}, Disciplinas(e))
         Clica(e, "btDisciplinas")
-        Assert.Equal({"False|Matemática", "False|Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
+        Assert.Equal({"False|Matemática", "False|Sistemas Operativos"}, Grelha(Janela(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
         Escolhe("Matemática")
         Assert.Equal({"Português", "Matemática"}, Disciplinas(e))
         ' A subject just added stays ticked, so confirming again keeps it.
         Clica(e, "btDisciplinas")
-        Assert.Equal({"True|Matemática", "False|Sistemas Operativos"}, Grelha(Aberta(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
+        Assert.Equal({"True|Matemática", "False|Sistemas Operativos"}, Grelha(Janela(Of JEscolherDisciplinas)(), "DGDisciplinas", 0, 1))
         Escolhe("Sistemas Operativos")
         Assert.Equal({"Português", "Matemática", "Sistemas Operativos"}, Disciplinas(e))
     End Sub
@@ -251,7 +238,7 @@ Public Class PlanificacaoProfissionalTests
         Ambiente.Novo() : Curso() : CenarioA() : Sessao()
         Dim e = Curso(Ecra(), "Cenário A")
         Clica(e, "btRegistoCompleto")
-        Dim j = Aberta(Of JPlanificacaoCompleta)()
+        Dim j = Janela(Of JPlanificacaoCompleta)()
         Assert.Equal("PLANIFICAÇÃO COM DISCIPLINAS E MÓDULOS - Técnico de Informática - TI3 (2024/2027)", j.Text)
         Dim linhas = {"Português|20|1,52|20|1,54|0|0", "    » Português 1|20|--|20|--|0|--", "    » Português 2|0|--|0|--|0|--"}
         Assert.Equal({linhas(0)}, Grelha(j, "DGDisciplinas", 0, 1, 2, 3, 4, 5, 6))
@@ -285,7 +272,7 @@ Public Class PlanificacaoProfissionalTests
         Mensagem("Ainda não gravou este cenário de planificação")
         Cenario(e, "Cenário A")
         Clica(e, "BtGravarCenario")
-        Dim j = Aberta(Of JNomePlanificacao)()
+        Dim j = Janela(Of JNomePlanificacao)()
         Ctl(Of SWF.TextBox)(j, "txtNome").Text = " "
         Clica(j, "BtGravar")
         Mensagem("Nome inválido")

@@ -44,17 +44,6 @@ Public Class ProfissionalAdminTests
         Invoca(b, "OnClick", EventArgs.Empty)
     End Sub
 
-    ''' <summary>The dialog of this type that the last click opened.</summary>
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    ''' <summary>Clicks a grid's cell, as the user does.</summary>
-    Private Shared Sub CliqueCelula(dg As SWF.DataGridView, linha As Integer, coluna As String)
-        dg.CurrentCell = dg.Rows(linha).Cells(coluna)
-        Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(dg.Columns(coluna).Index, linha))
-    End Sub
-
     ''' <summary>Types a value into a grid cell, as the user does.</summary>
     Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
         If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewComboBoxCell OrElse TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell Then
@@ -67,22 +56,13 @@ Public Class ProfissionalAdminTests
         dg.EndEdit()
     End Sub
 
-    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
-        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
-            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return CStr(If(BaseDados.Escalar(sql, p), ""))
-    End Function
-
     <Fact>
     Public Sub ODiretorDeCursoEEscolhidoParaAsTurmasEMostradoNoPainel()
         Ambiente.Novo() : Curso() : Sessao()
         Dim p = Painel()
         Assert.Equal("Ana Silva", Ctl(Of SWF.TextBox)(p, "txtDirectorCurso").Text)
         Invoca(Ctl(Of SWF.TextBox)(p, "txtDirectorCurso"), "OnClick", EventArgs.Empty)
-        Dim j = Aberta(Of JDiretoresDeCursoProfissional)()
+        Dim j = Janela(Of JDiretoresDeCursoProfissional)()
         Assert.Equal("Técnico de Informática", Ctl(Of SWF.Label)(j, "lblNomeCurso").Text)
         Assert.Equal("Ana Maria Silva", Ctl(Of SWF.ComboBox)(j, "cmbDirectorCurso1Ano").Text)
         Ctl(Of SWF.ComboBox)(j, "cmbDirectorCurso2Ano").SelectedValue = 1
@@ -94,7 +74,7 @@ Public Class ProfissionalAdminTests
         p = Painel()
         Assert.Equal("Ana Silva | Rui Costa", Ctl(Of SWF.TextBox)(p, "txtDirectorCurso").Text)
         Invoca(Ctl(Of SWF.TextBox)(p, "txtDirectorCurso"), "OnClick", EventArgs.Empty)
-        j = Aberta(Of JDiretoresDeCursoProfissional)()
+        j = Janela(Of JDiretoresDeCursoProfissional)()
         Assert.Equal("Ana Maria Silva|Ana Maria Silva|Rui Costa", String.Join("|", {1, 2, 3}.Select(Function(i) Ctl(Of SWF.ComboBox)(j, "cmbDirectorCurso" & i & "Ano").Text)))
     End Sub
 
@@ -116,10 +96,10 @@ Public Class ProfissionalAdminTests
             "(5, 1, '1.ª', 'Objeto', 'O formando frequenta o curso.', 2023, 2025), (5, 1, '2.ª', 'Deveres', 'Assiduidade.', 2023, 2025)")
         Clica(Painel(), "BtContrato")
         Mensagem("Já existe um contrato feito para o curso 'Técnico de Turismo' para o ano de 2023 a 2026.", MB.Yes)
-        Dim j = Aberta(Of JEditarContratoCursoProfissional)()
+        Dim j = Janela(Of JEditarContratoCursoProfissional)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEditarContrato")
         Assert.Equal({"1.ª|Objeto", "2.ª|Deveres"}, Grelha(j, "DGEditarContrato", 0, 1))
-        CliqueCelula(dg, 1, "DGTClausula")
+        ClicaCelula(dg, "DGTClausula", 1)
         Ctl(Of SWF.TextBox)(j, "txtContrato").Text = "Assiduidade e pontualidade."
         Clica(j, "BtGravar")
         Clica(j, "BtNovo")
@@ -135,14 +115,14 @@ Public Class ProfissionalAdminTests
 
         Sessao()
         Clica(Painel(), "BtContrato")
-        Assert.Equal({"1.ª|Objeto|O formando frequenta o curso.", "2.ª|Deveres|Assiduidade e pontualidade.", "3.ª|Duração|Três anos letivos."}, Grelha(Aberta(Of JEditarContratoCursoProfissional)(), "DGEditarContrato", 0, 1, 2))
+        Assert.Equal({"1.ª|Objeto|O formando frequenta o curso.", "2.ª|Deveres|Assiduidade e pontualidade.", "3.ª|Duração|Três anos letivos."}, Grelha(Janela(Of JEditarContratoCursoProfissional)(), "DGEditarContrato", 0, 1, 2))
     End Sub
 
     <Fact>
     Public Sub AsDisciplinasOficiaisEmFaltaSaoAcrescentadasATurma()
         Ambiente.Novo() : Curso() : Sessao("Administrador,INOVAR")
         Clica(Painel(), "btDisciplinasOficiais")
-        Dim j = Aberta(Of JAdicionaDiscOficiais)()
+        Dim j = Janela(Of JAdicionaDiscOficiais)()
         Ctl(Of SWF.CheckBox)(j, "chkEMR").Checked = True
         Ctl(Of SWF.CheckBox)(j, "chkCidadania").Checked = True
         Clica(j, "BtGravar")
@@ -158,7 +138,7 @@ Public Class ProfissionalAdminTests
     Public Sub OsIntervalosDeNotasDaEstatisticaSaoGravados()
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Painel(), "btEstatistica")
-        Dim j = Aberta(Of JConfigGrafico)()
+        Dim j = Janela(Of JConfigGrafico)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGConfig")
         Assert.Equal({"1|0|9|0", "2|10|13|1", "3|14|20|2"}, Grelha(j, "DGConfig", 0, 1, 2, 3))
         Assert.Equal("Sucesso de qualidade", dg.Rows(2).Cells("dgtTipoSucesso").FormattedValue)
@@ -171,7 +151,7 @@ Public Class ProfissionalAdminTests
 
         Sessao()
         Clica(Painel(), "btEstatistica")
-        Assert.Equal({"1|0|8|0", "2|9|15|1", "3|16|20|1"}, Grelha(Aberta(Of JConfigGrafico)(), "DGConfig", 0, 1, 2, 3))
+        Assert.Equal({"1|0|8|0", "2|9|15|1", "3|16|20|1"}, Grelha(Janela(Of JConfigGrafico)(), "DGConfig", 0, 1, 2, 3))
     End Sub
 
     <Fact>
@@ -179,7 +159,7 @@ Public Class ProfissionalAdminTests
         Ambiente.Novo() : Curso() : Sessao()
         Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem) VALUES (1, 46, 'I', 'Insuficiente', 0, 1), (1, 5, 'B', 'Bom', 1, 1)")
         Clica(Painel(), "btConfigAvaQualitativa")
-        Dim j = Aberta(Of JConfigurarAvaliacaoQualitativa)()
+        Dim j = Janela(Of JConfigurarAvaliacaoQualitativa)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAvaliacaoQualitativa")
         Assert.Equal({"I|Insuficiente"}, Grelha(j, "DGAvaliacaoQualitativa", 0, 1))
         Clica(j, "btnAdd")
@@ -190,7 +170,7 @@ Public Class ProfissionalAdminTests
 
         Sessao()
         Clica(Painel(), "btConfigAvaQualitativa")
-        Assert.Equal({"I|Insuficiente|False|1|True", "S|Suficiente|True|2|True"}, Grelha(Aberta(Of JConfigurarAvaliacaoQualitativa)(), "DGAvaliacaoQualitativa", 0, 1, 2, 3, 4))
+        Assert.Equal({"I|Insuficiente|False|1|True", "S|Suficiente|True|2|True"}, Grelha(Janela(Of JConfigurarAvaliacaoQualitativa)(), "DGAvaliacaoQualitativa", 0, 1, 2, 3, 4))
     End Sub
 
     <Fact>
@@ -199,7 +179,7 @@ Public Class ProfissionalAdminTests
         Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem) VALUES (1, 46, 'I', 'Insuficiente', 0, 1)")
         Dim p = Painel()
         Clica(p, "BtContrato")
-        Dim c = Aberta(Of JEditarContratoCursoProfissional)()
+        Dim c = Janela(Of JEditarContratoCursoProfissional)()
         Clica(c, "btP022")
         Mensagem("Ainda não existe contrato para este curso.")
         Clica(c, "BtApagar")
@@ -211,13 +191,13 @@ Public Class ProfissionalAdminTests
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM ProfContratoCurso"))
 
         Clica(p, "btEstatistica")
-        Dim g = Aberta(Of JConfigGrafico)()
+        Dim g = Janela(Of JConfigGrafico)()
         Edita(Ctl(Of SWF.DataGridView)(g, "DGConfig"), 0, "dgtFim", 21)
         Mensagem("Nota inválida!")
         Assert.Equal("", Grelha(g, "DGConfig", 2)(0))
 
         Clica(p, "btConfigAvaQualitativa")
-        Dim q = Aberta(Of JConfigurarAvaliacaoQualitativa)()
+        Dim q = Janela(Of JConfigurarAvaliacaoQualitativa)()
         Dim dg = Ctl(Of SWF.DataGridView)(q, "DGAvaliacaoQualitativa")
         Clica(q, "btnAdd")
         Clica(q, "btnSave")
@@ -232,7 +212,7 @@ Public Class ProfissionalAdminTests
 
         Sessao("Administrador,INOVAR")
         Clica(Painel(), "btDisciplinasOficiais")
-        Clica(Aberta(Of JAdicionaDiscOficiais)(), "BtGravar")
+        Clica(Janela(Of JAdicionaDiscOficiais)(), "BtGravar")
         Mensagem("Não indicou nenhuma disciplina.")
     End Sub
 
@@ -240,7 +220,7 @@ Public Class ProfissionalAdminTests
     Public Sub UmaEscolhaEmBrancoTiraODiretorDaTurma()
         Ambiente.Novo() : Curso() : Sessao()
         Invoca(Ctl(Of SWF.TextBox)(Painel(), "txtDirectorCurso"), "OnClick", EventArgs.Empty)
-        Dim j = Aberta(Of JDiretoresDeCursoProfissional)()
+        Dim j = Janela(Of JDiretoresDeCursoProfissional)()
         Ctl(Of SWF.ComboBox)(j, "cmbDirectorCurso1Ano").SelectedValue = 0
         Clica(j, "btGravar")
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM DiretorCurso"))
@@ -255,14 +235,14 @@ Public Class ProfissionalAdminTests
         Dim p = Painel()
         Clica(p, "BtContrato")
         Mensagem("Já existe um contrato feito para o curso 'Técnico de Informática' para o ano de 2021 a 2024.", MB.No)
-        Assert.Equal(0, Ctl(Of SWF.DataGridView)(Aberta(Of JEditarContratoCursoProfissional)(), "DGEditarContrato").Rows.Count)
-        Aberta(Of JEditarContratoCursoProfissional)().Close()
+        Assert.Equal(0, Ctl(Of SWF.DataGridView)(Janela(Of JEditarContratoCursoProfissional)(), "DGEditarContrato").Rows.Count)
+        Janela(Of JEditarContratoCursoProfissional)().Close()
         Clica(p, "BtContrato")
         Mensagem("'Técnico de Informática' para o ano de 2021 a 2024.", MB.Yes)
-        Aberta(Of JEditarContratoCursoProfissional)().Close()
+        Janela(Of JEditarContratoCursoProfissional)().Close()
         Clica(p, "BtContrato")
         Assert.Empty(SWF.Application.OpenForms.OfType(Of Gizmox.WebGUI.Forms.MessageBoxForm)().Where(Function(m) m.Visible))
-        Assert.Equal({"1.ª|Informática"}, Grelha(Aberta(Of JEditarContratoCursoProfissional)(), "DGEditarContrato", 0, 1))
+        Assert.Equal({"1.ª|Informática"}, Grelha(Janela(Of JEditarContratoCursoProfissional)(), "DGEditarContrato", 0, 1))
         Assert.Equal("2", Valor("SELECT COUNT(*) FROM ProfContratoCurso WHERE FK_Curso = 4"))
     End Sub
 
@@ -273,7 +253,7 @@ Public Class ProfissionalAdminTests
         Sql("INSERT INTO ProfContratoCurso (FK_Curso, FK_Escola, Clausula, Titulo, Texto, AnoLectivoInicio, AnoLectivoFim) VALUES (4, 1, '1.ª', 'Objeto', 'O', 2024, 2026)")
         Sessao("Professor,DirectorCursoProfissional", "rui")
         Clica(Painel(), "BtContrato")
-        Dim j = Aberta(Of JEditarContratoCursoProfissional)()
+        Dim j = Janela(Of JEditarContratoCursoProfissional)()
         Assert.True(Ctl(Of SWF.Button)(j, "BtGravar").Visible AndAlso Ctl(Of SWF.Button)(j, "BtApagar").Visible)
         Sql("UPDATE ConfiguracaoProfissional SET DCPodeMexerAreaAdministrativa = 0")
         Assert.False(Ctl(Of SWF.Button)(Painel(), "BtContrato").Visible)
@@ -284,7 +264,7 @@ Public Class ProfissionalAdminTests
         Ambiente.Novo() : Curso() : Sessao("Administrador,INOVAR")
         Sql("INSERT INTO ProfMatrizCurricular (FK_Curso, FK_Disciplina, FK_ComponenteFormacao) VALUES (4, 1, 1)")
         Clica(Painel(), "btDisciplinasOficiais")
-        Dim j = Aberta(Of JAdicionaDiscOficiais)()
+        Dim j = Janela(Of JAdicionaDiscOficiais)()
         Ctl(Of SWF.CheckBox)(j, "chkEMR").Checked = True
         Ctl(Of SWF.CheckBox)(j, "chkPLNM").Checked = True
         Clica(j, "BtGravar")
@@ -297,12 +277,12 @@ Public Class ProfissionalAdminTests
         Ambiente.Novo() : Curso() : Sessao()
         Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, NotaPositiva, Ordem) VALUES (1, 46, 'I', 'Insuficiente', 0, 1), (1, 46, 'S', 'Suficiente', 1, 2)")
         Clica(Painel(), "btConfigAvaQualitativa")
-        Dim j = Aberta(Of JConfigurarAvaliacaoQualitativa)()
+        Dim j = Janela(Of JConfigurarAvaliacaoQualitativa)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAvaliacaoQualitativa")
         Edita(dg, 0, "dgtchkactivo", False)
-        CliqueCelula(dg, 0, "dgtchkactivo")
+        ClicaCelula(dg, "dgtchkactivo", 0)
         Assert.Equal("(Nota desativada com sucesso)", Ctl(Of SWF.Label)(j, "lblToast").Text)
-        CliqueCelula(dg, 1, "dgtApagar")
+        ClicaCelula(dg, "dgtApagar", 1)
         Mensagem("Apagar nota selecionada?", MB.Yes)
         Assert.Equal("I|0", Valor("SELECT group_concat(Valor || '|' || Activo) FROM NotaQualitativa"))
     End Sub
@@ -326,8 +306,8 @@ Public Class ProfissionalAdminTests
         j.PopulateForm() : j.ShowDialog()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEquivalenciasMISI")
         Assert.Equal({"Português|0", "Inglês (LE1)|0"}, Grelha(j, "DGEquivalenciasMISI", 0, 1))
-        CliqueCelula(dg, 0, "colPesquisaDisciplinaMISI")
-        Dim p = Aberta(Of JPesquisar)()
+        ClicaCelula(dg, "colPesquisaDisciplinaMISI", 0)
+        Dim p = Janela(Of JPesquisar)()
         Dim caixa = Procura(Of SWF.TextBox)(p)
         caixa.Text = "portugues"
         Invoca(caixa, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
@@ -340,7 +320,7 @@ Public Class ProfissionalAdminTests
 
         Ctl(Of SWF.ComboBox)(j, "cmbTurma").SelectedValue = 20
         Invoca(dg, "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(dg.Columns("dgtParametro").Index, 0))
-        Dim a = Aberta(Of JParametroMISIPorAlunoGenerico)()
+        Dim a = Janela(Of JParametroMISIPorAlunoGenerico)()
         Edita(Ctl(Of SWF.DataGridView)(a, "DGAlunos"), 0, "dgtParametro", "Geral")
         Clica(a, "BtGravar")
         Assert.Equal("Geral", dg.Rows(0).Cells("dgtParametro").Value)
@@ -360,7 +340,7 @@ Public Class ProfissionalAdminTests
         Assert.Equal({"Formação em Contexto de Trabalho|0", "Português|22101"}, Grelha(j, "DGEquivalenciasMISI", 0, 1))
         dg.CurrentCell = dg.Rows(1).Cells("dgtParametro")
         Invoca(dg, "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(dg.Columns("dgtParametro").Index, 1))
-        Dim a = Aberta(Of JParametroMISIPorAlunoProfissional)()
+        Dim a = Janela(Of JParametroMISIPorAlunoProfissional)()
         Ctl(Of SWF.ComboBox)(a, "cmbTurma").SelectedIndex = 0
         Edita(Ctl(Of SWF.DataGridView)(a, "DGAlunos"), 0, "dgtParametro", "Geral")
         Clica(a, "BtGravar")
@@ -385,8 +365,8 @@ Public Class ProfissionalAdminTests
             j.PopulateForm() : j.ShowDialog()
             Dim dg = Ctl(Of SWF.DataGridView)(j, "DGAlunos")
             Edita(dg, 0, "dgcmbParametro", "Violino")
-            CliqueCelula(dg, 0, "dgtIgefe")
-            Dim i = Aberta(Of JDisciplinaIgefe)()
+            ClicaCelula(dg, "dgtIgefe", 0)
+            Dim i = Janela(Of JDisciplinaIgefe)()
             Assert.Equal({"|", "|Disciplina por módulos", "901|Instrumento - Violino / 10 / Artes / Secundário"}, Grelha(i, "DG", 0, 1))
             Invoca(Ctl(Of SWF.DataGridView)(i, "DG"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(0, 2))
             Clica(j, "BtGravar")

@@ -56,10 +56,6 @@ Public Class ProfissionalTests
         b.PerformClick()
     End Sub
 
-    Private Shared Function Aberta(Of T As SWF.Form)() As T
-        Return SWF.Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
     ''' <summary>Types a value into a grid cell, as the user does.</summary>
     Private Shared Sub Edita(dg As SWF.DataGridView, linha As Integer, coluna As String, valor As Object)
         If TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewCheckBoxCell OrElse TypeOf dg.Rows(linha).Cells(coluna) Is SWF.DataGridViewComboBoxCell Then
@@ -72,20 +68,6 @@ Public Class ProfissionalTests
         dg.EndEdit()
         Invoca(dg, "OnCellValidated", New SWF.DataGridViewCellEventArgs(dg.CurrentCell.ColumnIndex, linha))
     End Sub
-
-    Private Shared Sub Enter(t As SWF.TextBox, texto As String)
-        t.Text = texto
-        Invoca(t, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-    End Sub
-
-    Private Shared Function Grelha(f As SWF.Control, nome As String, ParamArray colunas As Integer()) As List(Of String)
-        Return Ctl(Of SWF.DataGridView)(f, nome).Rows.Cast(Of SWF.DataGridViewRow).
-            Select(Function(r) String.Join("|", colunas.Select(Function(c) CStr(If(r.Cells(c).Value, ""))))).ToList()
-    End Function
-
-    Private Shared Function Valor(sql As String, ParamArray p As Object()) As String
-        Return CStr(If(BaseDados.Escalar(sql, p), ""))
-    End Function
 
     ''' <summary>A subject's modules, opened from the panel's "+" (the FCT dialog for subject 323).</summary>
     Private Shared Function Modulos(disciplina As String) As SWF.Form
@@ -111,7 +93,7 @@ Public Class ProfissionalTests
         Assert.Equal({"Português|320", "Matemática|300", "Formação em Contexto de Trabalho|600", "Sistemas Operativos|200"}, Grelha(p, "DGSeleccaoDisciplinaAdicionarModulo", 1, 3))
 
         Celula(p, "Matemática", "dgtHoras", duplo:=True)
-        Dim j = Aberta(Of JCargaCurricularProfissional)()
+        Dim j = Janela(Of JCargaCurricularProfissional)()
         Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text = "0"
         Clica(j, "BtGravar")
         Mensagem("Carga horária inválida")
@@ -120,7 +102,7 @@ Public Class ProfissionalTests
         Assert.Equal("350", CStr(dg.CurrentRow.Cells("dgtHoras").Value))
 
         Celula(p, "Português", "DGVBModulos")
-        Dim f = Aberta(Of JDisciplinaProfissional)()
+        Dim f = Janela(Of JDisciplinaProfissional)()
         Edita(Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos"), 0, "dgtOrdem1Ano", 1)
         Edita(Ctl(Of SWF.DataGridView)(f, "DGRegistoModulos"), 1, "dgtOrdem3Ano", 1)
         Clica(f, "BtGravar")
@@ -150,9 +132,9 @@ Public Class ProfissionalTests
         Ambiente.Novo() : Curso() : Sessao()
         Dim f = Modulos("Formação em Contexto de Trabalho")
         Clica(f, "btUFCD")
-        Dim j = Aberta(Of JCriarUFCDProfissional)()
+        Dim j = Janela(Of JCriarUFCDProfissional)()
         Enter(Ctl(Of SWF.TextBox)(j, "txtCodigoUFCD"), "0767")
-        Dim escolher = Aberta(Of JCriarUFCDProfissional_Escolher)()
+        Dim escolher = Janela(Of JCriarUFCDProfissional_Escolher)()
         Assert.Equal({"0767|Internet - navegação", "0767|Internet"}, Grelha(escolher, "DGUfcd", 0, 1))
         Invoca(Ctl(Of SWF.DataGridView)(escolher, "DGUfcd"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(0, 0))
         Assert.Equal("25", Ctl(Of SWF.TextBox)(j, "txtCargaHoraria").Text)
@@ -194,7 +176,7 @@ Public Class ProfissionalTests
         Dim f = Modulos("Português")
         Sql("UPDATE ProfDistribuicaoModulo SET Horas = 40 WHERE FK_Modulo IN (1, 2) AND FK_OfertaCurricular IN (SELECT PK_OfertaCurricular FROM ProfOfertaCurricular WHERE FK_Turma = 10)")
         Clica(f, "btModulosConcluidos")
-        Dim j = Aberta(Of JModulosConcluidosProfissional)()
+        Dim j = Janela(Of JModulosConcluidosProfissional)()
         Assert.Contains("Português", j.Text)
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos")
         Edita(dg, 1, "dgtDataConclusao", "30062025")
@@ -202,7 +184,7 @@ Public Class ProfissionalTests
         Clica(j, "BtGravar")
 
         Clica(Modulos("Português"), "btModulosConcluidos")
-        Assert.Equal({"P1|", "P2|30-06-2025"}, Grelha(Aberta(Of JModulosConcluidosProfissional)(), "DGRegistoModulos", 0, 2))
+        Assert.Equal({"P1|", "P2|30-06-2025"}, Grelha(Janela(Of JModulosConcluidosProfissional)(), "DGRegistoModulos", 0, 2))
     End Sub
 
     <Fact>
@@ -212,7 +194,7 @@ Public Class ProfissionalTests
         Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Numero, Codigo, Designacao) VALUES (7, 314, 1, 'F1', 'Forças'), (8, 314, 2, 'F2', 'Energia')")
         Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (5, 7, 1), (5, 8, 2)")
         Clica(Modulos("Física"), "btModulosExtensao")
-        Dim j = Aberta(Of JModulosExtensao)()
+        Dim j = Janela(Of JModulosExtensao)()
         Edita(Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos"), 1, "dgcmbExtensao", True)
         Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text = "2016"
         Clica(j, "BtGravar")
@@ -222,7 +204,7 @@ Public Class ProfissionalTests
         Clica(j, "BtGravar")
 
         Clica(Modulos("Física"), "btModulosExtensao")
-        j = Aberta(Of JModulosExtensao)()
+        j = Janela(Of JModulosExtensao)()
         Assert.Equal({"F1|False", "F2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
         Assert.Equal("2024", Ctl(Of SWF.TextBox)(j, "txtAnoInicio").Text)
     End Sub
@@ -235,14 +217,14 @@ Public Class ProfissionalTests
         Sql("INSERT INTO ProfMatrizModulo (FK_MatrizCurricular, FK_Modulo, Numero) VALUES (6, 9, 1), (6, 10, 2)")
         Dim f = Modulos("Português Língua Não Materna")
         Invoca(Ctl(Of SWF.LinkLabel)(f, "linkMedia"), "OnClick", EventArgs.Empty)
-        Dim j = Aberta(Of JModulosUsarMediaDiscProfissional)()
+        Dim j = Janela(Of JModulosUsarMediaDiscProfissional)()
         Assert.Equal({"PL1|True", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
         Edita(Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos"), 0, "dgtChkMedia", False)
         Clica(j, "BtGravar")
 
         Sessao()
         Invoca(Ctl(Of SWF.LinkLabel)(Modulos("Português Língua Não Materna"), "linkMedia"), "OnClick", EventArgs.Empty)
-        j = Aberta(Of JModulosUsarMediaDiscProfissional)()
+        j = Janela(Of JModulosUsarMediaDiscProfissional)()
         Assert.Equal({"PL1|False", "PL2|True"}, Grelha(j, "DGRegistoModulos", 0, 2))
         Assert.False(Ctl(Of SWF.Button)(j, "BtGravar").Visible)
         Assert.Equal("Alteração apenas disponível para cursos iniciados antes de 2023/24", Ctl(Of SWF.Label)(j, "lblLegendaBloqueio").Text)
@@ -252,7 +234,7 @@ Public Class ProfissionalTests
     Public Sub AAbreviaturaDeUmaDisciplinaEAlterada()
         Ambiente.Novo() : Curso() : Sessao()
         Celula(Painel(), "Sistemas Operativos", "dgtDisciplina", duplo:=True)
-        Dim j = Aberta(Of JEditarDisciplinaProfissional)()
+        Dim j = Janela(Of JEditarDisciplinaProfissional)()
         Dim sigla = Ctl(Of SWF.TextBox)(j, "txtSigla")
         Assert.Equal("Sistemas Operativos|SO", Ctl(Of SWF.TextBox)(j, "txtDisciplina").Text & "|" & sigla.Text)
         sigla.Text = " "
@@ -270,7 +252,7 @@ Public Class ProfissionalTests
     ''' <summary>The Dec.-Lei 91/2013 configuration of the course's classes, its subject Sistemas Operativos chosen.</summary>
     Private Shared Function Configuracao() As JConfigurarDisciplinaUFCDProfissional
         Clica(Painel(), "btConfigurarDisciplinasUFCDs")
-        Dim j = Aberta(Of JConfigurarDisciplinaUFCDProfissional)()
+        Dim j = Janela(Of JConfigurarDisciplinaUFCDProfissional)()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGDisciplina")
         dg.CurrentCell = dg.Rows(1).Cells(0)
         Invoca(dg, "OnCellClick", New SWF.DataGridViewCellEventArgs(0, 1))
@@ -331,7 +313,7 @@ Public Class ProfissionalTests
         Ambiente.Novo() : Curso(ofertaUC:=True) : Sessao()
         Dim j = Configuracao()
         Clica(j, "BtNovaUFCD")
-        Dim c = Aberta(Of JCriarUFCDProfissional)()
+        Dim c = Janela(Of JCriarUFCDProfissional)()
         Assert.True(Ctl(Of SWF.TextBox)(c, "txtPontosCredito").Visible)
         Ctl(Of SWF.TextBox)(c, "txtDescricaoUFCD").Text = "Linux"
         Clica(c, "BtGravar")
@@ -348,7 +330,7 @@ Public Class ProfissionalTests
         Ctl(Of SWF.TextBox)(c, "txtPontosCredito").Text = "4,5"
         Clica(c, "BtGravar")
         Assert.Equal("Linux|50.0|4.5|1|1", Valor("SELECT Descricao || '|' || CargaHoraria || '|' || PontosCredito || '|' || CriadaManualmente || '|' || DoTipoUC FROM ProfUFCD WHERE Codigo = '9001' AND CodigoReferencia = '481'"))
-        Assert.Equal({"0767", "0768", "9001"}, Grelha(Aberta(Of JConfigurarDisciplinaUFCDProfissional)(), "DGUfcd", 0))
+        Assert.Equal({"0767", "0768", "9001"}, Grelha(Janela(Of JConfigurarDisciplinaUFCDProfissional)(), "DGUfcd", 0))
     End Sub
 
     <Fact>
@@ -362,7 +344,7 @@ Public Class ProfissionalTests
 
         f = Modulos("Formação em Contexto de Trabalho")
         Clica(f, "btUFCD")
-        Dim j = Aberta(Of JCriarUFCDProfissional)()
+        Dim j = Janela(Of JCriarUFCDProfissional)()
         Enter(Ctl(Of SWF.TextBox)(j, "txtCodigoUFCD"), "1234")
         Assert.Equal("", Ctl(Of SWF.TextBox)(j, "txtDescricaoUFCD").Text)
         Clica(j, "BtGravar")
