@@ -79,6 +79,10 @@ Public Class CriarEditarInstrumntosDeAvaliacao
         Dim TotalSpadeForTheCheckBocs = (niveisDeEnsino.Count * DEFAULTCHECKBOXCOLLUMNWITH) + DEFAULTSCROOLCOLLUMNWITH
         Dim textBoxWidht = AvailableSpace - (TotalSpadeForTheCheckBocs + 25)
         lvInstrumentosDeAvaliacao.Columns.Clear()
+        ' The "C" buttons of the previous fill go with its columns.
+        For Each b In Controls.OfType(Of Button).Where(Function(x) TypeOf x.Tag Is InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino).ToList()
+            Controls.Remove(b)
+        Next
         lvInstrumentosDeAvaliacao.Columns.Add(New ColumnHeader With {.Type = ListViewColumnType.Text, .Width = textBoxWidht, .Text = "Instrumento"})
         Dim howManyGrups = 1
         For Each nivel In niveisDeEnsino

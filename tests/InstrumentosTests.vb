@@ -83,6 +83,39 @@ Public Class InstrumentosTests
         Assert.False(Controlo(Of SWF.Button)(Linhas(ecra)(0), 3).Visible)
     End Sub
 
+    ''' <summary>The colour drawn on the screen at a point of a control.</summary>
+    Private Function NoEcra(c As SWF.Control, x As Integer, y As Integer) As Integer
+        Using imagem As New Drawing.Bitmap(1, 1), g = Drawing.Graphics.FromImage(imagem)
+            g.CopyFromScreen(c.PointToScreen(New Drawing.Point(x, y)), Drawing.Point.Empty, New Drawing.Size(1, 1))
+            Return imagem.GetPixel(0, 0).ToArgb()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DepoisDeOutroCursoOSeparadorMostraOsInstrumentosEUmCPorNivel()
+        Ambiente.Novo()
+        Cursos()
+        Sessao()
+        Dim menu = Mostra(New MenuCursos())
+        For Each indice In {0, 1, 0}
+            menu.tabSeparadores.SelectedIndex = 0
+            menu.dgCursos.CurrentCell = menu.dgCursos.Rows(indice).Cells(0)
+            Procurar.Separador(menu, "Instrumentos de Avaliação")
+        Next
+        Dim ecra = menu.tabSeparadores.SelectedTab.Controls.OfType(Of CriarEditarInstrumntosDeAvaliacao).Single()
+        SWF.Application.DoEvents()
+
+        ' Every name box is drawn over the list, not hidden under it.
+        Assert.Equal(8, Linhas(ecra).Count)
+        For Each l In Linhas(ecra)
+            Assert.Equal(Nome(l).BackColor.ToArgb(), NoEcra(Nome(l), Nome(l).Width - 3, Nome(l).Height \ 2))
+        Next
+        ' One "C" per level, past the name column.
+        Dim botoes = ecra.Controls.OfType(Of SWF.Button).Where(Function(b) b.Text = "C").ToList()
+        Assert.Equal(2, botoes.Count)
+        Assert.All(botoes, Sub(b) Assert.True(b.Left > ecra.lvInstrumentosDeAvaliacao.Columns(0).Width))
+    End Sub
+
     <Fact>
     Public Sub UmInstrumentoNovoFicaComONomeEOsNiveisMarcados()
         Ambiente.Novo()

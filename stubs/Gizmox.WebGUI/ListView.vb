@@ -47,6 +47,10 @@ Namespace Gizmox.WebGUI.Forms
                 BeginInvoke(New Action(AddressOf PlaceControls))
             End If
         End Sub
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            PlaceControls()
+        End Sub
         Protected Overrides Sub OnColumnWidthChanged(e As SWF.ColumnWidthChangedEventArgs)
             MyBase.OnColumnWidthChanged(e)
             PlaceControls()
@@ -54,6 +58,8 @@ Namespace Gizmox.WebGUI.Forms
 
         ' Lays the controls of ListViewSubControlItem sub-items over their cells; drops those of removed items.
         Private Sub PlaceControls()
+            ' Controls added while the list is hidden would end up under the list's own surface once it is shown.
+            If Not Visible Then Return
             Dim shown As New HashSet(Of SWF.Control)
             For Each it As SWF.ListViewItem In Items
                 For i = 0 To Math.Min(it.SubItems.Count, Columns.Count) - 1
