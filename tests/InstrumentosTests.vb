@@ -103,6 +103,7 @@ Public Class InstrumentosTests
             Procurar.Separador(menu, "Instrumentos de Avaliação")
         Next
         Dim ecra = menu.tabSeparadores.SelectedTab.Controls.OfType(Of CriarEditarInstrumntosDeAvaliacao).Single()
+        menu.FindForm().Location = Drawing.Point.Empty
         SWF.Application.DoEvents()
 
         ' Every name box is drawn over the list, not hidden under it.
