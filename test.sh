@@ -1,11 +1,12 @@
 #!/bin/sh
-# Builds everything and runs the tests (xunit under Mono, in a virtual X display).
+# Builds everything and runs the tests (xunit under Mono, in a virtual X display). The tests run in the runner's own
+# AppDomain: unloading a test AppDomain makes Mono finalize every object still alive in it, fonts in use among them.
 set -e
 cd "$(dirname "$0")"
 dotnet build EnsinoBasico.sln -nologo -v q
 export MONO_IOMAP=all
 rc=0
-xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll > tests/bin/xunit.out 2>&1 || rc=$?
+xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll -noappdomain > tests/bin/xunit.out 2>&1 || rc=$?
 cat tests/bin/xunit.out
 awk '/Total:/ { gsub(",", ""); print ($3 - $5 - $7 - $9) " passed, " ($5 + $7) " failed" }' tests/bin/xunit.out
 exit $rc

@@ -1,8 +1,20 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module Ambiente
-    ''' <summary>A new temporary database and the school.</summary>
+    ''' <summary>
+    ''' The GDI+ objects (fonts, graphics) that await finalization are finalized before the runtime shuts down, not
+    ''' while it does.
+    ''' </summary>
+    Sub New()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                            GC.Collect()
+                                                            GC.WaitForPendingFinalizers()
+                                                        End Sub
+    End Sub
+
+    ''' <summary>A new temporary database and the school; what the previous test left open is closed.</summary>
     Public Sub Novo()
+        FechaTudo()
         BaseDados.Caminho = IO.Path.Combine(IO.Path.GetTempPath(), "inovar-teste-" & Guid.NewGuid().ToString("N") & ".db")
         ApplicationHelper.Inicia(1)
     End Sub
