@@ -1,6 +1,6 @@
 #!/bin/sh
 # Builds everything and runs the tests (xunit under Mono, in a virtual X display). The tests run in the runner's own
-# AppDomain: unloading a test AppDomain makes Mono finalize every object still alive in it, fonts in use among them.
+# AppDomain (-noappdomain), so that their ProcessExit handler (tests/Ambiente.vb) runs before the runtime shuts down.
 set -e
 cd "$(dirname "$0")"
 dotnet build EnsinoBasico.sln -nologo -v q
