@@ -83,12 +83,20 @@ Public Class InstrumentosTests
         Assert.False(Controlo(Of SWF.Button)(Linhas(ecra)(0), 3).Visible)
     End Sub
 
-    ''' <summary>The colour drawn on the screen at a point of a control.</summary>
-    Private Function NoEcra(c As SWF.Control, x As Integer, y As Integer) As Integer
+    ''' <summary>
+    ''' Whether the control's colour is drawn on the screen at a point of it, once the drawing the X server has yet to
+    ''' send is done (up to 2 s).
+    ''' </summary>
+    Private Function Desenhado(c As SWF.Control, x As Integer, y As Integer) As Boolean
         Using imagem As New Drawing.Bitmap(1, 1), g = Drawing.Graphics.FromImage(imagem)
-            g.CopyFromScreen(c.PointToScreen(New Drawing.Point(x, y)), Drawing.Point.Empty, New Drawing.Size(1, 1))
-            Return imagem.GetPixel(0, 0).ToArgb()
+            For tentativa = 1 To 40
+                SWF.Application.DoEvents()
+                g.CopyFromScreen(c.PointToScreen(New Drawing.Point(x, y)), Drawing.Point.Empty, New Drawing.Size(1, 1))
+                If imagem.GetPixel(0, 0).ToArgb() = c.BackColor.ToArgb() Then Return True
+                Threading.Thread.Sleep(50)
+            Next
         End Using
+        Return False
     End Function
 
     <Fact>
@@ -109,7 +117,7 @@ Public Class InstrumentosTests
         ' Every name box is drawn over the list, not hidden under it.
         Assert.Equal(8, Linhas(ecra).Count)
         For Each l In Linhas(ecra)
-            Assert.Equal(Nome(l).BackColor.ToArgb(), NoEcra(Nome(l), Nome(l).Width - 3, Nome(l).Height \ 2))
+            Assert.True(Desenhado(Nome(l), Nome(l).Width - 3, Nome(l).Height \ 2), Nome(l).Text)
         Next
         ' One "C" per level, past the name column.
         Dim botoes = ecra.Controls.OfType(Of SWF.Button).Where(Function(b) b.Text = "C").ToList()
