@@ -6,12 +6,14 @@ cd "$(dirname "$0")"
 dotnet build EnsinoBasico.sln -nologo -v q
 export MONO_IOMAP=all
 rc=0
-# An X display of its own: Xvfb takes a free number (-displayfd) and is waited for at the end, so that the next run is
-# not given the number of a server that is still shutting down.
-Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>tests/bin/display 2>/dev/null &
+# An X display of its own, on the first number with no lock file; its server is waited for at the end, so that the
+# next run is not given the number of a server that is still shutting down.
+n=99
+while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp 2>/dev/null &
 xvfb=$!
-while [ ! -s tests/bin/display ] && kill -0 $xvfb 2>/dev/null; do sleep 0.1; done
-DISPLAY=:$(cat tests/bin/display) mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll -noappdomain > tests/bin/xunit.out 2>&1 || rc=$?
+while [ ! -e /tmp/.X11-unix/X$n ] && kill -0 $xvfb 2>/dev/null; do sleep 0.1; done
+DISPLAY=:$n mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Inovar.Tests.dll -noappdomain > tests/bin/xunit.out 2>&1 || rc=$?
 kill $xvfb
 wait $xvfb || true
 cat tests/bin/xunit.out
