@@ -150,7 +150,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
         ' subject collapse into one row through Distinct.
         Me.criterios.Where(Function(x) x.Visivel = True).ForEach(
             Sub(x)
-                lAnosDisciplinas.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina})
+                lAnosDisciplinas.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina, .IDTipoDisciplina = x.IDTipoDisciplina, .IDAno = x.IDAno, .Ano = x.Ano, .OrdemAno = x.OrdemAno})
             End Sub
                     )
         Me.listaAnosDisciplinas = lAnosDisciplinas.Distinct.ToList
