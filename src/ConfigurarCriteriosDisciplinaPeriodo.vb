@@ -276,8 +276,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         For Each x As DataGridViewColumn In DGAnoDisciplina.Columns
             x.SortMode = DataGridViewColumnSortMode.NotSortable
             x.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            ' The first argument is alpha. 64 out of 255 gives a text colour about 25% opaque.
-            x.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            x.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
         Next
         Me.DGAnoDisciplina.Update()
     End Sub

@@ -75,7 +75,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
         For Each col In DGAnoDisciplina.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
         Next
         DGAnoDisciplina.Update()
     End Sub
@@ -111,9 +111,8 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
     Private Sub DistintaAnosDisciplinas()
 
         Dim lusihAnos As New List(Of AnosDisciplinaHelper)
-        ' Only visible criteria produce rows, and only four fields are set here; the others keep
-        ' their defaults, and that is what Distinct and the log keys compare.
-        criterios.Where(Function(x) x.Visivel).ForEach(Sub(x) lusihAnos.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina}))
+        ' Only visible criteria produce rows; Distinct and the log keys compare every field set here.
+        criterios.Where(Function(x) x.Visivel).ForEach(Sub(x) lusihAnos.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina, .IDTipoDisciplina = x.IDTipoDisciplina, .IDAno = x.IDAno, .Ano = x.Ano, .OrdemAno = x.OrdemAno}))
 
         listaAnosDisciplinas = lusihAnos.Distinct.ToList
 

@@ -225,11 +225,11 @@ Public Class ConfigurarCriteriosDominio
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             col.HeaderCell.Style.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, 0)
-            col.HeaderCell.Style.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.HeaderCell.Style.ForeColor = Color.FromArgb(64, 64, 64)
             ' This overrides the alignment set a few lines above. Columns in numeric are
             ' left-aligned and the rest are centred.
             col.DefaultCellStyle.Alignment = If(numeric.Contains(col.Index), numAlignment, txtAlignment)
-            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
         Next
 
         DGInstrumentosDeAvaliacao.Update()

@@ -230,10 +230,10 @@ Partial Public Class ConfigurarCriteriosDominioPro
 
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             col.HeaderCell.Style.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-            col.HeaderCell.Style.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64, 64)
+            col.HeaderCell.Style.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64)
 
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            col.DefaultCellStyle.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64)
 
 
         Next

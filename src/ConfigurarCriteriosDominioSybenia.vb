@@ -157,10 +157,10 @@ Public Class ConfigurarCriteriosDominioSybenia
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             col.HeaderCell.Style.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-            col.HeaderCell.Style.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.HeaderCell.Style.ForeColor = Color.FromArgb(64, 64, 64)
 
             col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
 
 
         Next

@@ -329,8 +329,7 @@ Public Class CriteriosDominioSemestre
             If col.Index = dgtIntervaloDeDatas.Index Then
                 col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             End If
-            ' FromArgb takes alpha first, so this is grey 64,64,64 at alpha 64.
-            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = Color.FromArgb(64, 64, 64)
         Next
         DGInstrumentosDeAvaliacao.Update()
     End Sub

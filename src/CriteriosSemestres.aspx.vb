@@ -368,7 +368,7 @@ Partial Public Class CriteriosSemestres
         For Each col As Gizmox.WebGUI.Forms.DataGridViewColumn In DGAnoDisciplina.Columns
             col.SortMode = Gizmox.WebGUI.Forms.DataGridViewColumnSortMode.NotSortable
             col.DefaultCellStyle.Alignment = Gizmox.WebGUI.Forms.DataGridViewContentAlignment.MiddleLeft
-            col.DefaultCellStyle.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64, 64)
+            col.DefaultCellStyle.ForeColor = System.Drawing.Color.FromArgb(64, 64, 64)
         Next
 
         DGAnoDisciplina.Update()
