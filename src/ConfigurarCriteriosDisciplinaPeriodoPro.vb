@@ -320,6 +320,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
 
         ' Copying first saves the current subject and module, which may show the 100% warning, and
         ' then clears edit mode.
+        If Me.moduloSelecionado Is Nothing Then Exit Sub
         Me.Button4_Click(Me.btnGuardar, Nothing)
         Me.dirtyWarning.IsInEditMode = False
 

@@ -178,6 +178,9 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoV1
     End Sub
 
     Private Sub btnCopiar_Click(sender As Object, e As EventArgs) Handles btnCopiar.Click
+        If DGAnoDisciplina.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         Dim d As rDisciplina = DGAnoDisciplina.CurrentRow.Tag
         ' The criteria are read again through sCriterios rather than taken from the grid's Tags.
         Dim crits = sCriterios.GetCriterios(d, SessionHelper.GetFromSession.AnoLectivoProfissional.AnoLectivoInteiro)
