@@ -82,7 +82,7 @@ Partial Class ConfigurarCriteriosDominio
         Me.pnlHeader.Controls.Add(Me.Label2)
         Me.pnlHeader.Controls.Add(Me.txtPesoDminio)
         Me.pnlHeader.Controls.Add(Me.lblDominio)
-        Me.pnlHeader.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+        Me.pnlHeader.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
         Me.pnlHeader.Location = New System.Drawing.Point(0, 0)
         Me.pnlHeader.Name = "pnlHeader"
         Me.pnlHeader.Size = New System.Drawing.Size(734, 39)
