@@ -272,6 +272,9 @@ Public Class ConfigurarCriteriosDominio
         Dim instrumento As InstrumentosCriterios = item.Tag
         DGInstrumentosDeAvaliacao.Rows.RemoveAt(r)
         Me.p.Instrumentos.Remove(instrumento)
+        MostrarContas(1)
+        MostrarContas(2)
+        MostrarContas(3)
         SetLog(AccaoDominio.RemocaoInstrumento, Utils.CInteger(instrumento.CodigoIntrumento), instrumento.Instrumento)
         RaiseEvent UpdatePesos()
     End Sub
@@ -537,7 +540,10 @@ Public Class ConfigurarCriteriosDominio
     ''' p.Peso.
     ''' </summary>
     Private Sub PesoDominiochanging()
-        Dim valor As Double = CDbl(txtPesoDminio.Text)
+        Dim valor As Double
+        If Not Double.TryParse(txtPesoDminio.Text, valor) Then
+            Exit Sub
+        End If
         If valor = p.Peso Then
             Exit Sub
         End If
@@ -555,12 +561,14 @@ Public Class ConfigurarCriteriosDominio
     End Sub
 
     ''' <summary>
-    ''' Converted figures depend on p.Peso, so every cell and remaining label is redrawn.
+    ''' Converted figures depend on p.Peso, so every cell, period total and remaining label is redrawn.
     ''' </summary>
     Private Sub PesoDominioChanged()
         p.Peso = CDbl(txtPesoDminio.Text)
         ActualizaPesos()
-        MostrarContas()
+        MostrarContas(1)
+        MostrarContas(2)
+        MostrarContas(3)
         RaiseEvent UpdatePesos()
     End Sub
 

@@ -280,6 +280,7 @@ Partial Public Class ConfigurarCriteriosDominioPro
         ' Removes the same object that was added to p.Instrumentos, so the grid and the model stay
         ' in step.
         p.Instrumentos.Remove(rowInstrumento)
+        MostrarContas()
 
         SetLog(InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.RemoveIntrumento, CInteger(rowInstrumento.CodigoIntrumento), rowInstrumento.Instrumento)
 

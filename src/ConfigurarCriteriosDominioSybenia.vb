@@ -206,6 +206,7 @@ Public Class ConfigurarCriteriosDominioSybenia
         DGInstrumentosDeAvaliacao.Rows.RemoveAt(rowIndexAsInt)
         ' The grid and p.Instrumentos are updated together so that they keep the same instruments.
         p.Instrumentos.Remove(row)
+        MostrarContas()
 
         SetLog(InovarServices.EnsinoBasico.Log.AlteracaoCriteriosProfissional.DTO.AccaoDominio.RemoInstrumento, Utils.CInteger(row.CodigoIntrumento), row.Instrumento)
         RaiseEvent UpdatePesos()

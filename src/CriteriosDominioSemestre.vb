@@ -362,6 +362,10 @@ Public Class CriteriosDominioSemestre
         Dim instrumento As InstrumentosCriteriosSemestre = CType(DGInstrumentosDeAvaliacao.Rows(rowIndexInteger).Tag, InstrumentosCriteriosSemestre)
         DGInstrumentosDeAvaliacao.Rows.RemoveAt(rowIndexInteger)
         p.Instrumentos.Remove(instrumento)
+        MostrarContas(1)
+        MostrarContas(2)
+        MostrarContas(3)
+        MostrarContas(4)
         SetLog(InovarServices.EnsinoBasico.Log.AlteracaoCriterios.DTO.AccaoDominio.Remove, Utils.CInteger(instrumento.CodigoIntrumento), instrumento.Instrumento)
         RaiseEvent UpdatePesos()
     End Sub
@@ -624,7 +628,10 @@ Public Class CriteriosDominioSemestre
     Private Sub PesoDominioChanged()
         p.Peso = CDbl(txtPesoDminio.Text)
         ActualizaPesos()
-        MostrarContas()
+        MostrarContas(1)
+        MostrarContas(2)
+        MostrarContas(3)
+        MostrarContas(4)
         RaiseEvent UpdatePesos()
     End Sub
 #End Region
