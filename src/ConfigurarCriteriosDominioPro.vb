@@ -470,6 +470,8 @@ Partial Public Class ConfigurarCriteriosDominioPro
 
     Private Sub PesoDominiochanging()
 
+        If String.IsNullOrWhiteSpace(txtPesoDminio.Text) Then Exit Sub
+
         Dim d = CDbl(txtPesoDminio.Text)
 
         If d <> p.Peso Then
