@@ -337,6 +337,9 @@ Public Class ConfigurarCriteriosDominioSybenia
 
     Private Sub PesoDominiochanging()
 
+        If String.IsNullOrWhiteSpace(txtPesoDminio.Text) Then
+            Exit Sub
+        End If
         Dim newPeso = CDbl(txtPesoDminio.Text)
         ' Leaving the value unchanged does nothing, so retyping the same weight does not prompt or
         ' raise UpdatePesos.
