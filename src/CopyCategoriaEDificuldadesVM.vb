@@ -155,7 +155,7 @@ Public Class CopyCategoriaEDificuldadesVM
     End Sub
 
     Public Sub RemoveDificuldade(item As CopiarService.CategoriaDificuldadeDisciplina)
-        Dim fInList As CopiarService.CategoriaDificuldadeDisciplina = lToCopy.Find(Function(x) x.fkCurso = item.fkCurso AndAlso x.fkDisciplina = item.fkDisciplina AndAlso String.Equals(x.Categoria, item.Categoria, System.StringComparison.InvariantCultureIgnoreCase) AndAlso String.Equals(x.Dificuldade, item.Dificuldade, System.StringComparison.InvariantCultureIgnoreCase))
+        Dim fInList As CopiarService.CategoriaDificuldadeDisciplina = lToCopy.Find(Function(x) x.fkCurso = item.fkCurso AndAlso x.fkDisciplina = item.fkDisciplina AndAlso x.fkGrupo = item.fkGrupo AndAlso String.Equals(x.Categoria, item.Categoria, System.StringComparison.InvariantCultureIgnoreCase) AndAlso String.Equals(x.Dificuldade, item.Dificuldade, System.StringComparison.InvariantCultureIgnoreCase))
         ' Removes only the first match found.
         lToCopy.Remove(fInList)
     End Sub
@@ -169,10 +169,10 @@ Public Class CopyCategoriaEDificuldadesVM
     End Function
 
     Public Function DificuldadeCheck(item As CopiarService.CategoriaDificuldadeDisciplina) As Boolean
-        ' Compares course, subject, category and difficulty, with category and difficulty ignoring
+        ' Compares course, subject, group, category and difficulty, with category and difficulty ignoring
         ' case under the invariant culture. AddDificuldade uses this check to skip items already
         ' queued, so repeated selection adds no duplicates.
-        Return lToCopy.Any(Function(x) x.fkCurso = item.fkCurso AndAlso x.fkDisciplina = item.fkDisciplina AndAlso String.Equals(x.Categoria, item.Categoria, System.StringComparison.InvariantCultureIgnoreCase) AndAlso String.Equals(x.Dificuldade, item.Dificuldade, System.StringComparison.InvariantCultureIgnoreCase))
+        Return lToCopy.Any(Function(x) x.fkCurso = item.fkCurso AndAlso x.fkDisciplina = item.fkDisciplina AndAlso x.fkGrupo = item.fkGrupo AndAlso String.Equals(x.Categoria, item.Categoria, System.StringComparison.InvariantCultureIgnoreCase) AndAlso String.Equals(x.Dificuldade, item.Dificuldade, System.StringComparison.InvariantCultureIgnoreCase))
     End Function
 
     Public Function Save() As String
