@@ -141,7 +141,7 @@ Public Class CopyParametrosEDominiosVM
       If idCurso = 0 Then
          lDisciplinas = New List(Of rParametroEDominio)
       Else
-         If _app = InovarMais.Core.Shared.AppItem.Profissional Then
+         If _app = InovarMais.Core.Shared.AppItem.Profissional AndAlso _usaProfissional Then
             lDisciplinas = InovarServices.EnsinoBasico.CopyParametrosEDominiosService.GetAllDataProfissional(_numeroOfertaCursoOrigem)
          Else
             lDisciplinas = CopyParametrosEDominiosService.GetAllData(anoLetivo, idCursoOrigem)
