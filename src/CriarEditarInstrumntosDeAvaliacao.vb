@@ -110,7 +110,7 @@ Public Class CriarEditarInstrumntosDeAvaliacao
 
     Private Sub AddItem(i As InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
         Dim lvi = New ListViewItem
-        Dim newTextBox = New TextBox With {.Text = i.Nome, .ReadOnly = i.Inovar, .BorderStyle = BorderStyle.None}
+        Dim newTextBox = New TextBox With {.Text = i.Nome, .ReadOnly = i.Inovar, .BorderStyle = BorderStyle.None, .Tag = i}
 
         ' Instruments already in use get a disabled name box, so their name cannot be changed
         ' here.
@@ -258,12 +258,14 @@ Public Class CriarEditarInstrumntosDeAvaliacao
         End If
     End Sub
     ''' <summary>
-    ''' The whole list is rebuilt from a new view model after the removal.
+    ''' The service deletes the instrument at once; only its row leaves the list, so names typed
+    ''' in other rows stay on screen until Gravar.
     ''' </summary>
     Private Sub Apaga(i As ListViewItem)
         Dim ls = TryCast(i.Tag, InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
         vm.RemoveInstrumento(ls)
-        PopulateForm()
+        lvInstrumentosDeAvaliacao.Items.Remove(i)
+        lvInstrumentosDeAvaliacao.Update()
     End Sub
 
     Private Sub ValidaTexto(sender As Object, e As EventArgs)
@@ -271,7 +273,8 @@ Public Class CriarEditarInstrumntosDeAvaliacao
         If tb IsNot Nothing Then
             ' The comparison ignores case. A clash clears the box, and a blank name is later
             ' dropped by RefrescaLimpaVazios if the instrument is unused.
-            Dim instrumentos = vm.GetInstrumentos().Where(Function(x) x.Nome.ToLower = tb.Text.ToLower).Count
+            Dim proprio = TryCast(tb.Tag, InovarServices.ModelosDeInstrumentosDeAvaliacao.Instrumento)
+            Dim instrumentos = vm.GetInstrumentos().Where(Function(x) x.Nome.ToLower = tb.Text.ToLower AndAlso (proprio Is Nothing OrElse x.CodigoInstrumento <> proprio.CodigoInstrumento)).Count
             If instrumentos > 0 Then
                 tb.Text = ""
                 MyMsg.W("Já existe um instrumento de avaliação com o mesmo nome.")
