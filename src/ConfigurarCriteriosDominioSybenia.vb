@@ -228,7 +228,7 @@ Public Class ConfigurarCriteriosDominioSybenia
         Dim p = TryCast(DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna).Tag, PesoIntrumentoPeridoSemestre)
 
         Dim restante = Me.p.RemaningPesoPorPeriodo(Periodo)
-        Dim pesoNaLinha = Convert.ToDouble(p.Peso)
+        Dim pesoNaLinha = If(p Is Nothing, 0, Convert.ToDouble(p.Peso))
 
 
         insertPesosPopUp.PopulateForm()
@@ -256,11 +256,16 @@ Public Class ConfigurarCriteriosDominioSybenia
         ' The running total drops this cell's previous weight before adding the new one, so
         ' re-entering a value for the same row is not counted twice. Because weights are relative
         ' to the domain, the limit is 100.
-        Dim ass As String = p.SomaPesoPorPeriodoComResto(Periodo) - f.Peso + r
+        Dim ass As String = p.SomaPesoPorPeriodoComResto(Periodo) - If(f Is Nothing, 0, f.Peso) + r
 
         If Decimal.Parse(ass.Substring(0, Math.Min(10, ass.Length))) > 100 Then
             MyMsg.W("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
             Return
+        End If
+        If f Is Nothing Then
+            f = New PesoIntrumentoPeridoSemestre With {.Periodo = Periodo, .Peso = 0}
+            DirectCast(DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Tag, InstrumentosCriteriosSemestre).Pesos.Add(f)
+            cell.Tag = f
         End If
         f.Peso = r
 

@@ -430,7 +430,7 @@ Public Class CriteriosDominioSemestre
 
         Dim remaning = p.RemaningPesoPorPeriodo(cenasDoPopUp.Coluna - 1)
 
-        Dim valor = CDbl(p1.Peso)
+        Dim valor = If(p1 Is Nothing, 0, CDbl(p1.Peso))
         janela.PopulateForm()
 
         AddHandler janela.InserirPeso, AddressOf AtualizaValor
@@ -452,7 +452,7 @@ Public Class CriteriosDominioSemestre
         ' Column index minus one gives the period. dgt1P is column 2, after dgtNum and
         ' dgtIntervaloDeDatas, so it maps to period 1, and dgt4P maps to period 4. The cell's old
         ' weight is taken out so the new one replaces it in the period total.
-        Dim sumato = p.SomaPesoPorPeriodoComResto(cenasDoPopUp.Coluna - 1) - p1.Peso + novoValor
+        Dim sumato = p.SomaPesoPorPeriodoComResto(cenasDoPopUp.Coluna - 1) - If(p1 Is Nothing, 0, p1.Peso) + novoValor
 
         Dim s = CStr(sumato)
         ' The sum is compared after cutting its text to 10 characters, so digits past that are
@@ -462,6 +462,11 @@ Public Class CriteriosDominioSemestre
             ' A rejected value leaves the weight, the highlight and the target cell unchanged, so
             ' the next entry goes to the same cell.
             Exit Sub
+        End If
+        If p1 Is Nothing Then
+            p1 = New PesoIntrumentoPeridoSemestre() With {.Periodo = cenasDoPopUp.Coluna - 1, .Peso = 0}
+            DirectCast(DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Tag, InstrumentosCriteriosSemestre).Pesos.Add(p1)
+            celula.Tag = p1
         End If
         p1.Peso = novoValor
         RenderValorCelula(cenasDoPopUp.Coluna, cenasDoPopUp.Linha)
@@ -599,6 +604,7 @@ Public Class CriteriosDominioSemestre
     End Function
 
     Private Sub PesoDominiochanging()
+        If String.IsNullOrWhiteSpace(txtPesoDminio.Text) Then Exit Sub
         ' CDbl parses the text in the current culture, and text that is not a number throws.
         Dim peso As Double = CDbl(txtPesoDminio.Text)
         ' Equal values return early. This also stops ResetPesoDominio, whose Text assignment
