@@ -483,7 +483,7 @@ Public Class CriteriosDominioSemestre
             cenasDoPopUp.Coluna += 1
         End If
 
-        If cenasDoPopUp.Coluna > dgt4P.Index Then
+        If cenasDoPopUp.Coluna > dgt4P.Index OrElse Not DGInstrumentosDeAvaliacao.Columns(cenasDoPopUp.Coluna).Visible Then
             cenasDoPopUp.Coluna = dgt1P.Index
         End If
         DGInstrumentosDeAvaliacao.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna).Style.BackColor = Color.FromArgb(192, 192, 255)

@@ -455,8 +455,8 @@ Public Class CriteriosDominioV2
         MostrarContas(cenasDoPopUp.Coluna - 1)
 
         If cenasDoPopUp.Linha = 0 Then cenasDoPopUp.Coluna += 1
-        ' After the last weight column, the cursor goes back to the first period column.
-        If cenasDoPopUp.Coluna > dgt4P.Index Then cenasDoPopUp.Coluna = dgt1P.Index
+        ' After the last visible weight column, the cursor goes back to the first period column.
+        If cenasDoPopUp.Coluna > dgt4P.Index OrElse Not DG.Columns(cenasDoPopUp.Coluna).Visible Then cenasDoPopUp.Coluna = dgt1P.Index
 
         DG.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna).Style.BackColor = Drawing.Color.FromArgb(192, 192, 255)
 
