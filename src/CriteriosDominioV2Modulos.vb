@@ -279,6 +279,11 @@ Public Class CriteriosDominioV2Modulos
         Dim c = DG.Rows(cenasDoPopUp.Linha).Cells(cenasDoPopUp.Coluna)
         Dim cPesos_Tag As CriteriosAvalV2.PesoPorPerido = TryCast(c.Tag, CriteriosAvalV2.PesoPorPerido)
         Dim cCriterio_Tag As CriteriosAvalV2 = TryCast(DG.Rows(cenasDoPopUp.Linha).Tag, CriteriosAvalV2)
+        If cPesos_Tag Is Nothing Then
+            cPesos_Tag = New CriteriosAvalV2.PesoPorPerido With {.Periodo = 1, .Peso = 0}
+            cCriterio_Tag.Pesos.Add(cPesos_Tag)
+            c.Tag = cPesos_Tag
+        End If
 
         ' The weight is written both to the cell Tag and to the matching entry in myCriterios,
         ' looked up by subdomain id and period, so the grid and the list that gets saved stay in
