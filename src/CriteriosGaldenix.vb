@@ -141,6 +141,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
 
     Private Sub FillDisciplinas()
         DGDisciplinas.Rows.Clear()
+        disciplinaClicada = Nothing
         Dim srv As New InovarServices.EnsinoBasico.CurriculosService
 
         Dim results = srv.DaListaDisciplinasDoCurriculo(idCurso)
@@ -157,7 +158,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
             End If
         Next
         ' Selecting the first subject fills the parameters grid; with no active subject the
-        ' parameters grid stays empty and disciplinaClicada is not set here.
+        ' parameters grid stays empty and disciplinaClicada stays Nothing.
         If DGDisciplinas.Rows.Count > 0 Then DG_CellClick(0)
     End Sub
 
@@ -257,6 +258,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
     End Sub
 
     Private Sub DGDominios_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGDominios.CellClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         Dim dominio = TryCast(DGDominios.Rows(e.RowIndex).Tag, GestaoCriteriosDominioCurso.CriteriosPorDominioCursoEscola)
         If DGDominios.Columns(e.ColumnIndex).Name = nomeDaColunaApagarDominios Then
             ' Once the user confirms, the delete acts on CurrentRow, not on e.RowIndex.
@@ -376,6 +378,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
     End Sub
 
     Private Sub DGParametros_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGParametros.CellClick
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
         Dim parametro = TryCast(DGParametros.Rows(e.RowIndex).Tag, GestaoCriteriosPorParametroCurso.CriteriosPorParametroCurso)
         If DGParametros.Columns(e.ColumnIndex).Name = nomeDaColunaApagarParametros Then
             If DGParametros.CurrentRow IsNot Nothing Then MyMsg.YN("Deseja remover o parâmetro selecionado", AddressOf ApagaParametro)
@@ -428,6 +431,8 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
     End Sub
 
     Private Sub DGMensoes_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGMensoes.CellClick
+        ' The level (first column) is the mention's fixed key and is not edited.
+        If DGMensoes.SkipCellClick(e) OrElse e.ColumnIndex = 0 Then Exit Sub
         Dim jInsPesos As New JInserirPesos
         ' Mentions take text instead of numbers.
         jInsPesos.SetAlfanumeric()
@@ -497,6 +502,7 @@ Public Class CriteriosGaldenix : Inherits InovarMais.Core.Web.UserControlBase
     End Sub
 
     Private Sub btnAdicionarParametro_Click(sender As Object, e As EventArgs) Handles btnAdicionarParametro.Click
+        If disciplinaClicada Is Nothing Then Exit Sub
         Dim _JInserirParametros As New JInserirParametros
 
         AddHandler _JInserirParametros.AlterouParametro, AddressOf AtualizaListaParametros
