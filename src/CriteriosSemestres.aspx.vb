@@ -583,16 +583,16 @@ Partial Public Class CriteriosSemestres
             config.SoDisciplinasPauta = mostraSoVisiveis
             PreferenciasMostraDisciplinasPauta.Save(config)
 
+            Dim anterior As AnosDisciplinaHelper = anoDisciplinaSelecionada
             FillGridAnoDisciplina()
 
             For Each dgRow As Gizmox.WebGUI.Forms.DataGridViewRow In DGAnoDisciplina.Rows
                 Dim x As AnosDisciplinaHelper = dgRow.Tag
-                If x.IDAno = anoDisciplinaSelecionada.IDAno AndAlso x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso x.IDGrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso x.IDTipoDisciplina = anoDisciplinaSelecionada.IDTipoDisciplina Then
+                If x.IDAno = anterior.IDAno AndAlso x.IDDisciplina = anterior.IDDisciplina AndAlso x.IDGrupoOpcaoDisciplinar = anterior.IDGrupoOpcaoDisciplinar AndAlso x.IDTipoDisciplina = anterior.IDTipoDisciplina Then
                     DGAnoDisciplina.CurrentCell = DGAnoDisciplina.Rows(dgRow.Index).Cells(0)
+                    DGAnoDisciplina_CellClick(DGAnoDisciplina, New Gizmox.WebGUI.Forms.DataGridViewCellEventArgs(0, dgRow.Index))
                 End If
             Next
-
-            FillListaDominios(anoDisciplinaSelecionada)
 
         End If
 

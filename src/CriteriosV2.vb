@@ -250,9 +250,9 @@ Public Class CriteriosV2
         Else
             For Each d In lHuni.OrderBy(Function(x) x.OrdemDisciplina).ThenBy(Function(x) x.OrdemAno).ThenBy(
                 Function(x) x.Modulo)
-                ' The visible-only filter applies only in non-module mode, and only keeps
+                ' The visible-only filter applies only in GECAM in non-module mode, and only keeps
                 ' disciplines marked to show on the grade sheet.
-                If (Not cbxShowOnlyVisible.Checked) OrElse visibilidadeDisciplinas.Where(Function(x) x.IDDisciplina = d.IDDisciplina AndAlso x.MostraNaPauta).Count > 0 Then
+                If (Not cbxShowOnlyVisible.Checked) OrElse AplicacaoOrigem <> AppItem.GECAM OrElse visibilidadeDisciplinas.Where(Function(x) x.IDDisciplina = d.IDDisciplina AndAlso x.MostraNaPauta).Count > 0 Then
                     DGAnoDisciplina.Rows.Add(
                     d.Ano.Replace("º ano", ".º") & "   " & d.Disciplina & " " & h.Try(d.IDGrupoOpcaoDisciplinar, ""))
                     CType(LastRow(DGAnoDisciplina), Gizmox.WebGUI.Forms.DataGridViewRow).Tag = d
@@ -541,16 +541,17 @@ Public Class CriteriosV2
             Dim p As PreferenciasMostraDisciplinasPauta = TryCast(cbxShowOnlyVisible.Tag, PreferenciasMostraDisciplinasPauta)
             p.SoDisciplinasPauta = cbxShowOnlyVisible.Checked
             PreferenciasMostraDisciplinasPauta.Save(p)
+            Dim anterior As AnosDisciplinaHelper = Me.anoDisciplinaSelecionada
             FillGridAnoDisciplina()
 
             For Each row As Gizmox.WebGUI.Forms.DataGridViewRow In Me.DGAnoDisciplina.Rows
                 Dim adh As AnosDisciplinaHelper = CType(row.Tag, AnosDisciplinaHelper)
-                If adh.IDAno = Me.anoDisciplinaSelecionada.IDAno AndAlso
-                    adh.IDDisciplina = Me.anoDisciplinaSelecionada.IDDisciplina AndAlso
-                    adh.IDGrupoOpcaoDisciplinar = Me.anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso
-                    adh.IDTipoDisciplina = Me.anoDisciplinaSelecionada.IDTipoDisciplina Then
+                If adh.IDAno = anterior.IDAno AndAlso
+                    adh.IDDisciplina = anterior.IDDisciplina AndAlso
+                    adh.IDGrupoOpcaoDisciplinar = anterior.IDGrupoOpcaoDisciplinar AndAlso
+                    adh.IDTipoDisciplina = anterior.IDTipoDisciplina Then
                     Me.DGAnoDisciplina.CurrentCell = Me.DGAnoDisciplina.Rows(row.Index).Cells(0)
-                    FillListaDominios()
+                    LeaveItem(row.Index)
                 End If
             Next
 
