@@ -102,6 +102,11 @@ Public Class DisciplinasCEF
 
         Renew()
         dg.ReadOnly = Not confp.Gravar
+        btNovaDisciplina.Visible = confp.PCriar
+        btApagarDisciplina.Visible = confp.PApagar
+        btConfigurarAvaliacaoQualitativa.Visible = confp.Gravar
+        btGravar.Visible = confp.Gravar
+        btnConfDiscp.Visible = confp.Gravar
 
         pkCurso = message.PK_Curso
         pkNivelEnsino = message.PK_NivelEnsino
@@ -109,6 +114,8 @@ Public Class DisciplinasCEF
         ' The course director gets edit and save rights whatever confp grants.
         If cursoComDiretor.Any(Function(x) x.IDCurso = pkCurso AndAlso x.IDDiretorDeCurso = _idProfessor) Then
             dg.ReadOnly = False
+            btNovaDisciplina.Visible = True
+            btApagarDisciplina.Visible = True
             btConfigurarAvaliacaoQualitativa.Visible = True
             btGravar.Visible = True
             btnConfDiscp.Visible = True
@@ -155,6 +162,9 @@ Public Class DisciplinasCEF
             ' Enabled only after the grid is filled, so loading does not count as an edit.
             dirtyWarning.SetWarningsToEnableTo(True)
             inicio = False
+        Else
+            dirtyWarning.SetWarningsToEnableTo(True)
+            inicio = False
         End If
 
     End Sub
@@ -172,7 +182,7 @@ Public Class DisciplinasCEF
         Dim icone As Resources.AssemblyResourceHandle = InovarAlunos.EmbeddedResources.MyResources.GetIcon(InovarAlunos.EmbeddedResources.MyResourcesIcons.ImageEditor)
 
         For Each row In sCurriculoNL.DaListaDisciplinasECargaHorariaCEF(pkCurso, _cursoUsaUFCDs)
-            Dim tempos1, tempos2 As Double
+            Dim tempos1 As Double = 0, tempos2 As Double = 0
 
             Dim tooltip1 = ""
             Dim tooltip2 = ""
@@ -379,10 +389,12 @@ Public Class DisciplinasCEF
             Dim row As DataGridViewRow = dg.Rows(rowIndex)
             Dim value = (row.Cells(e.ColumnIndex).Value)
 
-            ' Restores only the hour and period cells of the row, from the Tag.
+            ' Restores the hour and period cells of the row from the Tag, and the order cell
+            ' when it was the one edited.
             If Not IsNumeric(value) Then
                 MyMsg.W("'" & value & "' não é um número.")
                 ColocaValoresOrigem(rowIndex)
+                If columnName = dgtOrdem.Name Then row.Cells(dgtOrdem.Name).Value = CType(row.Tag, DTODisciplinasTurmasCEF).Ordem
                 allowedToValueChanged = True
                 Exit Sub
             End If
