@@ -125,15 +125,18 @@ Public Class DisciplinasVocacional
     ''' course or level clears the screen.
     ''' </summary>
     Public Sub React(ByVal message As Msg.MenuCursoVocacional.ClicouNoCurso) Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoVocacional.ClicouNoCurso).React
-        inicio = True
-        dirtyWarning.SetWarningsToEnableTo(False)
-        dirtyWarning.SetOriginalWarningControlTemplate()
         If message.PK_Curso = 0 OrElse message.PK_NivelEnsino = 0 Then
+            inicio = True
+            dirtyWarning.SetWarningsToEnableTo(False)
+            dirtyWarning.SetOriginalWarningControlTemplate()
             CleanAll()
             Return
         End If
         ' Each message is handled only once by this control.
         If Not message.AlreadyCalledBy(ObjId) Then
+            inicio = True
+            dirtyWarning.SetWarningsToEnableTo(False)
+            dirtyWarning.SetOriginalWarningControlTemplate()
             Dim anos = (New InovarServices.EnsinoBasico.CurriculosServiceNovoLayout).DaListaAnosNivelEnsino(message.PK_NivelEnsino, 0)
             ' Only the first three years get a caption. ComumDesignSheet receives the full count.
             If anos.Count > 0 Then lblAno1.Text = anos(0).Designacao
@@ -149,8 +152,13 @@ Public Class DisciplinasVocacional
             PreencheDGDisciplinas()
             Dim anoLetivo As Integer = oSessao.AnoLectivo.Inteiro
             Dim escola As Integer = ApplicationHelper.GetFromApplication.Escola.ID
-            ' The course director of this course gets the edit buttons even without the access
-            ' rights. This block only ever shows buttons, never hides them.
+            ' The buttons start from the access rights; the course director of this course gets
+            ' the edit buttons even without them.
+            btnAdd.Visible = confp.PCriar
+            btnDel.Visible = confp.PApagar
+            btConfigurarAvaliacaoQualitativa.Visible = confp.Gravar
+            btGravar.Visible = confp.Gravar
+            btnConfDiscp.Visible = confp.Gravar
             If InovarServices.DiretoresDeCurso.GetCursosComDiretor(anoLetivo, escola).Any(Function(x) x.IDCurso = pkCurso AndAlso x.IDDiretorDeCurso = oSessao.User.IDProfessorInicioSessao) Then
                 btnAdd.Visible = True
                 btnDel.Visible = True
@@ -274,8 +282,11 @@ Public Class DisciplinasVocacional
 
             If Not IsNumeric(value) Then
                 MyMsg.W("'" & value & "' não é um número.")
-                ' Only the hour and period cells are restored, not Ordem.
+                ' The hour and period cells are restored, and Ordem when it was the edited cell.
                 ColocaValoresOrigem(e.RowIndex)
+                If e.ColumnIndex = dgtOrdem.Index Then
+                    dr.Cells(dgtOrdem.Index).Value = DG.CurrentTag(Of DTODisciplinaComCargaHoraria)(e.RowIndex).Ordem
+                End If
                 allowedToValueChanged = True
                 Return
             End If
@@ -300,8 +311,9 @@ Public Class DisciplinasVocacional
                 End If
             End If
             PreencheLabelsValoresTotais()
-            ' Editing shows the save button only when the access configuration allows saving.
-            btGravar.Visible = confp.Gravar
+            ' Editing shows the save button when the access configuration allows saving; a button
+            ' already shown stays visible.
+            btGravar.Visible = btGravar.Visible OrElse confp.Gravar
             allowedToValueChanged = True
         End If
     End Sub
@@ -311,7 +323,7 @@ Public Class DisciplinasVocacional
             Return
         End If
         If e.ColumnIndex = dgtchkMostraDisciplina.Index Then
-            btGravar.Visible = confp.Gravar
+            btGravar.Visible = btGravar.Visible OrElse confp.Gravar
         End If
     End Sub
 
