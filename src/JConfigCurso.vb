@@ -80,7 +80,8 @@ Public Class JConfigCurso
                              "",
                             False,
                              "",
-                            False)
+                            False,
+                            MyResources.GetIcon(MyResourcesIcons.Eliminar))
         DG.LastRow.Tag = NewDisciplina
     End Sub
 
