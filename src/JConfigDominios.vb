@@ -92,8 +92,13 @@ Public Class JConfigDominios
             If currentDomino.Pk_DominiosParaCriteriosProfissional > 0 Then
                 sDominio.DeleteDominio(currentDomino.Pk_DominiosParaCriteriosProfissional)
             End If
+            For Each r As Gizmox.WebGUI.Forms.DataGridViewRow In DG.Rows
+                If r.Tag Is currentDomino Then
+                    DG.Rows.Remove(r)
+                    Exit For
+                End If
+            Next
             currentDomino = Nothing
-            DG.Rows.Remove(DG.CurrentRow)
         End If
     End Sub
     Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click

@@ -141,8 +141,8 @@ Public Class JDominios
       sCurriculo.ApagaAreaParametro(cDominio.Pk_AreaParametroCurriculoDisciplina, SessionHelper.GetFromSession.User.Nome, InovarMais.Core.Web.Extensions.UI.General.GetCallerIP(Me))
       ' The domain's criteria are deleted right after the domain itself.
       CriteriosFactory.DeleteCriteriosDoDominio(cDominio.Pk_AreaParametroCurriculoDisciplina)
-      ' The current row is removed, which must be the row whose Tag was stored in cDominio.
-      dg.Rows.Remove(dg.CurrentRow)
+      ' The row whose Tag was stored in cDominio is removed.
+      dg.Rows.Remove(dg.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Tag Is cDominio))
       dg.Update()
 
       btApagarDominio.Enabled = False
