@@ -55,6 +55,7 @@ Public Class JConfigDominiosSybenia
             ' The edit panel is hidden because Apaga clears currentDomino, which BtGravar_Click
             ' reads.
             PAAdicionar.Visible = False
+            currentDomino = DG.CurrentRow.Tag
             MyMsg.YN("Deseja apagar o dominio selecionado?", AddressOf Apaga)
         End If
     End Sub
@@ -62,8 +63,9 @@ Public Class JConfigDominiosSybenia
     Private Sub Apaga()
         If currentDomino IsNot Nothing Then
             sDominio.DeleteDominio(currentDomino.Pk_DominiosParaCriteriosProfissional)
+            lDominios.Remove(currentDomino)
             currentDomino = Nothing
-            ' lDominios still holds the deleted domain until the next reload.
+            ' The deleted domain is taken out of lDominios as well as the grid.
             DG.Rows.Remove(DG.CurrentRow)
         End If
     End Sub
