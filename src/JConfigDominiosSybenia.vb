@@ -40,7 +40,7 @@ Public Class JConfigDominiosSybenia
     End Sub
 
     Private Sub DG_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
-        If DG.CurrentRow IsNot Nothing Then currentDomino = DG.CurrentRow.Tag
+        If DG.CurrentRow IsNot Nothing AndAlso Not PAAdicionar.Visible Then currentDomino = DG.CurrentRow.Tag
     End Sub
 
     Private Sub BtNovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtNovo.Click

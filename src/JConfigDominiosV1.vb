@@ -38,7 +38,7 @@ Public Class JConfigDominiosV1
         dirtyWarning.SetWarningsToEnableTo(True)
     End Sub
     Private Sub DG_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
-        If DG.CurrentRow IsNot Nothing Then
+        If DG.CurrentRow IsNot Nothing AndAlso Not Me.PAAdicionar.Visible Then
             currentDomino = DG.CurrentRow.Tag
         End If
 
@@ -63,9 +63,10 @@ Public Class JConfigDominiosV1
     ''' grid, in that order.
     ''' </summary>
     Private Sub Apaga()
-        If currentDomino IsNot Nothing Then
-            sDominio.DeleteDominio(currentDomino.Pk_Dominios)
-            lDominios.Remove(currentDomino)
+        If DG.CurrentRow IsNot Nothing AndAlso DG.CurrentRow.Tag IsNot Nothing Then
+            Dim dom As Dominio = DG.CurrentRow.Tag
+            sDominio.DeleteDominio(dom.Pk_Dominios)
+            lDominios.Remove(dom)
             currentDomino = Nothing
             DG.Rows.Remove(DG.CurrentRow)
         End If
