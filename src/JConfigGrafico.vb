@@ -61,6 +61,12 @@ Public Class JConfigGrafico
     Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click
         Dim Grupo As New List(Of DTOConfiguracaoGraficos)
         For Each row As DataGridViewRow In DGConfig.Rows
+            If Not IsNumeric(row.Cells(dgtInicio.Name()).Value) OrElse Not IsNumeric(row.Cells(dgtFim.Name()).Value) Then
+                MyMsg.W("Nota inválida!")
+                Return
+            End If
+        Next
+        For Each row As DataGridViewRow In DGConfig.Rows
             ' Tag holds the DTO attached in FillConfigs, and its fields are overwritten here, so
             ' the objects in the list passed to PopulateForm change too. Every row has a Tag
             ' because users cannot add rows.
