@@ -201,7 +201,7 @@ Public Class JConfigHoras
 
     Private Sub DGModulos_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGModulos.CellClick
 
-        If Inicio = True Then
+        If Inicio = True OrElse e.RowIndex < 0 Then
             Return
         End If
 
