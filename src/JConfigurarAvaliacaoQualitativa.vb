@@ -269,7 +269,7 @@ Public Class JConfigurarAvaliacaoQualitativa
             Dim C As String = CStr(row.Cells(dgtOpcoes.Name).Value)
 
             If C IsNot Nothing AndAlso C.Trim <> "" Then
-                Dim c1 = (From opc In C.Split(","c).ToList() Select opc.Trim()).Distinct()
+                Dim c1 = (From opc In C.Split(","c).ToList() Where opc.Trim() <> "" Select opc.Trim()).Distinct()
 
                 lOpcoesToRemove.AddRange(c1.ToList())
             End If
