@@ -105,12 +105,12 @@ Class JConfigurarModulosDisciplinaCEF
         ' the total labels up with the first-year columns.
         If _curso.Fk_NivelEnsino.IsIn({17, 27}) Then '10,11 anoo E
             'padrão:- Nível II - 10.º Ano de Escolaridade; Nível III - 11.º Ano de Escolaridade
+            If dgtHoras2Ano.Visible Then dgtModulo.Width += (dgtHoras2Ano.Width + dgtTempo2Ano.Width)
             dgtHoras2Ano.Visible = False
             dgtTempo2Ano.Visible = False
             lblHorasSegAno.Visible = False
             lblTitulo2Ano.Visible = False
             lblTemposSegAno.Visible = False
-            dgtModulo.Width += (dgtHoras2Ano.Width + dgtTempo2Ano.Width)
         Else
             dgtHoras2Ano.Visible = True
             dgtTempo2Ano.Visible = True
