@@ -377,6 +377,7 @@ Class JConfigurarModulosDisciplinaCEF
         dg.Update()
         _modulos.Remove(m)
         pCargasHorariasAlteradas = True
+        RecalculaCargaHoraria()
     End Sub
 
     Private Sub dg_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dg.CellEndEdit

@@ -209,6 +209,7 @@ Class JConfigurarModulosDisciplinaProfissionalizante
         ser.ApagarModulo(modulo.Pk_MatrizModuloVocacional, SessionHelper.GetFromSession.User.Nome, GetCallerIP())
         dg.Rows.Remove(dg.CurrentRow)
         dg.Update()
+        RecalculaCargaHoraria()
         ' The flag is set because the deletion is already stored, even if the popup is then closed
         ' without saving.
         pCargasHorariasAlteradas = True
