@@ -44,6 +44,7 @@ Partial Public Class JCopyCategoriaEDificuldades
     Private Sub PreencheCursosOrigem()
         vm.SetAno(CInt(cmbAnoLetivo.SelectedValue))
         cmbCursos.SetDataSource(vm.GetCursosDoAno(), "Key", "Value")
+        RemoveHandler cmbCursos.SelectedValueChanged, AddressOf PreencheDisciplinasCurso
         AddHandler cmbCursos.SelectedValueChanged, AddressOf PreencheDisciplinasCurso
     End Sub
 

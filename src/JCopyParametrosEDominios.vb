@@ -44,13 +44,12 @@ Public Class JCopyParametrosEDominios
         ' Attached after binding, so the source course list is refreshed only when the user
         ' changes the year.
         AddHandler cmbAnoLetivo.SelectedValueChanged, Sub(a, b) PreencheCursosOrigem()
+        AddHandler cmbCursos.SelectedValueChanged, Sub(a, b) PreencheDisciplinasCurso()
     End Sub
 
     Private Sub PreencheCursosOrigem()
         vm.SetAno(cmbAnoLetivo.SelectedValue)
         cmbCursos.SetDataSource(vm.GetCursos(False), "Key", "Value")
-
-        AddHandler cmbCursos.SelectedValueChanged, Sub(a, b) PreencheDisciplinasCurso()
 
     End Sub
 
