@@ -74,7 +74,7 @@ Partial Class JCriarUFCDProfissional_Escolher
         Me.DGUfcd.RowsDefaultCellStyle = DataGridViewCellStyle10
         Me.DGUfcd.RowTemplate.DefaultCellStyle.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
         Me.DGUfcd.ScrollBars = Gizmox.WebGUI.Forms.ScrollBars.Vertical
-        Me.DGUfcd.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullColumnSelect
+        Me.DGUfcd.SelectionMode = Gizmox.WebGUI.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGUfcd.Size = New System.Drawing.Size(702, 242)
         Me.DGUfcd.TabIndex = 3
         Me.DGUfcd.UseInternalPaging = False
