@@ -43,7 +43,7 @@ Public Class JCriarUFCDProfissional_Escolher
 
             End If
         Catch ex As Exception
-
+            MyMsg.W(ex.Message)
         End Try
     End Sub
 
