@@ -81,5 +81,6 @@ Public Class JDisciplinaPicker
 
     Private Sub ckbMostrarTodas_CheckedChanged(sender As Object, e As EventArgs) Handles ckbMostrarTodas.CheckedChanged
         PreencheDG()
+        txtPesquisa_TextChanged(txtPesquisa, EventArgs.Empty)
     End Sub
 End Class
