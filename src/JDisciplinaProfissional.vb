@@ -702,7 +702,10 @@ Public Class JDisciplinaProfissional
         ' Runs after the user has confirmed any grade deletions but before anything is written.
         ' Returning True cancels the save without persisting the grid.
         NaoGravar = VerificaModulosComProfessores(l1AnoHorasAfetadas, l2AnoHorasAfetadas, l3AnoHorasAfetadas)
-        If NaoGravar Then Exit Sub
+        If NaoGravar Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         ServicoModulo.GravaModulosDisciplinaDisponivel(ListaAGravar, Utils.ConstroiNomeUtilizadorParaLOGS(Me.GetCallerIP))
 
