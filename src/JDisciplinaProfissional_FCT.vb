@@ -259,6 +259,9 @@ Public Class JDisciplinaProfissional_FCT
 
         ' PopulateForm also reloads the form after InserirUFCD, so the grid is emptied first.
         UiExtensions.Clear(DGRegistoModulos)
+        LPKsDistribInicial1Ano.Clear()
+        LPKsDistribInicial2Ano.Clear()
+        LPKsDistribInicial3Ano.Clear()
         Me.Cursor = Cursors.WaitCursor
 
         ' Disabled while the grid is filled so loading does not mark the form dirty; re-enabled at
@@ -928,7 +931,7 @@ Public Class JDisciplinaProfissional_FCT
         Next
 
         ' verificar modulo com professores
-        If VerificaModulosComProfessores(ListaDistribX1, ListaDistribX2, ListaDistribX3) = True Then Exit Sub
+        If VerificaModulosComProfessores(ListaDistribX1, ListaDistribX2, ListaDistribX3) = True Then Me.Cursor = Cursors.Default : Exit Sub
 
         ' Modules are written before the weights, and the weights are written before the log.
         ServicoModulo.GravaModulosDisciplinaDisponivel(ListaModulos, NomeUtilizadorParaLOGS)
