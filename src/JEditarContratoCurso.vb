@@ -73,7 +73,7 @@ Public Class JEditarContratoCurso
         Cursor = Cursors.WaitCursor
 
         Dim contrato As DTOContratoCursoCEF = DGContrato.Rows(e.RowIndex).Tag
-        ' This key is what both the save and the delete pass to the service.
+        ' This key is what the save passes to the service.
         pkClausula = contrato.PK_CursoContratoFormacao
         txtClausula.Text = contrato.Clausula
         txtTitulo.Text = contrato.TituloClausula
@@ -98,9 +98,11 @@ Public Class JEditarContratoCurso
 
     Private Sub ApagaClausula()
         Cursor = Cursors.WaitCursor
-        scnl.ApagaClausulaContratoCurso(pkClausula)
+        Dim linha = DGContrato.CurrentRow
+        Dim contrato As DTOContratoCursoCEF = linha.Tag
+        scnl.ApagaClausulaContratoCurso(contrato.PK_CursoContratoFormacao)
         ' Only the current row is removed; the grid is not reloaded.
-        DGContrato.Rows.Remove(DGContrato.CurrentRow)
+        DGContrato.Rows.Remove(linha)
         DGContrato.Update()
         Cursor = Cursors.Default
     End Sub
