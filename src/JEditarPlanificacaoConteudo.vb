@@ -106,7 +106,7 @@ Public Class JEditarPlanificacaoConteudo
     Private Function BadDataOn() As Boolean
         Dim erros As New Dictionary(Of String, Boolean)
         erros("Falta indicar o número de ordem") = nudNumOrdem.Value <= 0
-        erros("Número de ordem já em uso") = _conteudo.PK_PlanificacaoConteudos = 0 AndAlso _conteudo.NumeroOrdem <> nudNumOrdem.Value AndAlso _numerosExistentes.Contains(Convert.ToInt32(nudNumOrdem.Value))
+        erros("Número de ordem já em uso") = _conteudo.NumeroOrdem <> nudNumOrdem.Value AndAlso _numerosExistentes.Contains(Convert.ToInt32(nudNumOrdem.Value))
         erros("Falta preencher o conteúdo programático") = String.IsNullOrWhiteSpace(cmbConteudo.Text)
         erros("Falta definir o número de unidades letivas") = nudTotalSumarios.Value <= 0
         If Not erros.Any(Function(x) x.Value) Then
