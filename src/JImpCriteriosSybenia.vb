@@ -32,13 +32,21 @@ Public Class JImpCriteriosSybenia
     Private Sub btModelo_Click(sender As Object, e As EventArgs) Handles btModelo.Click
 
         ' IsNumeric also accepts fractional values, which CInt rounds, and values beyond Integer
-        ' range, which make CInt throw. Zero and negatives also pass.
+        ' range, which are rejected below. Zero and negatives also pass.
         If Not IsNumeric(txtNumObj.Text) Then
             MyMsg.W("O numero tem que ser numerico.")
             Exit Sub
         End If
 
-        Dim dtModelo = ImportacaoCriteriosSybenia.GetStructure(myLDisciplinas, myOfertaCurso, myCkbPauta, SessionHelper.GetFromSession().AnoLectivoProfissional.AnoLectivoInteiro, CInt(txtNumObj.Text))
+        Dim numObj As Integer
+        Try
+            numObj = CInt(txtNumObj.Text)
+        Catch ex As OverflowException
+            MyMsg.W("O numero é demasiado grande.")
+            Exit Sub
+        End Try
+
+        Dim dtModelo = ImportacaoCriteriosSybenia.GetStructure(myLDisciplinas, myOfertaCurso, myCkbPauta, SessionHelper.GetFromSession().AnoLectivoProfissional.AnoLectivoInteiro, numObj)
 
         Me.SendFile(dtModelo.ExportToNewXLSXByteArrayExcel(False, ""), "modelo.xlsx", DownloadContentType.EXCEL)
     End Sub
