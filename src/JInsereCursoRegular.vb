@@ -91,12 +91,15 @@ Public Class JInsereCursoRegular
                 cmbCurso.SelectedValue = pkCursoOficialCorrespondente
             ElseIf CursoArtisticoHelper.isArtistico(currCurso.Codigo_Interno) Then
                 ' Artistic courses added in PreencheCurso have no official course to match, so
-                ' they are found by internal code and selected by their position in
-                ' lCursosFiltrada.
+                ' they are found by internal code and the combo row holding that code is
+                ' selected (the combo's table is sorted, so a list position would not match).
                 Dim x = lCursosFiltrada.Find(Function(y) y.Codigo_Interno = currCurso.Codigo_Interno)
 
                 If x IsNot Nothing Then
-                    cmbCurso.SelectedIndex = lCursosFiltrada.IndexOf(x)
+                    For i = 0 To lCursosFiltrada.Count - 1
+                        cmbCurso.SelectedIndex = i
+                        If cmbCurso.GetSelectedItem(Of Integer)("CodInterno", 0) = x.Codigo_Interno Then Exit For
+                    Next
                 End If
             End If
         End If
