@@ -252,7 +252,7 @@ Public Class JInsereDisciplinas
             ' Matching ignores case, and accents through StripAccents. An empty or blank search
             ' lists every subject.
             Dim pesquisa As String = Trim(Me.txtProcurar.Text)
-            If pesquisa = "" OrElse UCase(myModel.NomeExtenso.StripAccents).Contains(UCase(Me.txtProcurar.Text).StripAccents) Then
+            If pesquisa = "" OrElse UCase(myModel.NomeExtenso.StripAccents).Contains(UCase(pesquisa).StripAccents) Then
                 newRow = dt.NewRow
                 ' The key pairs the subject with its option group, for example 12#0 or 12#3. This
                 ' lets one subject appear once per option group.
@@ -319,6 +319,8 @@ Public Class JInsereDisciplinas
         s.ApagaDisciplinaInseridaPelaEscola(idDisciplina, _
                                             SessionHelper.GetFromSession.User.Nome, Extensions.UI.General.GetCallerIP(Me))
 
+
+        Me._ListaDisciplinas.RemoveAll(Function(m) m.PK_Disciplina = idDisciplina)
 
         Dim dt As DataTable = lstDisciplinas.DataSource
         ' This removes all rows for the subject, across every option group.
