@@ -290,7 +290,11 @@ Public Class JInsereDisciplinas
 
     Private Sub lstDisciplinas_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstDisciplinas.DoubleClick
         Dim f As New JInsereNovaDisciplina
-        AddHandler f.AlteracaoEmDisciplinas, AddressOf AlteraDisciplina
+        If lstDisciplinas.SelectedValue Is Nothing Then
+            AddHandler f.AlteracaoEmDisciplinas, AddressOf AdicionaDisciplina
+        Else
+            AddHandler f.AlteracaoEmDisciplinas, AddressOf AlteraDisciplina
+        End If
         f.PopulateForm(lstDisciplinas.GetSelectedItem(Of Integer)("PK_Disciplina", 0))
         f.ShowDialog()
     End Sub

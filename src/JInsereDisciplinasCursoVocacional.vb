@@ -197,7 +197,11 @@ Public Class JInsereDisciplinasCursoVocacional
 
     Private Sub lstDisciplinas_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstDisciplinas.DoubleClick
         Using frm = New JInsereNovaDisciplina
-            AddHandler frm.AlteracaoEmDisciplinas, AddressOf AlteraDisciplina
+            If lstDisciplinas.SelectedValue Is Nothing Then
+                AddHandler frm.AlteracaoEmDisciplinas, AddressOf AdicionaDisciplina
+            Else
+                AddHandler frm.AlteracaoEmDisciplinas, AddressOf AlteraDisciplina
+            End If
             frm.PopulateForm(lstDisciplinas.SelectedValue)
             frm.ShowDialog()
         End Using
