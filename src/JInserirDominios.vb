@@ -52,10 +52,15 @@ Public Class JInserirDominios
             Exit Sub
         End If
 
+        Dim ordem As Integer
+        If Not Integer.TryParse(txtOrdem.Text, ordem) Then
+            MyMsg.W("A ordem tem de ser um número inteiro.")
+            Exit Sub
+        End If
         dto.Codigo = txtCodigo.Text
         dto.AbreviaturaArea = txtAbreviatura.Text
         dto.DescricaoArea = txtDominio.Text
-        dto.OrdemArea = txtOrdem.Text
+        dto.OrdemArea = ordem
 
         dto = sCurriculo.GravaAreaParametro(ApplicationHelper.GetFromApplication.Escola.ID, dto, SessionHelper.GetFromSession().User.Nome, Me.GetCallerIP())
         Me.Close()

@@ -71,9 +71,14 @@ Public Class JInserirParametros
             MyMsg.W("Não podem existir parametros vazios.")
             Return
         End If
+        Dim ordem As Integer
+        If Not Integer.TryParse(Me.txtOrdem.Text, ordem) Then
+            MyMsg.W("A ordem tem de ser um número inteiro.")
+            Return
+        End If
         Me.dto.Parametro = Me.txtParametro.Text
         Me.dto.FK_AreaParametroCurriculoDisciplina = CInt(Me.cbxDominio.SelectedValue)
-        Me.dto.OrdemParametro = CInt(Me.txtOrdem.Text)
+        Me.dto.OrdemParametro = ordem
 
         Dim sParametros = New InovarServices.EnsinoBasico.ParametroAvaliacao.ParametroAvaliacaoService
         ' The DTO returned by the save replaces the local one, so the event passes on the stored
