@@ -41,7 +41,7 @@ Public Class JInserirPesosPro
     End Sub
 
     Public Sub SetDecimal()
-        DecimalValores = False
+        DecimalValores = True
     End Sub
 
 
