@@ -40,7 +40,8 @@ Public Class JMatricula9128
         If Not String.IsNullOrEmpty(txtProcesso.Text) Then
             ' Clearing the box raises TextChanged again with empty text, which only clears the
             ' grid.
-            If IsNumeric(txtProcesso.Text) = False Then txtProcesso.Text = "" : Exit Sub
+            Dim n As Integer
+            If Integer.TryParse(txtProcesso.Text, n) = False Then txtProcesso.Text = "" : Exit Sub
 
             'Ir buscar o aluno
             Dim a = (New InovarServices.GLOBAL_.AlunoService) _
@@ -370,9 +371,11 @@ Public Class JMatricula9128
         currentDisciplina = d
 
         ' X, CC and M are exclusive in the grid. Ticking one clears the other two in all three
-        ' year blocks. Only the ticked flag is written to the DTO here.
+        ' year blocks. The ticked flag is written to the DTO and the other two are cleared there.
         If e.ColumnIndex.IsIn(dgtX10.Index, dgtX11.Index, dgtX12.Index) Then
             d.X = CBool(DG.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+            d.CC = False
+            d.M = False
             DG.Rows(e.RowIndex).Cells(dgtCC10.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtCC11.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtCC12.Index).Value = False
@@ -383,6 +386,8 @@ Public Class JMatricula9128
 
         If e.ColumnIndex.IsIn(dgtCC10.Index, dgtCC11.Index, dgtCC12.Index) Then
             d.CC = CBool(DG.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+            d.X = False
+            d.M = False
             DG.Rows(e.RowIndex).Cells(dgtX10.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtX11.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtX12.Index).Value = False
@@ -393,6 +398,8 @@ Public Class JMatricula9128
 
         If e.ColumnIndex.IsIn(dgtMelhoria10.Index, dgtMelhoria11.Index, dgtMelhoria12.Index) Then
             d.M = CBool(DG.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+            d.X = False
+            d.CC = False
             DG.Rows(e.RowIndex).Cells(dgtX10.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtX11.Index).Value = False
             DG.Rows(e.RowIndex).Cells(dgtX12.Index).Value = False
