@@ -140,10 +140,10 @@ Public Class JModulosConcluidosProfissional
 
                 ' Saving expects the dash form that CellValidated produces from plain digits.
                 If Not strDataConclusao.Contains("-") Then
-                    Exit Sub
+                    Continue For
                 End If
 
-                If Len(strDataConclusao) < 8 Then Exit Sub
+                If Len(strDataConclusao) < 8 Then Continue For
 
                 Dim dataFinal As String = strDataConclusao
 
