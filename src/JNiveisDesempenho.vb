@@ -41,7 +41,7 @@ Public Class JNiveisDesempenho
 
         ' Names are compared uppercased and without accents, so "Médio" and "medio" count as
         ' duplicates and nothing is saved.
-        If lst.Count <> lst.Select(Function(x) x.Nivel.ToUpper.StripAccents).Distinct.Count Then
+        If lst.Count <> lst.Select(Function(x) If(x.Nivel, "").ToUpper.StripAccents).Distinct.Count Then
             MyMsg.W("Existe níveis de desempenho repetidos.")
             Exit Sub
         End If
