@@ -43,13 +43,19 @@ Public Class JSelecionarDatasDoisSemestre
     End Sub
 
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
-        ' Both labels must hold text CDate can parse. It uses the current culture, the same one
-        ' ToShortDateString wrote with.
-        RaiseEvent EscolheuDatas(CDate(lblDataInicio.Text), CDate(lblDataFim.Text), periodo)
+        ' A label whose text cannot be parsed as a date is reported as empty. Parsing uses the
+        ' current culture, the same one ToShortDateString wrote with.
+        RaiseEvent EscolheuDatas(LerData(lblDataInicio.Text), LerData(lblDataFim.Text), periodo)
         Me.Close()
         ' The form is closed and disposed after reporting, so each pick needs a new instance.
         Me.Dispose()
     End Sub
+
+    Private Function LerData(texto As String) As Date?
+        Dim d As Date
+        If Date.TryParse(texto, d) Then Return d
+        Return Nothing
+    End Function
 
     Private Function ValidaAoMudarData(data As Date) As String
         Dim datasLimits = {SessionHelper.GetFromSession().AnoLectivo.Inicio1PGlobal,

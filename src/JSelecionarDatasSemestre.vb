@@ -8,7 +8,7 @@ Public Class JSelecionarDatasSemestre
     Inherits InovarMais.Core.Web.FormBase
 
     ''' <summary>
-    ''' Raised with both dates set on save, or both Nothing when the interval is reset.
+    ''' Raised on save with each date, Nothing for one not chosen; both Nothing when the interval is reset.
     ''' </summary>
     Public Event EscolheuDatas(inicio As Date?, fim As Date?)
 
@@ -86,10 +86,16 @@ Public Class JSelecionarDatasSemestre
     Private Sub btnGravar_Click(sender As Object, e As EventArgs) Handles btnGravar.Click
         ' The form is closed and disposed right after the event, so subscribers must read the
         ' dates inside their handler.
-        RaiseEvent EscolheuDatas(CDate(lblDataInicio.Text), CDate(lblDataFim.Text))
+        RaiseEvent EscolheuDatas(LerData(lblDataInicio.Text), LerData(lblDataFim.Text))
         Me.Close()
         Me.Dispose()
     End Sub
+
+    Private Function LerData(texto As String) As Date?
+        Dim d As Date
+        If Date.TryParse(texto, d) Then Return d
+        Return Nothing
+    End Function
 
 #End Region
 
