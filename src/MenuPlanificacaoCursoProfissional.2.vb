@@ -271,7 +271,7 @@ Partial Public Class MenuPlanificacaoCursoProfissional
 
         ' Every control in the panel is cast to ListaDisciplina, so nothing else may be added to
         ' it.
-        For Each item As ListaDisciplina In Me.flpListaDisciplinas.Controls
+        For Each item As ListaDisciplina In Me.flpListaDisciplinas.Controls.Cast(Of ListaDisciplina)().ToList()
             item.Dispose()
         Next
 
