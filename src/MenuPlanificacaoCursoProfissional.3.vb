@@ -216,7 +216,7 @@ Partial Public Class MenuPlanificacaoCursoProfissional
             ' Value 0 is a scenario not yet saved. Its subject controls are disposed and removed
             ' before the picker opens, so the new scenario starts empty.
             If CInt(cmbPlanificacao.SelectedValue) = 0 AndAlso cmbPlanificacao.Visible = True Then
-                For Each c As ListaDisciplina In Me.flpListaDisciplinas.Controls
+                For Each c As ListaDisciplina In Me.flpListaDisciplinas.Controls.Cast(Of ListaDisciplina)().ToList()
                     c.Dispose()
                 Next
 
