@@ -817,7 +817,7 @@ Partial Public Class Parametros
         lblCurriculo.Text = textNomeCurso
         Me.btConfigurarDominios.Enabled = enableConfigurarDominios
         If limparCtrlSecundario Then
-            For Each ctrl As Gizmox.WebGUI.Forms.Control In PASuport.Controls
+            For Each ctrl As Gizmox.WebGUI.Forms.Control In PASuport.Controls.Cast(Of Gizmox.WebGUI.Forms.Control)().ToList()
                 If ctrl.Name = "ParametrosSecundario" Then
                     PASuport.Controls.Remove(ctrl)
                 End If
