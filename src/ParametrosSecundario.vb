@@ -396,20 +396,17 @@ Public Class ParametrosSecundario
     ''' </summary>
     Private Function ParametrosRepetidos() As Boolean
         Dim Sairrepetido As Boolean = False
-        Dim dicParas As New Dictionary(Of String, Integer)
+        Dim dicParas As New Dictionary(Of Tuple(Of String, Integer), Integer)
         For Each row As Gizmox.WebGUI.Forms.DataGridViewRow In DGParametrosPorDisciplina.Rows
             Dim sNome As String = Trim(row.Cells(Me.dgtParametro.Name).Value)
             Dim idDomin As Integer = row.Cells(Me.dgtcmbDominio.Name).Value
+            Dim chave = Tuple.Create(sNome, idDomin)
 
-            If dicParas.ContainsKey(sNome) Then
-                If dicParas(sNome) <> idDomin Then
-                    Exit For
-                Else
-                    Sairrepetido = True
-                    Exit For
-                End If
+            If dicParas.ContainsKey(chave) Then
+                Sairrepetido = True
+                Exit For
             Else
-                dicParas(sNome) = idDomin
+                dicParas(chave) = idDomin
             End If
 
         Next
