@@ -254,7 +254,7 @@ Public Class PlanificacaoConteudosTests
         Dim escrita = v.PlanificacaoDisciplina.Last()
         Dim repetido = Novo(v, 1, "Leitura", 2)
         v.EditaItem(escrita, repetido)
-        Assert.Equal("Há números de ordem repetidos!" & Environment.NewLine & "Há conteúdos/sub-conteúdos duplicados!", v.Gravar("admin", ""))
+        Assert.Equal("Há números de ordem repetidos!" & Environment.NewLine & "Há conteúdos/sub-conteúdos duplicados!" & Environment.NewLine, v.Gravar("admin", ""))
         Assert.Equal({"1|Leitura||2", "2|Escrita||2"}, Guardado())
 
         v = VM()

@@ -260,12 +260,13 @@ Namespace ViewModels
         Public Function RemoveItem(conteudo As DTOPlanificacaoConteudos) As Boolean
             If IsNothing(conteudo) Then Return False
 
-            ' An item with key 0 has no stored row yet. It is matched by NumeroOrdem among unsaved
-            ' items and dropped without being queued for deletion. The number-uniqueness check
-            ' when adding keeps that match to one item.
+            ' An item with key 0 has no stored row yet. It is matched as the same instance first,
+            ' otherwise by NumeroOrdem among unsaved items, and dropped without being queued for
+            ' deletion. The instance match keeps the requested item when numbers repeat.
             If conteudo.PK_PlanificacaoConteudos = 0 Then
-                Dim dtoTmp = _planificacaoDisciplina.FirstOrDefault(Function(x) x.NumeroOrdem = conteudo.NumeroOrdem AndAlso
-                                                                               x.PK_PlanificacaoConteudos = 0)
+                Dim dtoTmp = If(_planificacaoDisciplina.FirstOrDefault(Function(x) x Is conteudo),
+                                _planificacaoDisciplina.FirstOrDefault(Function(x) x.NumeroOrdem = conteudo.NumeroOrdem AndAlso
+                                                                               x.PK_PlanificacaoConteudos = 0))
 
                 If IsNothing(dtoTmp) Then Return False
 
@@ -403,7 +404,7 @@ Namespace ViewModels
 
             'validar se está repetido
             If _planificacaoDisciplina.GroupBy(Function(x) x.GetConteudoSubConteudo).Any(Function(x) x.Count > 1) Then
-                resultado &= "Há conteúdos/sub-conteúdos duplicados!"
+                resultado &= "Há conteúdos/sub-conteúdos duplicados!" & Environment.NewLine
             End If
 
             ' Each item must carry exactly this view model's context, or it would be saved under
@@ -475,7 +476,8 @@ Namespace ViewModels
 
         ''' <summary>
         ''' Returns -1 if the plan has edits, items or queued deletions, so existing work is never
-        ''' overwritten. Returns 0 if the previous year has no plan. Otherwise it returns the item
+        ''' overwritten, or if saving the copy fails, leaving the copied items unsaved and dirty.
+        ''' Returns 0 if the previous year has no plan. Otherwise it returns the item
         ''' count after saving. The source year is _anoLectivo - 1, so year 5 copies from year 4.
         ''' </summary>
         Public Function CopiaDoAnoLectivoPassado(Utilizador As String, IP As String) As Integer
@@ -506,9 +508,14 @@ Namespace ViewModels
                     _planificacaoDisciplina.Add(dtoClone)
                 Next
 
-                ' The result of Gravar is ignored. If validation or the save fails, the copied
-                ' items stay in memory and their count is still returned.
-                Call Gravar(Utilizador, IP)
+                ' If validation or the save fails, the copied items stay in memory marked as
+                ' unsaved and -1 is returned.
+                Dim erroGravar As String = Gravar(Utilizador, IP)
+
+                If Not String.IsNullOrWhiteSpace(erroGravar) Then
+                    _inEditMode = True
+                    Return -1
+                End If
 
                 Return _planificacaoDisciplina.Count
             End If
