@@ -151,10 +151,26 @@ Public Class CriteriosPeriodoTests
         Dim d = Dominio(ecra, "Conhecimentos")
         ClicaCelula(Ctl(Of SWF.DataGridView)(d, "DGInstrumentosDeAvaliacao"), "dgcApagar", 0)
         Mensagem("Deseja remover o instrumento de avaliação selecionado?", Gizmox.WebGUI.Forms.DialogResult.Yes)
+        ' The period totals leave the removed instrument out at once.
+        Assert.Equal("40% (24,00%)", Ctl(Of SWF.Label)(d, "lblSumPeriodoUm").Text)
         Clica(ecra, "btnGuardar")
         Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
         Assert.Equal("Trabalho", Valor("SELECT group_concat(Instrumento) FROM InstrumentosCriteriosSemestre"))
         Assert.Equal("1", Valor("SELECT COUNT(*) FROM LogCurriculo WHERE Accao = 'CRITERIOS: REMOVEU INSTRUMENTO' AND Descricao LIKE '%Português » Conhecimentos: 101 Teste'"))
+    End Sub
+
+    <Fact>
+    Public Sub OPesoDoDominioRedesenhaOsTotaisDosPeriodosEUmaCaixaVaziaNaoOMuda()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim ecra = Abre()
+        Dim d = Configura(ecra)
+        PesoDominio(d, "50")
+        Assert.Equal("100% (50,00%)", Ctl(Of SWF.Label)(d, "lblSumPeriodoUm").Text)
+        ' Clearing the box changes nothing: the domain keeps 50.
+        PesoDominio(d, "")
+        Assert.Equal("100% (50,00%)", Ctl(Of SWF.Label)(d, "lblSumPeriodoUm").Text)
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("50", Valor("SELECT CAST(Peso AS INTEGER) FROM DominiosCriteriosSemestre WHERE IDDominio = 1"))
     End Sub
 
     <Fact>

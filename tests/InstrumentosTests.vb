@@ -181,14 +181,32 @@ Public Class InstrumentosTests
     End Sub
 
     <Fact>
+    Public Sub MudarSoAsMaiusculasDoProprioNomeNaoERepetido()
+        Ambiente.Novo()
+        Cursos()
+        Instrumento(2026, "Questionário", 2)
+        Sessao()
+        Dim caixa = Nome(Linha(Separador(), "Questionário"))
+        caixa.Text = "questionário"
+        Assert.Equal("questionário", caixa.Text)
+        Assert.Empty(Mensagens())
+    End Sub
+
+    <Fact>
     Public Sub ApagarDepoisDeConfirmar()
         Ambiente.Novo()
         Cursos()
         Dim codigo = Instrumento(2026, "Questionário", 2, 5)
+        Dim ficha = Instrumento(2026, "Ficha", 2)
         Sessao()
         Dim ecra = Separador()
+        Nome(Linha(ecra, "Ficha")).Text = "Ficha oral"
         Controlo(Of SWF.Button)(Linha(ecra, "Questionário"), 3).PerformClick()
         Assert.Equal("Deseja apagar o instrumento selecionado ? ", Responde(Gizmox.WebGUI.Forms.DialogResult.Yes))
+
+        ' Only the deleted row leaves: the name typed in another row stays on screen, not yet saved.
+        Assert.Contains("Ficha oral", Linhas(ecra).Select(Function(l) Nome(l).Text))
+        Assert.Equal("Ficha:2", Guardado(ficha))
 
         Assert.Equal(0, CInt(BaseDados.Escalar("SELECT COUNT(*) FROM InstrumentoAvaliacao WHERE CodigoInstrumento = @p0", codigo)))
         Assert.Equal(0, CInt(BaseDados.Escalar("SELECT COUNT(*) FROM InstrumentoAvaliacaoNivel WHERE FK_Instrumento = @p0", codigo)))
