@@ -162,7 +162,7 @@ Public Class ParametrosTests
         Sql("INSERT INTO Turma (FK_Escola, FK_Curso, AnoLectivo, Nome) VALUES (1, 3, 2026, '10A')")
         Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, Ordem) VALUES (4, 3, 901, 1)")
         Sql("INSERT INTO CorrespondenciaTipoDisciplinasSecundario (FK_MatrizCurricular, FK_TipoDisciplina) VALUES (4, 36)")
-        Sql("INSERT INTO AreaParametroCurriculoDisciplina (PK_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo) VALUES (5, 1, 5, 2026, 'ESC')")
+        Sql("INSERT INTO AreaParametroCurriculoDisciplina (PK_AreaParametroCurriculoDisciplina, FK_Escola, FK_NivelEnsino, AnoLectivo, Codigo) VALUES (5, 1, 5, 2026, 'ESC'), (6, 1, 5, 2026, 'ORA')")
         Dim p = Ecra("DL 57", 1)
         Dim s = Procura(Of ParametrosSecundario)(p)
         Assert.True(s.Visible)
@@ -176,6 +176,16 @@ Public Class ParametrosTests
             "SELECT Parametro || '|' || FK_Disciplina || '|' || FK_GrupoOpcaoDisciplinar || '|' || FK_TipoDisciplina || '|' || FK_Area || '|' || " &
             "(SELECT GROUP_CONCAT(FK_NomeAnoEscolar) FROM ParametroAvaliacaoAno WHERE Disponivel = 1) FROM ParametroAvaliacao WHERE Secundario = 1 AND AnoLectivo = 2026")))
         Assert.Equal({"Relatórios|5|True|False|True"}, Linhas(dg, "dgtParametro", "dgtcmbDominio", "dgt10", "dgt11", "dgt12"))
+
+        ' One name in two domains is allowed, but it doesn't hide a later true repeat.
+        For Each par In {("Oral", 5), ("Oral", 6), ("Relatórios", 5)}
+            Clica(s, "btNovoParametro")
+            Escreve(dg, "dgtParametro", dg.Rows.Count - 1, par.Item1)
+            Escreve(dg, "dgtcmbDominio", dg.Rows.Count - 1, par.Item2)
+        Next
+        Clica(s, "btGravarParametro")
+        Assert.Equal("Existem registos iguais.", Responde())
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM ParametroAvaliacao"))
     End Sub
 
     <Fact>
@@ -270,6 +280,12 @@ Public Class ParametrosTests
         Clica(p, "btConfigurarDominios")
         Dim j = Janela(Of JConfigDominios)()
         Dim dd = Ctl(Of SWF.DataGridView)(j, "DG")
+        ' Saved row clicked, then new, then delete: the new one goes, the saved one stays.
+        ClicaCelula(dd, "dgtDesignacao", 0)
+        Clica(j, "BtNovo")
+        Clica(j, "BtApagar")
+        Assert.Equal("Deseja apagar o dominio selecionado?", Responde())
+        Assert.Equal({"Conhecimentos"}, Linhas(dd, "dgtDesignacao"))
         Clica(j, "BtNovo")
         Escreve(dd, "dgtOrdem", 1, 2)
         Escreve(dd, "dgtAbrev", 1, "A")

@@ -195,6 +195,10 @@ Public Class ProfissionalAdminTests
         Edita(Ctl(Of SWF.DataGridView)(g, "DGConfig"), 0, "dgtFim", 21)
         Mensagem("Nota inválida!")
         Assert.Equal("", Grelha(g, "DGConfig", 2)(0))
+        ' Saving with that cleared score warns again and keeps the dialog open.
+        Clica(g, "BtGravar")
+        Mensagem("Nota inválida!")
+        Assert.True(Aberta(Of JConfigGrafico)())
 
         Clica(p, "btConfigAvaQualitativa")
         Dim q = Janela(Of JConfigurarAvaliacaoQualitativa)()

@@ -181,7 +181,10 @@ Public Class ProfissionalTests
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGRegistoModulos")
         Edita(dg, 1, "dgtDataConclusao", "30062025")
         Assert.Equal("30-06-2025", CStr(dg.Rows(1).Cells("dgtDataConclusao").Value))
+        ' Seven digits are left undashed: that row alone is left out, the others are saved.
+        Edita(dg, 0, "dgtDataConclusao", "3062025")
         Clica(j, "BtGravar")
+        Assert.False(Aberta(Of JModulosConcluidosProfissional)())
 
         Clica(Modulos("Português"), "btModulosConcluidos")
         Assert.Equal({"P1|", "P2|30-06-2025"}, Grelha(Janela(Of JModulosConcluidosProfissional)(), "DGRegistoModulos", 0, 2))
