@@ -120,6 +120,26 @@ Public Class CriteriosSemestresTests
                                           "WHERE p.Periodo <= 2 GROUP BY p.FK_InstrumentoCriterio ORDER BY p.FK_InstrumentoCriterio)"))
     End Sub
 
+    <Fact>
+    Public Sub UmInstrumentoGravadoSoComPesoNoPrimeiroSemestreRecebePesoNoSegundoEOSeguinteVoltaAoPrimeiro()
+        Ambiente.Novo() : Curso()
+        Dim org = CInt(Valor("SELECT PK_Organizacao FROM Organizacao WHERE AnoLectivo = 2026"))
+        Dim criterio = InovarServices.Semestres.Criterios.Service.Get(1, 2026, org, AppItem.DesempenhoREF).First(Function(x) x.IDDisciplina = 101)
+        Dim conhecimentos = criterio.Dominios.First(Function(x) x.Dominio = "Conhecimentos")
+        conhecimentos.Peso = 100
+        conhecimentos.Instrumentos.Add(New InovarDal.IdentOrmModel.CriteriosSemestre.InstrumentosCriteriosSemestre With {.AnoLetivo = 2026, .Instrumento = "Teste",
+            .CodigoIntrumento = Valor("SELECT CodigoInstrumento FROM InstrumentoAvaliacao WHERE AnoLectivo = 2026 AND Nome = 'Teste'"),
+            .Pesos = {New InovarDal.IdentOrmModel.CriteriosSemestre.PesoIntrumentoPeridoSemestre With {.Periodo = 1, .Peso = 100}}.ToList()})
+        InovarServices.Semestres.Criterios.Service.Save({criterio}, "admin")
+        Sessao()
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Dim dg = Ctl(Of SWF.DataGridView)(Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos"), "DGInstrumentosDeAvaliacao")
+        Pesos(dg, 0, "dgt2P", "100", "40")
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("1:40 2:100", Valor("SELECT group_concat(Periodo || ':' || printf('%g', Peso), ' ') FROM (SELECT * FROM PesoInstrumentoCriterioSemestre ORDER BY Periodo)"))
+        Mensagem("Há dominios para os quais não foram esgotados os 100% da avaliação")
+    End Sub
+
     ''' <summary>Português's criteria: Conhecimentos 100% with Teste, 100% of the domain in each semester.</summary>
     Private Shared Function CriteriosDePortugues() As CriteriosSemestres
         Dim ecra = Abre(Of CriteriosSemestres)()
@@ -225,9 +245,9 @@ Public Class CriteriosSemestresTests
         Assert.Equal("Trabalho", Valor("SELECT i.Instrumento FROM InstrumentosCriteriosSemestre i JOIN InstrumentoAvaliacao a ON a.CodigoInstrumento = i.CodigoIntrumento WHERE a.AnoLectivo = 2026 AND i.AnoLetivo = 2026 AND a.Nome = 'Trabalho'"))
     End Sub
 
-    ''' <summary>The course (a year organised in terms) with criteria by subdomain, the subdomains Compreensão, Expressão and Oralidade.</summary>
-    Private Sub CursoV2(Optional nivel As Integer = 4)
-        Curso(3, nivel)
+    ''' <summary>The course (a year organised in terms, or in tipo periods) with criteria by subdomain, the subdomains Compreensão, Expressão and Oralidade.</summary>
+    Private Sub CursoV2(Optional nivel As Integer = 4, Optional tipo As Integer = 3)
+        Curso(tipo, nivel)
         Sql("INSERT INTO CriteriosV2AnoLetivo (AnoLetivo) VALUES (2026)")
         Sql("INSERT INTO SubDominio (PK_SubDominio, Designacao) VALUES (1, 'Compreensão'), (2, 'Expressão'), (3, 'Oralidade')")
     End Sub
@@ -265,6 +285,18 @@ Public Class CriteriosSemestresTests
         Assert.Equal({"Compreensão|60|50", "Expressão|40|50"}, Grelha(d, "DG", 0, 2, 3))
         Assert.Equal({"1.º P3", "2.º P3", "3.º P3"}, Ctl(Of SWF.DataGridView)(d, "DG").Columns.Cast(Of SWF.DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.HeaderText.Contains("P")).Select(Function(c) c.HeaderText))
         Assert.Equal("100", Ctl(Of SWF.Label)(d, "lblSumPeriodoUm").Text)
+    End Sub
+
+    <Fact>
+    Public Sub NumAnoDeSemestresOsPesosSeguidosVoltamAoPrimeiroSemestreENaoAPeriodosEscondidos()
+        Ambiente.Novo() : CursoV2(tipo:=2) : Sessao()
+        Dim ecra = Abre(Of CriteriosV2)()
+        Dim d = Dominio(Of CriteriosDominioV2)(ecra, "Conhecimentos")
+        Subdominios(d, "Compreensão")
+        Pesos(Ctl(Of SWF.DataGridView)(d, "DG"), 0, "dgt1P", "10", "20", "30")
+        Assert.Equal({"Compreensão|30|20"}, Grelha(d, "DG", 0, 2, 3))
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("1:30 2:20", Valor("SELECT group_concat(Periodo || ':' || printf('%g', Peso), ' ') FROM (SELECT * FROM PesoCriterioV2 WHERE Peso > 0 ORDER BY Periodo)"))
     End Sub
 
     <Fact>
