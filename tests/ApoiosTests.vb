@@ -191,4 +191,26 @@ Public Class ApoiosTests
         Assert.StartsWith("Tenha em atenção que:", Responde())
         Assert.Equal({"2|901|2026|Leitura|Fluência"}, Guardadas().Skip(2))
     End Sub
+
+    <Fact>
+    Public Sub UmaDisciplinaEmDoisGruposCopiaAsCategoriasDeCadaGrupoEscolhido()
+        Dados()
+        Sql("UPDATE CategoriaDificuldade SET AnoLectivo = 2025")
+        ' Português of 'Básico' also in group LE 1 (22); 'Outro' has it only there.
+        Sql("INSERT INTO MatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina, FK_GrupoOpcaoDisciplinar, Ordem) VALUES (4, 1, 901, 22, 3)")
+        Sql("UPDATE MatrizCurricular SET FK_GrupoOpcaoDisciplinar = 22 WHERE PK_MatrizCurricular = 3")
+        Dim j As New JCopyCategoriaEDificuldades
+        j.Populate()
+        j.Show()
+        Ctl(Of SWF.ComboBox)(j, "cmbAnoLetivo").SelectedValue = 2025
+        Ctl(Of SWF.ComboBox)(j, "cmbCursos").SelectedValue = 1
+        Dim disciplinas = Ctl(Of SWF.DataGridView)(j, "DGDisciplinas")
+        Assert.Equal({"Português", "Português (LE 1)"}, Linhas(disciplinas, "dgtDisciplina").Where(Function(l) l <> ""))
+        Escreve(disciplinas, "ckbDisc", 0, True)
+        Escreve(disciplinas, "ckbDisc", 1, True)
+        Ctl(Of SWF.ComboBox)(j, "cmbCursoTarget").SelectedValue = 2
+        Clica(j, "btGuardar")
+        Assert.StartsWith("Tenha em atenção que:", Responde())
+        Assert.Equal({"2|901|2026|Escrita|", "2|901|2026|Leitura|Fluência"}, Guardadas().Skip(2))
+    End Sub
 End Class

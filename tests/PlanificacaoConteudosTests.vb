@@ -160,6 +160,20 @@ Public Class PlanificacaoConteudosTests
     End Sub
 
     <Fact>
+    Public Sub UmaPlanificacaoDoAnoAnteriorQueNaoSeGravaFicaPorGravarENaoSeExporta()
+        Ambiente.Novo() : Curso()
+        Item(2025, 1, "Leitura") : Item(2025, 2, "Leitura")
+        Sessao()
+        Dim e = Ecra()
+        Clica(e, "btnRecuperar")
+        Mensagem("Esta operação vai aplicar todos os conteúdos programáticos do ano letivo anterior", DR.Yes)
+        Assert.DoesNotContain("copiado(s)", Mensagem(""))
+        Assert.Empty(Guardado())
+        Clica(e, "btExcel")
+        Mensagem("Tem alterações pendentes por gravar!")
+    End Sub
+
+    <Fact>
     Public Sub ImportaUmXlsx()
         Ambiente.Novo() : Curso() : Sessao()
         Dim e = Ecra()
