@@ -149,7 +149,7 @@ CREATE TABLE CaracterizacaoLinha (
     Ordem INTEGER NOT NULL,
     Descricao TEXT NOT NULL
 );
--- Instrumentos de avaliação (issue 13)
+-- Instrumentos de avaliação
 
 -- The levels that assessment instruments apply to. Each covers the teaching levels (NivelEnsino) listed in
 -- NivelInstrumentoNivelEnsino; NotasZeroVinte: its mentions use the 0-20 scale (else 0-100); AnoInicio..AnoFim:
@@ -244,7 +244,7 @@ INSERT INTO NivelInstrumentoNivelEnsino (FK_NivelInstrumento, FK_NivelEnsino) VA
     (1, 1), (2, 2), (3, 3), (4, 4), (4, 16), (4, 30), (5, 5), (5, 17), (5, 27), (5, 31), (46, 46);
 
 -- Profissional: the curriculum matrix of the professional courses, their modules and UFCD units, and each
--- class's modules (hours, state). Area B.
+-- class's modules (hours, state).
 
 -- A professional course's referential (the UFCD catalogue's reference and area), whether it is organised by
 -- units of competence (UC), and the official course a school's own version was made from.
@@ -547,7 +547,7 @@ INSERT INTO TipoDocIdent VALUES (1, 'Bilhete de Identidade', 'BI'), (2, 'Passapo
     (4, 'Cartão de Cidadão', 'CC'), (5, 'Outro', 'OUT');
 INSERT INTO NacionalidadeMisi VALUES (1, 'Portuguesa');
 
--- Planificação dos cursos profissionais (issue 7, area F): the planning scenarios of the course offers, and the
+-- Planificação dos cursos profissionais: the planning scenarios of the course offers, and the
 -- calendar they are planned on (the classes' terms, holidays, work-placement periods), which the other modules of the
 -- program enter.
 
@@ -605,7 +605,7 @@ CREATE TABLE ProfPeriodoFCT (
     Fim TEXT
 );
 
--- MISI e IGeFE (issue 6): the subjects' correspondence to MISI's subjects (the ministry's export), per class and for
+-- MISI e IGeFE: the subjects' correspondence to MISI's subjects (the ministry's export), per class and for
 -- the professional subjects, the students' MISI parameters, the classes' ME contract type, arts course and
 -- vocational training area, and the CEF courses' training contracts.
 
@@ -712,7 +712,7 @@ CREATE TABLE CursoContratoFormacao (
     Texto TEXT NOT NULL
 );
 
--- area A: subjects, the courses' curricular matrices, CEF modules/UFCDs, components and grade scales
+-- Subjects, the courses' curricular matrices, CEF modules/UFCDs, components and grade scales
 
 -- The years of study of each teaching level ("10.º Ano", a CEF course's "1.º Ano", ...); Ano is its number
 -- within the level (a class's Turma.Ano).
@@ -1070,7 +1070,7 @@ CREATE TABLE PortariaTurmaProfissional (
 
 INSERT INTO CursoClasse (Codigo_Interno, Nome, FK_NivelEnsino) VALUES (9128, 'Despacho n.º 9128/2024, 12 de agosto', 5);
 
--- Critérios de avaliação profissionais (issue 9)
+-- Critérios de avaliação profissionais
 
 -- The assessment criteria (Semestres.Criterios.Service): one row per subject (year, module) of a curriculum (a course,
 -- or a professional course offer: PK_OfertaCurso) in a school year, a period organisation and an application
@@ -1208,7 +1208,7 @@ CREATE TABLE ManualEscolar (
     ISBN TEXT NOT NULL DEFAULT ''
 );
 
--- Critérios de avaliação por período (issue 8)
+-- Critérios de avaliação por período
 -- The domains (areas) of the parameters of a teaching level in a school year (App: the AppItem that made it): the
 -- domains of the regular courses' criteria.
 CREATE TABLE AreaParametroCurriculoDisciplina (
@@ -1230,7 +1230,7 @@ CREATE TABLE ManualAjuda (
     Endereco TEXT NOT NULL DEFAULT ''
 );
 
--- area L: content plans ("Planificação de conteúdos")
+-- Content plans ("Planificação de conteúdos")
 
 -- A subject's content plan in a course, year of study, option group, subject type, module and school year, per
 -- application (AppItem name): its ordered items (content, sub-content) with their number of lessons, and whether
@@ -1266,7 +1266,7 @@ CREATE TABLE Sumario (
 ALTER TABLE LogCurriculo ADD COLUMN Descricao TEXT NOT NULL DEFAULT '';
 ALTER TABLE LogCurriculo ADD COLUMN DescricaoAnterior TEXT NOT NULL DEFAULT '';
 
--- Critérios de avaliação por semestres e por subdomínios (issue 10, area I)
+-- Critérios de avaliação por semestres e por subdomínios
 
 -- An organisation's periods (Organizacao.Tipo is its number of periods: 2 semesters, 3 terms, 4), dates aaaa-mm-dd;
 -- Intercalar: an interim period, left out of the criteria's columns.
@@ -1335,7 +1335,7 @@ CREATE TABLE CorrespondenciaNiveisQualit (
     PRIMARY KEY (IDCurriculo, AnoLetivo, Nivel)
 );
 
--- area J: assessment parameters and domains (issue 11), difficulties and support (issue 14)
+-- Assessment parameters and domains, difficulties and support
 
 -- A subject's assessment parameters: of a course's matrix subject (FK_MatrizCurricular; a professional offer's with
 -- NumeroOfertaCurso and school year 0), the course-wide ones (FK_Curso with FK_Disciplina 0: the "<Global>" row) and

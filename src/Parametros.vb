@@ -219,7 +219,6 @@ Partial Public Class Parametros
         For Each p As DTOParametroCurriculoDisciplina In l
 
 
-            'correção 100155
             Dim pkDominio = p.FK_AreaParametroCurriculoDisciplina
             ' A domain that is not in the combo list is shown as 0 ("sem domínio"). Without this,
             ' the combo cell would hold a value missing from its DataSource.
@@ -228,7 +227,6 @@ Partial Public Class Parametros
             If dominio.Length = 0 Then
                 pkDominio = 0
             End If
-            'correção 100155
 
             Dim n = DGParametrosPorDisciplina.Rows.Add
             DGParametrosPorDisciplina.AddValue(n, dgtParametro.Index, p.Parametro)
@@ -556,9 +554,7 @@ Partial Public Class Parametros
             p.NumeroOfertaCurso = Me._numeroOfertaCurso
             p.AnoLectivo_Parametro = Me._anoLetivo
 
-            'correção 100155
             p.FK_AreaParametroCurriculoDisciplina = Utils.CInteger(r.Cells(dgtcmbDominio.Name).Value)
-            'correção 100155
             p.Parametro = Utils.CString(r.Cells(dgtParametro.Name).Value)
             p.OrdemParametro = Utils.CInteger(r.Cells(dgtOrdem.Index).Value)
             p.App = _app

@@ -1,6 +1,6 @@
 Imports InovarDal
 
-' What the course-creation dialogs (issue 3: JInsereCursoProfissional, JEditarPortariaCursoProfissional) call of the
+' What the course-creation dialogs (JInsereCursoProfissional, JEditarPortariaCursoProfissional) call of the
 ' professional layer beyond the course matrix's own services (Profissional/Matriz): the courses to open an offer of,
 ' an offer opened with the structure of the latest one, a Dec.-Lei 91/2013 course's school version, and the ordinance
 ' of an offer's class. A course's kind, duration and referential are its ProfCurso row.
