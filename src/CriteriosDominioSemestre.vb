@@ -319,13 +319,13 @@ Public Class CriteriosDominioSemestre
         Styler.ForceApply(DGInstrumentosDeAvaliacao)
         Styler.ForceApply(btnAdd)
         Dim otherCols = {dgt1P.Index, dgt2P.Index, dgt3P.Index, dgt4P.Index}
-        Dim StdLeft As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleRight
-        Dim StdRight As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft
+        Dim alinhamentoPeriodos As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleRight
+        Dim alinhamentoOutras As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft
         For Each col As DataGridViewColumn In DGInstrumentosDeAvaliacao.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
-            ' StdLeft holds MiddleRight, so period columns align right and the rest align left.
+            ' Period columns align right and the rest align left.
             ' The dates column is then set to centre.
-            col.DefaultCellStyle.Alignment = If(otherCols.Contains(col.Index), StdLeft, StdRight)
+            col.DefaultCellStyle.Alignment = If(otherCols.Contains(col.Index), alinhamentoPeriodos, alinhamentoOutras)
             If col.Index = dgtIntervaloDeDatas.Index Then
                 col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             End If

@@ -226,11 +226,11 @@ Public Class CriteriosV2
 
         ' True as soon as any row has a module. The grid then switches to grouped mode: a bold
         ' discipline row with no Tag, followed by one tagged row per module.
-        Dim tudoNulo = lHuni.Any(Function(x) x.IDModulo > 0)
+        Dim temModulos = lHuni.Any(Function(x) x.IDModulo > 0)
 
         DGAnoDisciplina.Rows.Clear()
 
-        If tudoNulo Then
+        If temModulos Then
             For Each dD In lHuni.Select(
                         Function(l) New With {Key .IDDisciplina = l.IDDisciplina,
                         Key .Disciplina = l.Disciplina, Key .IDGrupoOpcaoDisciplinar = l.IDGrupoOpcaoDisciplinar,

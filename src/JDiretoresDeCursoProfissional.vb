@@ -23,9 +23,9 @@ Public Class JDiretoresDeCursoProfissional
 
         ' Teachers who are already directors but absent from the school's list get their own row.
         ' Without it, the later SelectedValue for them would match no row.
-        For Each idTurma In lIdProfs
-            If Not lProfs.Any(Function(x) x.PK_Professor = idTurma) Then
-                dtProrts.Rows.Add(idTurma, ServicoProfessor.GetNomeProfessor(idTurma))
+        For Each idProfessor In lIdProfs
+            If Not lProfs.Any(Function(x) x.PK_Professor = idProfessor) Then
+                dtProrts.Rows.Add(idProfessor, ServicoProfessor.GetNomeProfessor(idProfessor))
             End If
         Next
 
@@ -56,12 +56,12 @@ Public Class JDiretoresDeCursoProfissional
         Dim Turma2 = New Turma(idTurma2)
         Dim Turma3 = New Turma(idTurma3)
 
-        Dim lIdTurmas As List(Of Integer)
-        lIdTurmas = {Turma1.Fk_ProfessorDirectorCurso, Turma2.Fk_ProfessorDirectorCurso, Turma3.Fk_ProfessorDirectorCurso}.ToList
+        Dim lIdDiretores As List(Of Integer)
+        lIdDiretores = {Turma1.Fk_ProfessorDirectorCurso, Turma2.Fk_ProfessorDirectorCurso, Turma3.Fk_ProfessorDirectorCurso}.ToList
         ' Zero means no director, so it is dropped rather than looked up as a teacher.
-        lIdTurmas.RemoveAll(Function(x) x = 0)
+        lIdDiretores.RemoveAll(Function(x) x = 0)
 
-        PreencheComboProfessores(lIdTurmas)
+        PreencheComboProfessores(lIdDiretores)
 
         If Turma1.Fk_ProfessorDirectorCursoHasValue Then
             cmbDirectorCurso1Ano.SelectedValue = Turma1.Fk_ProfessorDirectorCurso

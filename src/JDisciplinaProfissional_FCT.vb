@@ -357,17 +357,17 @@ Public Class JDisciplinaProfissional_FCT
         For Each DTODistribDisc As DTOModulosDisciplina In _Detalhe
             ' ver se é modulo/peso
             Dim text As String = CStr(_ModulosPesos._PesoUFCD)
-            Dim checkediswrite As Boolean = True
+            Dim pesoSoLeitura As Boolean = True
             If _ModulosPesos._FKModuloAno1 = DTODistribDisc.FK_ModuloCurricular Then
                 text = Utils.FormatarTexto2CasaDecimais(CDec(_ModulosPesos._PesoFCTAno1))
-                checkediswrite = False
+                pesoSoLeitura = False
             ElseIf _ModulosPesos._FKModuloAno2 = DTODistribDisc.FK_ModuloCurricular Then
                 text = Utils.FormatarTexto2CasaDecimais(CDec(_ModulosPesos._PesoFCTAno2))
-                checkediswrite = False
+                pesoSoLeitura = False
 
             ElseIf _ModulosPesos._FKModuloAno3 = DTODistribDisc.FK_ModuloCurricular Then
                 text = Utils.FormatarTexto2CasaDecimais(CDec(_ModulosPesos._PesoFCTAno3))
-                checkediswrite = False
+                pesoSoLeitura = False
 
             End If
 
@@ -414,7 +414,7 @@ Public Class JDisciplinaProfissional_FCT
                 Row.Cells(Me.dgtHorasTotal.Name).Style.BackColor = Color.Orange
             End If
 
-            If checkediswrite Then
+            If pesoSoLeitura Then
                 Row.Cells(dgtPeso.Name).ReadOnly = True
                 Row.Cells(dgtPeso.Name).Style.BackColor = Color.LightGray
                 intCount2 += 1
@@ -1183,8 +1183,8 @@ Public Class JDisciplinaProfissional_FCT
         Dim FormModulosConcluidos As New JModulosConcluidosProfissional
         Dim appHPros = ApplicationHelper.GetFromApplication
         Dim LinhasUFCDFCT = ServicoModulo.DaListaModulosDisciplinaDisponivel(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idMatrizCurricular, appHPros.Config_profissional.OrdemNaturalModulos)
-        Dim IDComportamento = (New CursoService).DaIDComponenteFormacaoPelaMatrizCurricular(idMatrizCurricular)
-        FormModulosConcluidos.PopulateForm(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, IDComportamento, ID_Disciplina, LinhasUFCDFCT, nomeDisciplina)
+        Dim idComponenteFormacao = (New CursoService).DaIDComponenteFormacaoPelaMatrizCurricular(idMatrizCurricular)
+        FormModulosConcluidos.PopulateForm(FK_Turma1, FK_Turma2, FK_Turma3, ID_Disciplina, idComponenteFormacao, ID_Disciplina, LinhasUFCDFCT, nomeDisciplina)
         FormModulosConcluidos.ShowDialog()
         Me.Cursor = Cursors.Default
     End Sub

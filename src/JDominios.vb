@@ -153,7 +153,7 @@ Public Class JDominios
    Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click
 
       Dim toSave As New List(Of DTOAreasParametrosCurriculos)
-      Dim theVictim As New List(Of DTOAreasParametrosCurriculos)
+      Dim dominiosRenomeados As New List(Of DTOAreasParametrosCurriculos)
 
       For Each dr As DataGridViewRow In dg.Rows
          Dim cDominioAeditar As DTOAreasParametrosCurriculos = dr.Tag
@@ -176,7 +176,7 @@ Public Class JDominios
          ' Rename detection has to run before the description is overwritten further down. Rows
          ' with an empty stored description, such as new rows, never ask for confirmation.
          If Not String.IsNullOrEmpty(cDominioAeditar.DescricaoArea) AndAlso cDominioAeditar.DescricaoArea <> Trim(dr.Cells(dgtDescricao.Index).Value) Then
-            theVictim.Add(cDominioAeditar)
+            dominiosRenomeados.Add(cDominioAeditar)
          End If
 
          cDominioAeditar.AbreviaturaArea = Trim(dr.Cells(dgtAbreviatura.Index).Value)
@@ -192,11 +192,11 @@ Public Class JDominios
       ' takes no arguments.
       lToSave = toSave
 
-      If theVictim.Any Then
-         ' The listed names are the new descriptions, because the objects in theVictim were
+      If dominiosRenomeados.Any Then
+         ' The listed names are the new descriptions, because the objects in dominiosRenomeados were
          ' updated in the loop.
          MyMsg.YN("Atenção, a alteração de designações terá efeitos retroativos." & vbCrLf &
-                  "Confirma a alteração dos seguintes domínios?" & vbCrLf & String.Join(vbCrLf, theVictim.Select(Function(x) " » " & x.DescricaoArea)), AddressOf SaveDominios)
+                  "Confirma a alteração dos seguintes domínios?" & vbCrLf & String.Join(vbCrLf, dominiosRenomeados.Select(Function(x) " » " & x.DescricaoArea)), AddressOf SaveDominios)
          Return
       End If
 

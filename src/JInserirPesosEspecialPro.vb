@@ -10,11 +10,11 @@ Public Class JInserirPesosEspecialPro
     End Sub
 
     Public Sub PopulateForm()
-        Dim xEnvolvido = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Cursos)
+        Dim configCriterios = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Cursos)
 
         ' Opcao 0 labels the weight as a share of the domain; any other value labels it as a share
         ' of the final grade.
-        Label2.Text = If(xEnvolvido.Opcao = 0, "% Do dominio", "% Da nota final")
+        Label2.Text = If(configCriterios.Opcao = 0, "% Do dominio", "% Da nota final")
 
         txtPeso.Validator = Utils.PositiveDecimalVazio()
 
@@ -30,7 +30,7 @@ Public Class JInserirPesosEspecialPro
         ' Weights outside 0 to 100 are dropped silently and the text is kept.
         If QuantDouble > 100 Then Exit Sub
         If QuantDouble < 0 Then Exit Sub
-        Dim xEnvolvido = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Cursos)
+        Dim configCriterios = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Cursos)
 
 
         RaiseEvent InserirPeso(txtPeso.Text)

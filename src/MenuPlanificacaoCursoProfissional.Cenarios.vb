@@ -393,9 +393,9 @@ Partial Public Class MenuPlanificacaoCursoProfissional
     Private Sub AtualizaCargaHorarioCurso()
         Cursor = Cursors.WaitCursor
 
-        Dim valorMinâmico1 As Double = 0
-        Dim valorMinâmico2 As Double = 0
-        Dim valorMinâmico3 As Double = 0
+        Dim valorFormula1 As Double = 0
+        Dim valorFormula2 As Double = 0
+        Dim valorFormula3 As Double = 0
 
         Dim OferecidosT As DTOCursosOferecidos = DirectCast(DGSeleccaoCursoCurriculo.CurrentRow.Tag, DTOCursosOferecidos)
 
@@ -407,9 +407,9 @@ Partial Public Class MenuPlanificacaoCursoProfissional
 
         ' The value comes from each year's first four characters and is passed per year to the
         ' update.
-        valorMinâmico1 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect1)
-        valorMinâmico2 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect2)
-        valorMinâmico3 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect3)
+        valorFormula1 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect1)
+        valorFormula2 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect2)
+        valorFormula3 = myApp.Config_profissional.GetValorFormulaParaMinutosTempoLectivo(AnoLect3)
 
 
         Dim DictDisc As Dictionary(Of Integer, List(Of DTOModuloDisciplinaConfigAnoPeriodo)) = Me.GetValoresDosControlosDisciplinas()
@@ -418,7 +418,7 @@ Partial Public Class MenuPlanificacaoCursoProfissional
         ' DictDisc then drives the update, so the course gets exactly the values just saved.
         Me.SaveCenarioPlanificacao(PKPlanif, cmbPlanificacao.GetItemText(cmbPlanificacao.SelectedItem), OferecidosT, DictDisc, False)
 
-        Dim myLog As List(Of String) = sCursoNew.UpdateCargaHorarioCursoPelaPlanificacao(PKPlanif, valorMinâmico1, valorMinâmico2, valorMinâmico3, DictDisc, Me.myApp.Config_profissional.LogUtilizadorIP, Me.GetCallerIP)
+        Dim myLog As List(Of String) = sCursoNew.UpdateCargaHorarioCursoPelaPlanificacao(PKPlanif, valorFormula1, valorFormula2, valorFormula3, DictDisc, Me.myApp.Config_profissional.LogUtilizadorIP, Me.GetCallerIP)
 
         ' After applying, the list and panel are hidden and cleared, the same as after a plain
         ' save.
