@@ -112,12 +112,12 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Public Sub PopulateForm(ByVal idCurso As Integer)
 
-        Dim uu = SessionHelper.GetFromSession().User
+        Dim utilizador = SessionHelper.GetFromSession().User
 
         ' Only these roles can change the global percentage and instrument settings.
-        Me.cbxTipoPercentagem.Enabled = (uu.E_INOVAR OrElse uu.E_Executivo OrElse uu.E_Administrador)
-        Me.cbxApenasInstrumentos.Enabled = (uu.E_INOVAR OrElse uu.E_Executivo OrElse uu.E_Administrador)
-        Me.btnDeleteAll.Visible = (uu.Username.ToLower() = "admin_suporte" AndAlso uu.E_INOVAR)
+        Me.cbxTipoPercentagem.Enabled = (utilizador.E_INOVAR OrElse utilizador.E_Executivo OrElse utilizador.E_Administrador)
+        Me.cbxApenasInstrumentos.Enabled = (utilizador.E_INOVAR OrElse utilizador.E_Executivo OrElse utilizador.E_Administrador)
+        Me.btnDeleteAll.Visible = (utilizador.Username.ToLower() = "admin_suporte" AndAlso utilizador.E_INOVAR)
 
         Dim config = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(AplicacaoOrigem)
 
@@ -289,7 +289,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
         ' Only module 0 rows of the current course and origin are saved.
-        Dim qq = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
+        Dim criteriosDaDisciplina = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
                      x.IDAno = anoDisciplinaSelecionada.IDAno AndAlso
                      x.IDCurriculo = idCursoSelecionado AndAlso
                      x.IDGrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso
@@ -301,9 +301,9 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
         ' Only the first matching criterion is checked, and domains without instruments are
         ' skipped. Periods 1 to 3 are written out here and do not follow NUMERO_DE_PERIODOS. The
         ' warning appears at most once and does not stop the save below.
-        If qq.Count > 0 Then
+        If criteriosDaDisciplina.Count > 0 Then
 
-            Dim q = qq.FirstOrDefault
+            Dim q = criteriosDaDisciplina.FirstOrDefault
 
             For Each dRem In q.Dominios
 
@@ -330,9 +330,9 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
         End If
 
-        ' Runs even when qq is empty and even after the warning, so incomplete weights are still
+        ' Runs even when criteriosDaDisciplina is empty and even after the warning, so incomplete weights are still
         ' saved.
-        InovarServices.CriteriosDeAvaliacao.Service.Save(qq)
+        InovarServices.CriteriosDeAvaliacao.Service.Save(criteriosDaDisciplina)
 
         ' The log is written only after the save, and only for the selected discipline. Entries
         ' gathered for other disciplines wait until those disciplines are saved.
@@ -342,14 +342,14 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnCopiar.Click
 
-        Dim ggg = InovarServices.CriteriosDeAvaliacao.Service.GetDisciplinasAnosParaCopia(Me.idCursoSelecionado,
+        Dim destinos = InovarServices.CriteriosDeAvaliacao.Service.GetDisciplinasAnosParaCopia(Me.idCursoSelecionado,
                                                                                                   SessionHelper.GetFromSession().AnoLectivo.Inteiro,
                                                                                                   AplicacaoOrigem,
                                                                                                   Me.cbxShowOnlyVisible.Checked)
 
         ' The selected discipline is removed from the targets so a setup cannot be copied onto
         ' itself.
-        ggg.RemoveAll(Function(x) _
+        destinos.RemoveAll(Function(x) _
                           x.IDCurso = idCursoSelecionado AndAlso _
                           x.Fk_Disciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso _
                           x.Fk_Ano = anoDisciplinaSelecionada.IDAno AndAlso _
@@ -358,20 +358,20 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
                           x.AplicacaoOrigem = AplicacaoOrigem)
 
         Dim jCopiarPara As New JCopiarPara
-        jCopiarPara.PopulateForm(ggg) 'lista anosDisciplinas
+        jCopiarPara.PopulateForm(destinos) 'lista anosDisciplinas
         AddHandler jCopiarPara.Selecionou, AddressOf CopiaParaOutrosAnosDisciplinas
         jCopiarPara.ShowDialog()
     End Sub
 
     Private Sub CopiaParaOutrosAnosDisciplinas(ByVal l As IEnumerable(Of InovarDal.IdentOrmModel.CriteriosSemestre.AnosDisciplinarParaAplicarConfig))
-        Dim qq = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
+        Dim criteriosDaDisciplina = criterios.Where(Function(x) x.IDDisciplina = anoDisciplinaSelecionada.IDDisciplina AndAlso
                     x.IDAno = anoDisciplinaSelecionada.IDAno AndAlso
                     x.IDGrupoOpcaoDisciplinar = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar AndAlso
                     x.IDTipoDisciplina = anoDisciplinaSelecionada.IDTipoDisciplina AndAlso
                     x.AplicacaoOrigem = AplicacaoOrigem AndAlso
                     x.IDModulo = 0
                     )
-        InovarServices.CriteriosDeAvaliacao.Service.CopyTo(qq, l)
+        InovarServices.CriteriosDeAvaliacao.Service.CopyTo(criteriosDaDisciplina, l)
         ' The criteria are reloaded to pick up the copied data. The grid is not rebuilt and the
         ' log dictionary is kept.
         Me.criterios = InovarServices.CriteriosDeAvaliacao.Service.Get(idCursoSelecionado, anoLetivo, NUMERO_DE_PERIODOS, AplicacaoOrigem)

@@ -110,11 +110,11 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
 
     Private Sub DistintaAnosDisciplinas()
 
-        Dim lusihAnos As New List(Of AnosDisciplinaHelper)
+        Dim lAnosDisciplinas As New List(Of AnosDisciplinaHelper)
         ' Only visible criteria produce rows; Distinct and the log keys compare every field set here.
-        criterios.Where(Function(x) x.Visivel).ForEach(Sub(x) lusihAnos.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina, .IDTipoDisciplina = x.IDTipoDisciplina, .IDAno = x.IDAno, .Ano = x.Ano, .OrdemAno = x.OrdemAno}))
+        criterios.Where(Function(x) x.Visivel).ForEach(Sub(x) lAnosDisciplinas.Add(New AnosDisciplinaHelper With {.Disciplina = x.Disciplina, .OrdemDisciplina = x.OrdemDisciplina, .IDGrupoOpcaoDisciplinar = x.IDGrupoOpcaoDisciplinar, .IDDisciplina = x.IDDisciplina, .IDTipoDisciplina = x.IDTipoDisciplina, .IDAno = x.IDAno, .Ano = x.Ano, .OrdemAno = x.OrdemAno}))
 
-        listaAnosDisciplinas = lusihAnos.Distinct.ToList
+        listaAnosDisciplinas = lAnosDisciplinas.Distinct.ToList
 
         ' Rebuilding the dictionary drops every pending log, including after the domain dialog or
         ' an import reloads the form.

@@ -82,18 +82,18 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoV1
 
         ' This stays 0 unless colIndex is one of the three weight columns. CellClick only opens
         ' the popup for those columns.
-        Dim Valoroldblow As Double = 0
+        Dim valorAntigo As Double = 0
 
         If colIndex = dgt1P.Index Then
-            Valoroldblow = cd.rCriterio.Peso10
+            valorAntigo = cd.rCriterio.Peso10
         End If
 
         If colIndex = dgt2P.Index Then
-            Valoroldblow = cd.rCriterio.Peso11
+            valorAntigo = cd.rCriterio.Peso11
         End If
 
         If colIndex = dgt3P.Index Then
-            Valoroldblow = cd.rCriterio.Peso12
+            valorAntigo = cd.rCriterio.Peso12
         End If
 
         'Introduzir peso atual (valor introduzido) manda verificar que a soma do peso nao ultrapassa os limites
@@ -104,7 +104,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoV1
         If (pesoNaoDisp + peso) > 100.0 Then
             MyMsg.W("O somatório do peso dos dominios não pode ultrapassar 100%. {0} Percentagem restante ({1}%)".FormatWith(vbCrLf, valorRest))
             'Se o peso ultrapassa os 100, volto a por a célula com o valor antigo... 
-            DGInstrumentosDeAvaliacao.Rows(rowIndex).Cells(colIndex).Value = Valoroldblow
+            DGInstrumentosDeAvaliacao.Rows(rowIndex).Cells(colIndex).Value = valorAntigo
             nextRowIndex -= 1
             Exit Sub
         End If

@@ -76,8 +76,8 @@ Public Class CriarEditarInstrumntosDeAvaliacao
         Dim AvailableSpace As Integer = lvInstrumentosDeAvaliacao.Width
         ' Width example: list 989 wide with 3 levels gives 3*81+18 = 261, and the name column gets
         ' 989-(261+25) = 703. The 25 matches the trailing delete-button column added at the end.
-        Dim TotalSpadeForTheCheckBocs = (niveisDeEnsino.Count * DEFAULTCHECKBOXCOLLUMNWITH) + DEFAULTSCROOLCOLLUMNWITH
-        Dim textBoxWidht = AvailableSpace - (TotalSpadeForTheCheckBocs + 25)
+        Dim larguraColunasNiveis = (niveisDeEnsino.Count * DEFAULTCHECKBOXCOLLUMNWITH) + DEFAULTSCROOLCOLLUMNWITH
+        Dim textBoxWidht = AvailableSpace - (larguraColunasNiveis + 25)
         lvInstrumentosDeAvaliacao.Columns.Clear()
         ' The "C" buttons of the previous fill go with its columns.
         For Each b In Controls.OfType(Of Button).Where(Function(x) TypeOf x.Tag Is InovarServices.ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino).ToList()

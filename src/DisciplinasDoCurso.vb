@@ -121,7 +121,7 @@ Public Class DisciplinasDoCurso
                 ' Subjects with zero total hours never get a row.
                 If pos.HorasTotal <> 0 Then
 
-                    Dim eppDisAux As Integer = pos.Fk_Disciplina
+                    Dim idDisciplina As Integer = pos.Fk_Disciplina
 
                     'EXCEÇÃO DOS NÃO OFICIAIS
                     If UCase(pos.NomeExtenso) = "EDUCAÇÃO MORAL E RELIGIOSA" AndAlso _anoInicialCurso >= 2017 Then
@@ -129,31 +129,31 @@ Public Class DisciplinasDoCurso
                         ' list has the matching internal code and a different Fk_Disciplina. The
                         ' same rule repeats below for codes "2" to "5". Names are compared in
                         ' upper case, and the suffix changes the DTO in ListCurso itself.
-                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "1" AndAlso x.Fk_Disciplina <> eppDisAux) Then
+                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "1" AndAlso x.Fk_Disciplina <> idDisciplina) Then
                             pos.NomeExtenso += " (Não Oficial)"
                         End If
                     End If
 
                     If UCase(pos.NomeExtenso) = "CIDADANIA E DESENVOLVIMENTO" AndAlso _anoInicialCurso >= 2017 Then
-                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "2" AndAlso x.Fk_Disciplina <> eppDisAux) Then
+                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "2" AndAlso x.Fk_Disciplina <> idDisciplina) Then
                             pos.NomeExtenso += " (Não Oficial)"
                         End If
                     End If
 
                     If UCase(pos.NomeExtenso) = UCase("Português Língua Não Materna") AndAlso _anoInicialCurso >= 2017 Then
-                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "3" AndAlso x.Fk_Disciplina <> eppDisAux) Then
+                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "3" AndAlso x.Fk_Disciplina <> idDisciplina) Then
                             pos.NomeExtenso += " (Não Oficial)"
                         End If
                     End If
 
                     If UCase(pos.NomeExtenso) = UCase("Língua Gestual Portuguesa") AndAlso _anoInicialCurso >= 2017 Then
-                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "4" AndAlso x.Fk_Disciplina <> eppDisAux) Then
+                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "4" AndAlso x.Fk_Disciplina <> idDisciplina) Then
                             pos.NomeExtenso += " (Não Oficial)"
                         End If
                     End If
 
                     If UCase(pos.NomeExtenso) = UCase("Língua Portuguesa Escrita como Segunda Língua") AndAlso _anoInicialCurso >= 2017 Then
-                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "5" AndAlso x.Fk_Disciplina <> eppDisAux) Then
+                        If ListCurso.Exists(Function(x) x._CodigoInternoDisciplina = "5" AndAlso x.Fk_Disciplina <> idDisciplina) Then
                             pos.NomeExtenso += " (Não Oficial)"
                         End If
                     End If

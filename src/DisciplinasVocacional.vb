@@ -564,11 +564,11 @@ Public Class DisciplinasVocacional
     End Sub
 
     Private Sub btConfigurarAvaliacaoQualitativa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btConfigurarAvaliacaoQualitativa.Click
-        Dim fbf As New JConfigurarAvaliacaoQualitativa() With {
+        Dim jConfigurarAvaliacao As New JConfigurarAvaliacaoQualitativa() With {
             ._PKNivelEnsino = pkNivelEnsino
         }
-        fbf.PopulateForm()
-        fbf.ShowDialog()
+        jConfigurarAvaliacao.PopulateForm()
+        jConfigurarAvaliacao.ShowDialog()
     End Sub
 
     ''' <summary>

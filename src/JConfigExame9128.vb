@@ -20,8 +20,8 @@ Public Class JConfigExame9128
         idHab = pkHabilitacoes
         idAluno = pkAluno
 
-        Dim mSerAn As New InovarServices.EnsinoSecundario.MatriculaServiceNew
-        Dim mTurmaAtivaGetTop = mSerAn.DaTurmaPrincipalDoAlunoAnoLectivo(pkAluno, SessionHelper.GetFromSession().AnoLectivo.Inteiro)
+        Dim matriculaService As New InovarServices.EnsinoSecundario.MatriculaServiceNew
+        Dim turmaPrincipal = matriculaService.DaTurmaPrincipalDoAlunoAnoLectivo(pkAluno, SessionHelper.GetFromSession().AnoLectivo.Inteiro)
 
         ' Warnings are off while filling, so loading values does not mark the form dirty.
         dirtyWarning.SetWarningsToEnableTo(False)
@@ -30,9 +30,9 @@ Public Class JConfigExame9128
 
         ' Rows are built only when the student has a main class in the session year and that year
         ' is 2023 or later. Otherwise the grid stays empty.
-        If mTurmaAtivaGetTop IsNot Nothing AndAlso mTurmaAtivaGetTop.AnoLectivo >= 2023 Then
+        If turmaPrincipal IsNot Nothing AndAlso turmaPrincipal.AnoLectivo >= 2023 Then
 
-            anoLetivo = mTurmaAtivaGetTop.AnoLectivo
+            anoLetivo = turmaPrincipal.AnoLectivo
 
 
             For Each item In lista

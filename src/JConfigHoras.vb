@@ -19,23 +19,23 @@ Public Class JConfigHoras
         UiExtensions.Clear(DGModulos)
 
         For Each moduloAnoPeriodo As DTOModuloDisciplinaConfigAnoPeriodo In _ListaM
-            Dim ZdesignacaoAno As String = ""
+            Dim designacaoAno As String = ""
             If moduloAnoPeriodo._Horas1Ano1P + moduloAnoPeriodo._Horas1Ano2P + moduloAnoPeriodo._Horas1Ano3P <> 0 Then
                 ' Later checks overwrite earlier ones, so the label shows the highest year with
                 ' any hours. A module with hours in years 1 and 3 gets "3(12)"; one with no hours
                 ' keeps an empty label.
-                ZdesignacaoAno = "1(10)"
+                designacaoAno = "1(10)"
             End If
             If moduloAnoPeriodo._Horas2Ano1P + moduloAnoPeriodo._Horas2Ano2P + moduloAnoPeriodo._Horas2Ano3P <> 0 Then
-                ZdesignacaoAno = "2(11)"
+                designacaoAno = "2(11)"
             End If
             If moduloAnoPeriodo._Horas3Ano1P + moduloAnoPeriodo._Horas3Ano2P + moduloAnoPeriodo._Horas3Ano3P <> 0 Then
-                ZdesignacaoAno = "3(12)"
+                designacaoAno = "3(12)"
             End If
 
             ' Values must follow the grid's column order. DTO field _HorasNAnoMP holds year N,
             ' term M, which lands in column dgtMPAnoN.
-            DGModulos.Rows.Add(moduloAnoPeriodo._CodigoModulo, ZdesignacaoAno, moduloAnoPeriodo._DesignacaoModulo, moduloAnoPeriodo._CargaHoraria, moduloAnoPeriodo._Horas1Ano1P, moduloAnoPeriodo._Horas1Ano2P, moduloAnoPeriodo._Horas1Ano3P, moduloAnoPeriodo._Horas2Ano1P, moduloAnoPeriodo._Horas2Ano2P, moduloAnoPeriodo._Horas2Ano3P, moduloAnoPeriodo._Horas3Ano1P, moduloAnoPeriodo._Horas3Ano2P, moduloAnoPeriodo._Horas3Ano3P)
+            DGModulos.Rows.Add(moduloAnoPeriodo._CodigoModulo, designacaoAno, moduloAnoPeriodo._DesignacaoModulo, moduloAnoPeriodo._CargaHoraria, moduloAnoPeriodo._Horas1Ano1P, moduloAnoPeriodo._Horas1Ano2P, moduloAnoPeriodo._Horas1Ano3P, moduloAnoPeriodo._Horas2Ano1P, moduloAnoPeriodo._Horas2Ano2P, moduloAnoPeriodo._Horas2Ano3P, moduloAnoPeriodo._Horas3Ano1P, moduloAnoPeriodo._Horas3Ano2P, moduloAnoPeriodo._Horas3Ano3P)
 
             Dim NovaLinha As Gizmox.WebGUI.Forms.DataGridViewRow = UiExtensions.LastRow(DGModulos)
 

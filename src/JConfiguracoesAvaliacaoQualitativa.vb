@@ -18,7 +18,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     Private gu As UtilService = New UtilService()
 
     Dim m As ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino
-    Public Property cc As List(Of AvaliacaoQualitativa) = New List(Of AvaliacaoQualitativa)
+    Public Property Mencoes As List(Of AvaliacaoQualitativa) = New List(Of AvaliacaoQualitativa)
 #End Region
 
     Private Sub Fill(c As List(Of AvaliacaoQualitativa))
@@ -35,7 +35,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     End Sub
 
     ''' <summary>
-    ''' Every editor is tagged with the same AvaliacaoQualitativa held in cc, so edits write
+    ''' Every editor is tagged with the same AvaliacaoQualitativa held in Mencoes, so edits write
     ''' straight into the objects that validation and Save read. SubItems are added in the column
     ''' order of LVNotas: delete, Menção, Descrição, Ordem, Positiva, Início, Fim.
     ''' </summary>
@@ -104,7 +104,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
         ' The new order is one past the highest in use: orders 1, 2, 5 give 6. An empty list
         ' starts at 1.
-        Dim maxOrdemDaLista As Integer = If(cc.Count <> 0, cc.Max(Function(x) x.Ordem) + 1, 1)
+        Dim maxOrdemDaLista As Integer = If(Mencoes.Count <> 0, Mencoes.Max(Function(x) x.Ordem) + 1, 1)
         ' Text fields start as "" rather than Nothing so the ToLower and Trim calls in the checks
         ' can run on them.
         Dim n As New AvaliacaoQualitativa() With {
@@ -116,7 +116,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
             .Ordem = maxOrdemDaLista
         }
         Me.LVNotas.Items.Add(CreateItem(n))
-        cc.Add(n)
+        Mencoes.Add(n)
         SetSaveControlToEditMode()
     End Sub
 
@@ -125,7 +125,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim m = TryCast(tbx.Tag, AvaliacaoQualitativa)
         Dim newValor As String = tbx.Text
         ' The match ignores case and skips the edited entry. A clash resets the box to the stored text.
-        If (cc.Where(Function(x) x IsNot m AndAlso x.Descricao.ToLower() = newValor.ToLower()).Count > 0) Then
+        If (Mencoes.Where(Function(x) x IsNot m AndAlso x.Descricao.ToLower() = newValor.ToLower()).Count > 0) Then
             MyMsg.W("Descrição já em uso")
             tbx.Text = m.Descricao
         Else
@@ -138,7 +138,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim m = TryCast(tbx.Tag, AvaliacaoQualitativa)
         Dim newValor As String = tbx.Text
         ' Same check as UpdateDescricao: case-insensitive and skipping the entry being edited.
-        If (cc.Where(Function(x) x IsNot m AndAlso x.Valor.ToLower() = newValor.ToLower()).Count > 0) Then
+        If (Mencoes.Where(Function(x) x IsNot m AndAlso x.Valor.ToLower() = newValor.ToLower()).Count > 0) Then
             MyMsg.W("Menção já em uso")
             tbx.Text = m.Valor
         Else
@@ -233,10 +233,10 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     End Function
 
     Private Function AtualizaListaDeMencoesParaAsDoCursoSeNaoExistirem() As Boolean
-        ' The import runs only when Get returned Nothing. The result is True whenever cc has
+        ' The import runs only when Get returned Nothing. The result is True whenever Mencoes has
         ' entries, imported or not, and PopulateForm uses it as the edit-mode flag.
-        If cc Is Nothing Then cc = GetImportaDados()
-        Return (cc.Count > 0)
+        If Mencoes Is Nothing Then Mencoes = GetImportaDados()
+        Return (Mencoes.Count > 0)
     End Function
 
     Sub PopulateForm(m As ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino)
@@ -246,12 +246,12 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
 
-        cc = MencoesInstrumentosDeAvaliacao.Get(m)
+        Mencoes = MencoesInstrumentosDeAvaliacao.Get(m)
         ' The scale is set here so that every later range check reads the right bounds through
         ' GetGamasValidas.
         escalaNotasZeroVinte = ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino.NiveisQueUsamNotasZeroVinte.Where(Function(x) x.Codigo = m.Codigo).Count > 0
         Dim encheDadosDeArranques = AtualizaListaDeMencoesParaAsDoCursoSeNaoExistirem()
-        Fill(cc)
+        Fill(Mencoes)
         dirtyWarning.SetWarningsToEnableTo(True)
         dirtyWarning.IsInEditMode = encheDadosDeArranques
     End Sub
@@ -309,7 +309,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
     Private Sub Apaga(i As ListViewItem)
         Dim m = TryCast(i.Tag, AvaliacaoQualitativa)
-        cc.Remove(m)
+        Mencoes.Remove(m)
         ' The delete goes to the store at once, without waiting for Gravar. Leaving without saving
         ' does not bring the grade back.
         MencoesInstrumentosDeAvaliacao.Delete(m)
@@ -387,7 +387,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         ' Only entries with both bounds set and a start different from the end add coverage. A
         ' single-value grade such as 20–20 leaves 20 uncovered, and GamasComBuracos then reports a
         ' gap.
-        cc.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "" AndAlso x.Inicio <> x.Fim).ForEach(Sub(r) gamas.AddRange(gu.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
+        Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "" AndAlso x.Inicio <> x.Fim).ForEach(Sub(r) gamas.AddRange(gu.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
         Return gamas
     End Function
 
@@ -404,7 +404,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
         ' Ranges include both ends, so 0–10 and 10–20 share 10 and count as intersecting, while
         ' 0–9 and 10–20 do not. Entries whose start equals their end, or with an empty bound, are skipped here.
-        For Each men In cc.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio <> "" AndAlso x.Fim <> "")
+        For Each men In Mencoes.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio <> "" AndAlso x.Fim <> "")
             Dim start As Integer = men.Inicio
             Dim [end] As Integer = men.Fim
             For numero = start To [end]
@@ -429,7 +429,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         ' entry adds another message. Erros only tests whether the list is empty.
         Dim gamasCadastradas = New List(Of String)
         Dim gamasValidas = GetGamasValidas()
-        For Each men In cc.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "")
+        For Each men In Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "")
             Dim start As Integer = men.Inicio
             Dim [end] As Integer = men.Fim
             For numero = start To [end]
@@ -455,7 +455,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim r As New List(Of String)
         ' Grouping ignores case and returns the lowercased text: "Bom" and "bom" give one entry,
         ' "bom".
-        Dim repetidas = cc.GroupBy(Function(men) men.Valor.ToLower(),
+        Dim repetidas = Mencoes.GroupBy(Function(men) men.Valor.ToLower(),
                                     Function(Valor, c) New With {.Valor = Valor, .Ocurrencias = c.Count()}) _
                                     .Where(Function(x) x.Ocurrencias > 1)
         repetidas.ForEach(Sub(x) r.Add(x.Valor))
@@ -463,12 +463,12 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     End Function
 
     Private Function MencoesVazias() As Boolean
-        Dim l = cc.Where(Function(x) x.Valor.Trim = "").Count > 0
+        Dim l = Mencoes.Where(Function(x) x.Valor.Trim = "").Count > 0
         Return l
     End Function
 
     Private Function DescricoesVazias() As Boolean
-        Dim l = cc.Where(Function(x) x.Descricao.Trim = "").Count > 0
+        Dim l = Mencoes.Where(Function(x) x.Descricao.Trim = "").Count > 0
         Return l
     End Function
 
@@ -485,7 +485,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
     Private Function DescricoesRepetidas() As List(Of String)
         Dim r As New List(Of String)
-        Dim repetidas = cc.GroupBy(Function(men) men.Descricao.ToLower(),
+        Dim repetidas = Mencoes.GroupBy(Function(men) men.Descricao.ToLower(),
                                     Function(Descricao, c) New With {.Descricao = Descricao, .Ocurrencias = c.Count()}) _
                                     .Where(Function(x) x.Ocurrencias > 1)
         repetidas.ForEach(Sub(x) r.Add(x.Descricao))
@@ -494,7 +494,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
     Private Function VerificaIntervalosVazios() As Boolean
         ' Bounds that are Nothing or only whitespace both count as empty.
-        Dim l = cc.Where(Function(x) x.Inicio Is Nothing OrElse x.Fim Is Nothing OrElse x.Inicio.Trim() = "" OrElse x.Fim.Trim() = "")
+        Dim l = Mencoes.Where(Function(x) x.Inicio Is Nothing OrElse x.Fim Is Nothing OrElse x.Inicio.Trim() = "" OrElse x.Fim.Trim() = "")
         Return l.Count() > 0
     End Function
 

@@ -75,19 +75,19 @@ Public Class JCriarUFCDProfissional
     Private Sub txtCodigoUFCD_EnterKeyDown(objSender As Object, objArgs As Gizmox.WebGUI.Forms.KeyEventArgs) Handles txtCodigoUFCD.EnterKeyDown
         If Trim(txtCodigoUFCD.Text) = "" Then Exit Sub
 
-        Dim psl = New CursoUFCDService().GetUFCD(txtCodigoUFCD.Text, _CursoDoTipoUC)
+        Dim ufcds = New CursoUFCDService().GetUFCD(txtCodigoUFCD.Text, _CursoDoTipoUC)
 
         ' With several matches the chooser fills the fields through EscolheuUFCD, so nothing is
         ' filled here.
-        If psl.Count > 1 Then
+        If ufcds.Count > 1 Then
             Dim frm As New JCriarUFCDProfissional_Escolher
             AddHandler frm.EscolheuUFCD, AddressOf FillDadosUFCD
-            frm.PopulateForm(psl)
+            frm.PopulateForm(ufcds)
             frm.ShowDialog()
             Exit Sub
         End If
 
-        FillDadosUFCD(psl.FirstOrDefault())
+        FillDadosUFCD(ufcds.FirstOrDefault())
     End Sub
 
     Private Sub FillDadosUFCD(ByVal dtoEsc As DTOLinhaUFCD)
@@ -127,11 +127,11 @@ Public Class JCriarUFCDProfissional
             Double.TryParse(Trim(txtPontosCredito.Text).Replace(",", "."), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, Valor)
         End If
 
-        Dim psl As ValidationResult = _vm.Save(txtCodigoUFCD.Text, txtDescricaoUFCD.Text, txtCargaHoraria.Text, _CursoDoTipoUC, Valor)
+        Dim resultado As ValidationResult = _vm.Save(txtCodigoUFCD.Text, txtDescricaoUFCD.Text, txtCargaHoraria.Text, _CursoDoTipoUC, Valor)
 
-        If Not psl.IsValid Then
+        If Not resultado.IsValid Then
             Me.Cursor = Cursors.Default
-            MyMsg.W(psl.Message)
+            MyMsg.W(resultado.Message)
             Exit Sub
         End If
 

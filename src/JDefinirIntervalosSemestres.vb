@@ -41,17 +41,17 @@ Public Class JDefinirIntervalosSemestres
         If DGIntevalosNiveis.SkipCellClick(e) Then Return
 
         If {dgtInicio.Index, dgtFim.Index}.Contains(e.ColumnIndex) Then
-            Using jface As New JInserirPesosDecimaisSemestres
-                jface.SetAlfanumeric()
-                jface.SetDecimal()
-                jface.PopulateForm(e.ColumnIndex, e.RowIndex, 5)
-                AddHandler jface.InserirIntervalo, AddressOf AtualizaValor
-                AddHandler jface.RemoveCores, AddressOf LimpaCoresColuna
+            Using jInserirIntervalo As New JInserirPesosDecimaisSemestres
+                jInserirIntervalo.SetAlfanumeric()
+                jInserirIntervalo.SetDecimal()
+                jInserirIntervalo.PopulateForm(e.ColumnIndex, e.RowIndex, 5)
+                AddHandler jInserirIntervalo.InserirIntervalo, AddressOf AtualizaValor
+                AddHandler jInserirIntervalo.RemoveCores, AddressOf LimpaCoresColuna
 
-                jface.Text = "CONFIGURAR INTERVALOS"
-                jface.SetLabelText("Prima Enter depois de inserir cada valor.")
+                jInserirIntervalo.Text = "CONFIGURAR INTERVALOS"
+                jInserirIntervalo.SetLabelText("Prima Enter depois de inserir cada valor.")
 
-                jface.ShowDialog()
+                jInserirIntervalo.ShowDialog()
             End Using
         End If
 

@@ -7,37 +7,37 @@ Public Class JDiretoresDeCursoProfissional
 
     Private Sub PreencheComboProfessores(ByVal lIdProfs As List(Of Integer))
         Dim idEscola = ApplicationHelper.GetFromApplication().Escola.ID
-        Dim dtProrts As New DataTable
-        dtProrts.Columns.Add("PK_Professor", GetType(Integer))
-        dtProrts.Columns.Add("Professor", GetType(String))
-        dtProrts.AcceptChanges()
-        dtProrts.Rows.Add(0, " ")
-        dtProrts.AcceptChanges()
+        Dim dtProfessores As New DataTable
+        dtProfessores.Columns.Add("PK_Professor", GetType(Integer))
+        dtProfessores.Columns.Add("Professor", GetType(String))
+        dtProfessores.AcceptChanges()
+        dtProfessores.Rows.Add(0, " ")
+        dtProfessores.AcceptChanges()
 
         Dim lProfs = ServicoProfessor.DaListaProfessores(idEscola)
 
         For Each prof In lProfs
-            dtProrts.Rows.Add(prof.PK_Professor, prof.Nome)
-            dtProrts.AcceptChanges()
+            dtProfessores.Rows.Add(prof.PK_Professor, prof.Nome)
+            dtProfessores.AcceptChanges()
         Next
 
         ' Teachers who are already directors but absent from the school's list get their own row.
         ' Without it, the later SelectedValue for them would match no row.
         For Each idProfessor In lIdProfs
             If Not lProfs.Any(Function(x) x.PK_Professor = idProfessor) Then
-                dtProrts.Rows.Add(idProfessor, ServicoProfessor.GetNomeProfessor(idProfessor))
+                dtProfessores.Rows.Add(idProfessor, ServicoProfessor.GetNomeProfessor(idProfessor))
             End If
         Next
 
-        Gui.FillCombo(cmbDirectorCurso1Ano, dtProrts.Sort("Professor", True).ToTable, "Professor", "Pk_Professor")
+        Gui.FillCombo(cmbDirectorCurso1Ano, dtProfessores.Sort("Professor", True).ToTable, "Professor", "Pk_Professor")
         ' Starts with no teacher selected. PopulateForm selects one only where the class has a
         ' director.
         cmbDirectorCurso1Ano.SelectedItem = Nothing
         ' Each combo gets its own table so that, through shared binding, a choice in one does not
         ' move the others.
-        Gui.FillCombo(cmbDirectorCurso2Ano, dtProrts.Sort("Professor", True).ToTable.Copy, "Professor", "Pk_Professor")
+        Gui.FillCombo(cmbDirectorCurso2Ano, dtProfessores.Sort("Professor", True).ToTable.Copy, "Professor", "Pk_Professor")
         cmbDirectorCurso2Ano.SelectedItem = Nothing
-        Gui.FillCombo(cmbDirectorCurso3Ano, dtProrts.Sort("Professor", True).ToTable.Copy, "Professor", "Pk_Professor")
+        Gui.FillCombo(cmbDirectorCurso3Ano, dtProfessores.Sort("Professor", True).ToTable.Copy, "Professor", "Pk_Professor")
         cmbDirectorCurso3Ano.SelectedItem = Nothing
     End Sub
 

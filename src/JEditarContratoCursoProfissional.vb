@@ -345,8 +345,8 @@ Public Class JEditarContratoCursoProfissional
 		Morada2 = aluno.Residencia
 
 		Dim codfreg As String = Mid(svtl.DaCodFreguesia(svtl.TryGetValue(aluno.Id_Naturalidade, 0)), 1, 4)
-		Dim ets As New InovarServices.GLOBAL_.UtilService
-		Concelho = ets.DaConcelho(codfreg).Concelho
+		Dim servicoConcelhos As New InovarServices.GLOBAL_.UtilService
+		Concelho = servicoConcelhos.DaConcelho(codfreg).Concelho
 
 		Dim report As Stream = P022.GetReportAsStream(tabelaReport, DiaData, MesData, AnoData, aluno.Nome, Morada, TipoDIdent, DocId_Num, ExportFormatType.PortableDocFormat, DocIdNrFContribuinte, DocIdNrCC, DocIdFilMae, DocIdFilPai, DocIdValidade, DocId, Morada2, Concelho, dadosaluno.Naturalidade.Estrangeiro, NacionalidadePortuguesa)
 		Return report

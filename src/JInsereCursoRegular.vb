@@ -377,8 +377,8 @@ Public Class JInsereCursoRegular
         ' reads when nothing is selected.
         dt.Rows.Add(0, "")
 
-        Dim supersvc As New ProfessorService
-        For Each prof In supersvc.DaListaProfessores(ApplicationHelper.GetFromApplication().Escola.ID, True)
+        Dim servicoProfessores As New ProfessorService
+        For Each prof In servicoProfessores.DaListaProfessores(ApplicationHelper.GetFromApplication().Escola.ID, True)
             dt.Rows.Add(prof.PK_Professor, prof.Nome)
 
         Next

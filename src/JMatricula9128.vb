@@ -320,28 +320,28 @@ Public Class JMatricula9128
                 End Using
             End If
         Else
-            Dim ope As List(Of Tuple(Of Integer, String)) = Nothing
+            Dim turmasDisponiveis As List(Of Tuple(Of Integer, String)) = Nothing
 
             ' The turma picker only opens on the Turma column of the year being enrolled. Offers
             ' are matched on disciplina, option group and type.
             If e.ColumnIndex = dgtTurma10.Index And currentMatDisc.GetAnoAMatricular = 14 Then
-                ope = lOfertas10.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
+                turmasDisponiveis = lOfertas10.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
             End If
             If e.ColumnIndex = dgtTurma11.Index And currentMatDisc.GetAnoAMatricular = 15 Then
-                ope = lOfertas11.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
+                turmasDisponiveis = lOfertas11.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
             End If
             If e.ColumnIndex = dgtTurma12.Index And currentMatDisc.GetAnoAMatricular = 16 Then
-                ope = lOfertas12.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
+                turmasDisponiveis = lOfertas12.FindAll(Function(x) x.IdDisciplina = currentMatDisc.Matriz.Fk_Disciplina AndAlso x.IdGrupo = currentMatDisc.Matriz.Fk_GrupoOpcaoDisciplinar AndAlso x.IdTipo = currentMatDisc.IdTipo).Select(Function(x) Tuple.Create(x.IdOC, x.Turma)).ToList
             End If
 
-            If ope IsNot Nothing Then
+            If turmasDisponiveis IsNot Nothing Then
                 ' With no matching offer, the user is warned and no picker opens.
-                If ope.Any = False Then
+                If turmasDisponiveis.Any = False Then
                     MyMsg.W("Não existem nenhuma turma para esta disciplina.") : Exit Sub
                 End If
 
                 Using j As New JDisciplinaPicker
-                    j.Populate("Escolher turma", ope, AddressOf RecebeTurmaEscolhida)
+                    j.Populate("Escolher turma", turmasDisponiveis, AddressOf RecebeTurmaEscolhida)
                     j.ShowPopup()
                 End Using
             End If

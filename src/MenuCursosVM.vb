@@ -131,7 +131,7 @@ Public Class MenuCursosVM
 
             ' Courses with no totals entry get zero classes and zero students.
             Dim def As New Tuple(Of Integer, Integer)(0, 0)
-            Dim hh = totaisCurso.Try(item.PK_Curso, def)
+            Dim totais = totaisCurso.Try(item.PK_Curso, def)
             ' This runs after the naming rules above and replaces both names with the plain course
             ' name.
             If item.FK_NivelEnsino = 39 Then
@@ -139,7 +139,7 @@ Public Class MenuCursosVM
                 pr2 = item.Nome
             End If
             res.Add(New Curso With {.CursoId = item.PK_Curso, .Nome = pr, .PretyName = pr2, _
-                       .ContagemTurmas = hh.Item1, .ContagemAlunos = hh.Item2, .IsRegular = True, _
+                       .ContagemTurmas = totais.Item1, .ContagemAlunos = totais.Item2, .IsRegular = True, _
                        .NivelEnsinoId = item.FK_NivelEnsino, .DesignacaoNivelEnsino = item.DesignacaoNivelEnsino, .DecretoLei = item.DecretoLei, .CursoOficial = item.CursoOficial, .CodigoInterno = item.Codigo_Interno})
         Next
 

@@ -91,10 +91,10 @@ Public MustInherit Class JCriarUFCDProfissionalVM_Common
             If Ufcds.HasItems Then
 
                 If Me.ForcarDaMesmaArea Then
-                    Dim TestDaMesmaAreaECamalta As Func(Of DTOLinhaUFCD, Boolean) = Function(x) x._CodigoArea = _CodigoArea AndAlso x._CodigoReferencia = _CodigoReferencia
+                    Dim DaMesmaAreaEReferencial As Func(Of DTOLinhaUFCD, Boolean) = Function(x) x._CodigoArea = _CodigoArea AndAlso x._CodigoReferencia = _CodigoReferencia
 
-                    If Ufcds.HasItems(TestDaMesmaAreaECamalta) Then
-                        _dto = Ufcds.FirstOrDefault(TestDaMesmaAreaECamalta)
+                    If Ufcds.HasItems(DaMesmaAreaEReferencial) Then
+                        _dto = Ufcds.FirstOrDefault(DaMesmaAreaEReferencial)
                     Else ' não existe da mesma área para reaproveitar
                         ' Only hours, code and description are copied, so PK stays 0 and area and
                         ' reference stay the course's. DaBadData_Escolha and EscolheUFCD therefore
