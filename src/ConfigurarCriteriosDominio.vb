@@ -420,13 +420,13 @@ Public Class ConfigurarCriteriosDominio
     ''' Converts a share of the domain into a share of the final grade. For example, 25 with domain
     ''' weight 40 gives 10. A domain weight of 0 gives 0.
     ''' </summary>
-    Private Function ConversorBase(unknownBaseValue As Double, unknownConverter As Double) As Double
+    Private Function ConversorBase(pesoNoDominio As Double, pesoDoDominio As Double) As Double
 
-        If unknownConverter = 0 Then
-            Return unknownConverter
+        If pesoDoDominio = 0 Then
+            Return pesoDoDominio
         End If
 
-        Dim toPercentage As Double = unknownConverter * unknownBaseValue / 100
+        Dim toPercentage As Double = pesoDoDominio * pesoNoDominio / 100
         Return toPercentage
     End Function
 

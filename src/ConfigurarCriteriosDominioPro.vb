@@ -390,11 +390,11 @@ Partial Public Class ConfigurarCriteriosDominioPro
         Next
     End Sub
 
-    Private Function ConversorBase(ByVal unknownBaseValue As Double, ByVal unknownConverter As Double) As Double
+    Private Function ConversorBase(ByVal pesoNoDominio As Double, ByVal pesoDoDominio As Double) As Double
         ' A converter of 0 returns 0. Otherwise the result is the value taken as a percentage of
         ' the converter: value 25 with converter 40 gives 10.
-        If unknownConverter = 0 Then Return unknownConverter
-        Return (unknownConverter * unknownBaseValue / 100)
+        If pesoDoDominio = 0 Then Return pesoDoDominio
+        Return (pesoDoDominio * pesoNoDominio / 100)
     End Function
 
     Private Sub MostrarContas()

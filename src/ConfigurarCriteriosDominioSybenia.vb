@@ -301,12 +301,12 @@ Public Class ConfigurarCriteriosDominioSybenia
     ''' This returns 0 when the converter is 0, otherwise converter × base / 100. For example, a
     ''' converter of 40 and a base of 25 give 10.
     ''' </summary>
-    Private Function ConversorBase(unknownBaseValue As Double, unknownConverter As Double) As Double
+    Private Function ConversorBase(pesoNoDominio As Double, pesoDoDominio As Double) As Double
         Dim r As Double
-        If unknownConverter = 0 Then
-            r = unknownConverter
+        If pesoDoDominio = 0 Then
+            r = pesoDoDominio
         Else
-            r = unknownConverter * unknownBaseValue / 100
+            r = pesoDoDominio * pesoNoDominio / 100
         End If
 
         Return r

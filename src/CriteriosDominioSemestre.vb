@@ -516,10 +516,10 @@ Public Class CriteriosDominioSemestre
     ''' Converts a share of the domain into a share of the final grade: 25 of a domain weighted 40
     ''' gives 10. A zero domain weight returns 0.
     ''' </summary>
-    Private Function ConversorBase(unknownBaseValue As Double, unknownConverter As Decimal) As Decimal
-        If unknownConverter = 0 Then Return unknownConverter
+    Private Function ConversorBase(pesoNoDominio As Double, pesoDoDominio As Decimal) As Decimal
+        If pesoDoDominio = 0 Then Return pesoDoDominio
 
-        Return (unknownConverter * CDec(unknownBaseValue)) / 100
+        Return (pesoDoDominio * CDec(pesoNoDominio)) / 100
     End Function
 
     ''' <summary>

@@ -463,12 +463,12 @@ Public Class CriteriosDominioV2
         actDirty.Invoke()
     End Sub
 
-    Private Function ConversorBase(unknownBaseValue As Double, unknownConverter As Double) As Double
+    Private Function ConversorBase(pesoNoDominio As Double, pesoDoDominio As Double) As Double
 
-        If unknownConverter = 0 Then
-            Return unknownConverter
+        If pesoDoDominio = 0 Then
+            Return pesoDoDominio
         Else
-            Return (unknownConverter * unknownBaseValue) / 100
+            Return (pesoDoDominio * pesoNoDominio) / 100
         End If
 
     End Function

@@ -326,9 +326,9 @@ Public Class CriteriosDominioV2Modulos
 
     End Sub
 
-    Private Function ConversorBase(unknownBaseValue As Double, unknownConverter As Double) As Double
-        If unknownConverter = 0 Then Return unknownConverter
-        Return unknownConverter * unknownBaseValue / 100
+    Private Function ConversorBase(pesoNoDominio As Double, pesoDoDominio As Double) As Double
+        If pesoDoDominio = 0 Then Return pesoDoDominio
+        Return pesoDoDominio * pesoNoDominio / 100
     End Function
 
 
