@@ -253,7 +253,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
             ' Each module needs a log bucket before its domain controls are created, because
             ' SetLog drops logs whose key has no bucket. Existing buckets are kept so that pending
             ' logs survive reselection.
-            Dim key = Tuple.Create(anoDisciplinaSelecionada, CInt(m.Pk_ModuloCurricular))
+            Dim key = Tuple.Create(anoDisciplinaSelecionada, m.Pk_ModuloCurricular)
 
             If Not Me.dLogDisciplina.ContainsKey(key) Then
                 Me.dLogDisciplina(key) = New List(Of LogDominio)
@@ -423,14 +423,14 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
     ''' run.
     ''' </summary>
     Private Sub SetLog(adh As AnosDisciplinaHelper, modulo As ModuloCurricular, Log As LogDominio)
-        Dim key = Tuple.Create(adh, CInt(modulo.Pk_ModuloCurricular))
+        Dim key = Tuple.Create(adh, modulo.Pk_ModuloCurricular)
         If Me.dLogDisciplina IsNot Nothing AndAlso Me.dLogDisciplina.ContainsKey(key) Then
             Me.dLogDisciplina(key).Add(Log)
         End If
     End Sub
 
     Private Sub SaveLog(adh As AnosDisciplinaHelper, modulo As ModuloCurricular)
-        Dim key = Tuple.Create(adh, CInt(modulo.Pk_ModuloCurricular))
+        Dim key = Tuple.Create(adh, modulo.Pk_ModuloCurricular)
         If Me.dLogDisciplina IsNot Nothing AndAlso Me.dLogDisciplina.ContainsKey(key) AndAlso Me.dLogDisciplina(key).HasItems Then
             Dim log As New AlteracaoCriteriosProfissional()
             Dim DTO As New AlteracaoCriteriosProfissional.DTO With

@@ -72,7 +72,7 @@ Public Class ConfigurarCriteriosDominioSybenia
         txtPesoDminio.Validator = Utils.PositiveDecimal
         txtPesoDminio.Text = p.Peso.ToString
 
-        lblSum.Tag = 1
+        lblSum.Tag = Periodo
 
         SetLabelSize()
         FillDataGrid(p.Instrumentos)
@@ -106,7 +106,7 @@ Public Class ConfigurarCriteriosDominioSybenia
                       ' The weight cell's Tag holds the period 1 weight object that the popup
                       ' edits and RenderValorCelula reads. The row Tag holds the instrument, so
                       ' deleting and renaming can reach the model object.
-                      DGInstrumentosDeAvaliacao.LastRow().Cells(dgtPeso.Index).Tag = t.Pesos.FirstOrDefault(Function(p) p.Periodo = 1)
+                      DGInstrumentosDeAvaliacao.LastRow().Cells(dgtPeso.Index).Tag = t.Pesos.FirstOrDefault(Function(p) p.Periodo = Periodo)
                       DGInstrumentosDeAvaliacao.LastRow().Tag = t
 
                   End Sub)
@@ -123,7 +123,7 @@ Public Class ConfigurarCriteriosDominioSybenia
                       DGInstrumentosDeAvaliacao.Rows.Add(x.Nome)
                       ' A new instrument gets exactly one period, period 1, with weight 0.
                       Dim u = CriaInstrumentoPeriodo(x, 1)
-                      DGInstrumentosDeAvaliacao.LastRow().Cells(dgtPeso.Index).Tag = u.Pesos.FirstOrDefault(Function(p) p.Periodo = 1)
+                      DGInstrumentosDeAvaliacao.LastRow().Cells(dgtPeso.Index).Tag = u.Pesos.FirstOrDefault(Function(p) p.Periodo = Periodo)
 
                       DGInstrumentosDeAvaliacao.LastRow().Tag = u
                       p.Instrumentos.Add(u)

@@ -708,7 +708,6 @@ Public Class CriteriosDominioSemestre
         If labelSelecionada.IsIn({1}) Then
             sum = p.SomaPesoPorPeriodoComResto(1) + value
         ElseIf labelSelecionada.IsIn({2, 3}) Then
-            Dim TirateimaEste = p.SomaPesoPorPeriodoComResto(2)
             sum = p.SomaPesoPorPeriodoComResto(2) + value
         ElseIf labelSelecionada.IsIn({4, 5, 6}) Then
             sum = p.SomaPesoPorPeriodoComResto(3) + value

@@ -342,7 +342,7 @@ Public Class CriteriosDominioV2
         MostrarContas(3)
         MostrarContas(4)
 
-        SetLog(DTO.AccaoDominio.Removeu, Utils.CInteger(CAv2ToDelete.IDSubDominio), "")
+        SetLog(DTO.AccaoDominio.Removeu, CAv2ToDelete.IDSubDominio, "")
     End Sub
 
     Private Sub MostraPopUpEditarDatas()

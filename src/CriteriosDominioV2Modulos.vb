@@ -252,7 +252,7 @@ Public Class CriteriosDominioV2Modulos
 
         SetLog(Accao:=InovarServices.EnsinoBasico.Log.
                AlteracaoCriterios.
-               DTO.AccaoDominio.Eliminar, CodigoInstrumento:=Utils.CInteger(c.IDSubDominio), Instrumento:="")
+               DTO.AccaoDominio.Eliminar, CodigoInstrumento:=c.IDSubDominio, Instrumento:="")
 
     End Sub
 

@@ -130,8 +130,8 @@ Public Class JConfigCurso
         Dim NotInList As New List(Of Tuple(Of Integer, String))
         ' Disciplines of the official course form the main list, and the rest appear only under
         ' the show-all option.
-        myLDisciplinas.FindAll(Function(x) InIdList.Contains(x.Pk_Disciplina)).ForEach(Sub(x) InList.Add(Tuple.Create(x.Pk_Disciplina, CStr(x.NomeExtenso))))
-        myLDisciplinas.FindAll(Function(x) Not InIdList.Contains(x.Pk_Disciplina)).ForEach(Sub(x) NotInList.Add(Tuple.Create(x.Pk_Disciplina, CStr(x.NomeExtenso))))
+        myLDisciplinas.FindAll(Function(x) InIdList.Contains(x.Pk_Disciplina)).ForEach(Sub(x) InList.Add(Tuple.Create(x.Pk_Disciplina, x.NomeExtenso)))
+        myLDisciplinas.FindAll(Function(x) Not InIdList.Contains(x.Pk_Disciplina)).ForEach(Sub(x) NotInList.Add(Tuple.Create(x.Pk_Disciplina, x.NomeExtenso)))
         Using Picker As New JDisciplinaPicker()
             Picker.Populate("Escolher disciplina", "Mostrar todas as disciplinas", InList, NotInList, AddressOf RecebeDisciplina)
             Picker.ShowPopup()

@@ -463,13 +463,11 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     End Function
 
     Private Function MencoesVazias() As Boolean
-        Dim l = Mencoes.Where(Function(x) x.Valor.Trim = "").Count > 0
-        Return l
+        Return Mencoes.Where(Function(x) x.Valor.Trim = "").Count > 0
     End Function
 
     Private Function DescricoesVazias() As Boolean
-        Dim l = Mencoes.Where(Function(x) x.Descricao.Trim = "").Count > 0
-        Return l
+        Return Mencoes.Where(Function(x) x.Descricao.Trim = "").Count > 0
     End Function
 
     Private Function DaGamaDeNumerosDaMensao(m As AvaliacaoQualitativa) As List(Of Integer)

@@ -87,11 +87,11 @@ Public Class JDefinirIntervalos
 
         If colIndex = dgtInicio.Index Then
             ' Stores the text of the converted number, while the cell shows the string as typed.
-            nivel.Inicio = CStr(CType(valor, Double))
+            nivel.Inicio = CStr(nvalor)
         End If
 
         If colIndex = dgtFim.Index Then
-            nivel.Fim = CStr(CType(valor, Double))
+            nivel.Fim = CStr(nvalor)
         End If
 
         DGIntevalosNiveis.Rows(rowIndex).Cells(colIndex).Value = valor

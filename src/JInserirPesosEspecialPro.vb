@@ -30,7 +30,6 @@ Public Class JInserirPesosEspecialPro
         ' Weights outside 0 to 100 are dropped silently and the text is kept.
         If QuantDouble > 100 Then Exit Sub
         If QuantDouble < 0 Then Exit Sub
-        Dim configCriterios = InovarServices.CriteriosDeAvaliacao.CriteriosDeAvaliacaoConfigCursosService.Get(InovarMais.Core.Shared.AppItem.Cursos)
 
 
         RaiseEvent InserirPeso(txtPeso.Text)
