@@ -256,9 +256,9 @@ Public Class ConfigurarCriteriosDominioSybenia
         ' The running total drops this cell's previous weight before adding the new one, so
         ' re-entering a value for the same row is not counted twice. Because weights are relative
         ' to the domain, the limit is 100.
-        Dim ass As String = p.SomaPesoPorPeriodoComResto(Periodo) - If(f Is Nothing, 0, f.Peso) + r
+        Dim soma As String = p.SomaPesoPorPeriodoComResto(Periodo) - If(f Is Nothing, 0, f.Peso) + r
 
-        If Decimal.Parse(ass.Substring(0, Math.Min(10, ass.Length))) > 100 Then
+        If Decimal.Parse(soma.Substring(0, Math.Min(10, soma.Length))) > 100 Then
             MyMsg.W("O somatório do peso dos instrumentos não pode ultrapassar o peso do domínio.")
             Return
         End If
