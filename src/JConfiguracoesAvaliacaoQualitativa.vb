@@ -15,7 +15,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     Private escalaNotasZeroVinte As Boolean
     Private cbx As List(Of CheckBox) = New List(Of CheckBox)()
     Dim rbtFill As Boolean = False
-    Private gu As UtilService = New UtilService()
+    Private servicoUtil As UtilService = New UtilService()
 
     Dim m As ModelosDeInstrumentosDeAvaliacao.NivelDeEnsino
     Public Property Mencoes As List(Of AvaliacaoQualitativa) = New List(Of AvaliacaoQualitativa)
@@ -263,9 +263,9 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
     Sub Save()
         Dim c As New List(Of AvaliacaoQualitativa)()
-        For Each itmg As Gizmox.WebGUI.Forms.ListViewItem In LVNotas.Items
+        For Each linha As Gizmox.WebGUI.Forms.ListViewItem In LVNotas.Items
 
-            Dim m = TryCast(itmg.Tag, AvaliacaoQualitativa)
+            Dim m = TryCast(linha.Tag, AvaliacaoQualitativa)
             ' Rows without a Menção are not saved.
             If (m.Valor <> "") Then
                 c.Add(m)
@@ -375,9 +375,9 @@ Public Class JConfiguracoesAvaliacaoQualitativa
     ''' </summary>
     Private Function GetGamasValidas() As List(Of String)
         If Not escalaNotasZeroVinte Then
-            Return gu.ForXtoY(0, 100).Select(Function(x) x.ToString()).ToList()
+            Return servicoUtil.ForXtoY(0, 100).Select(Function(x) x.ToString()).ToList()
         Else
-            Return gu.ForXtoY(0, 20).Select(Function(x) x.ToString()).ToList()
+            Return servicoUtil.ForXtoY(0, 20).Select(Function(x) x.ToString()).ToList()
         End If
 
     End Function
@@ -387,7 +387,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         ' Only entries with both bounds set and a start different from the end add coverage. A
         ' single-value grade such as 20–20 leaves 20 uncovered, and GamasComBuracos then reports a
         ' gap.
-        Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "" AndAlso x.Inicio <> x.Fim).ForEach(Sub(r) gamas.AddRange(gu.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
+        Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "" AndAlso x.Inicio <> x.Fim).ForEach(Sub(r) gamas.AddRange(servicoUtil.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
         Return gamas
     End Function
 

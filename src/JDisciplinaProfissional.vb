@@ -851,15 +851,15 @@ Public Class JDisciplinaProfissional
         Dim J = New JCriarUFCDProfissional()
         Dim Servs As New ProfissionalCursoService()
         Dim isModuloCurso = Servs.CheckCursoDoTipoUC(0, _FK_Turma1)
-        Dim Vmn = New ViewModels.JCriarUFCDProfissionalVM_ModoEscolherParaFCT("", "", "", "", False)
+        Dim vm = New ViewModels.JCriarUFCDProfissionalVM_ModoEscolherParaFCT("", "", "", "", False)
 
         ' The chosen UFCD is inserted only after the user confirms the FCT assignment.
         Dim a As Action(Of DTOLinhaUFCD) = Sub(UFCD)
                                                MyMsg.YN("Atribuir esta UFCD a Formação em Contexto de Trabalho?", "FCT", Sub() Me.InserirUFCD(UFCD._PKUFCD, UFCD._CodigoUFCD, UFCD._UFCD, UFCD._CargaHorariaUnidade))
                                            End Sub
 
-        Vmn.OnSave = a
-        J.FomLoad_Mine(Vmn, False, isModuloCurso, Nothing)
+        vm.OnSave = a
+        J.FomLoad_Mine(vm, False, isModuloCurso, Nothing)
 
         J.ShowDialog()
     End Sub
@@ -982,14 +982,14 @@ Public Class JDisciplinaProfissional
         Dim J = New JCriarUFCDProfissional()
         Dim Servs As New ProfissionalCursoService()
         Dim isModuloCurso = Servs.CheckCursoDoTipoUC(0, _FK_Turma1)
-        Dim Vmn = New ViewModels.JCriarUFCDProfissionalVM_ModoEscolherParaFCT("", "", "", "", False)
+        Dim vm = New ViewModels.JCriarUFCDProfissionalVM_ModoEscolherParaFCT("", "", "", "", False)
 
         Dim a As Action(Of DTOLinhaUFCD) = Sub(UFCD)
                                                MyMsg.YN("Atribuir esta UFCD a '" & Me.nomeDisciplina & "'", "UFCD", Sub() Me.InserirUFCD(UFCD._PKUFCD, UFCD._CodigoUFCD, UFCD._UFCD, UFCD._CargaHorariaUnidade))
                                            End Sub
 
-        Vmn.OnSave = a
-        J.FomLoad_Mine(Vmn, False, isModuloCurso, Nothing)
+        vm.OnSave = a
+        J.FomLoad_Mine(vm, False, isModuloCurso, Nothing)
 
         J.ShowDialog()
     End Sub

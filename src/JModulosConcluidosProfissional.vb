@@ -50,10 +50,10 @@ Public Class JModulosConcluidosProfissional
 
         Dim dRowsColor As Color = Drawing.Color.FromArgb(240, 240, 240)
 
-        Dim VLegen As String = "Neste menu poderá assinalar os módulos/ufcds que terminaram e em que nenhum aluno tenha sido aprovado."
-        VLegen &= vbCrLf & "Feita esta sinalização, o programa considera o módulo/ufcd por fazer, nos relatórios de módulos em atraso e pautas."
+        Dim legenda As String = "Neste menu poderá assinalar os módulos/ufcds que terminaram e em que nenhum aluno tenha sido aprovado."
+        legenda &= vbCrLf & "Feita esta sinalização, o programa considera o módulo/ufcd por fazer, nos relatórios de módulos em atraso e pautas."
 
-        lblLegenda.Text = VLegen
+        lblLegenda.Text = legenda
 
         Dim i As Integer = 1
         Dim dic As Dictionary(Of Integer, String) = sModulo.GetModulosConcluidos(_FKTurma1, _FKTurma2, _FKTurma3, _FKDisciplina, _FKComponenteFormacao)
