@@ -158,14 +158,11 @@ Public Class DisciplinasCEF
             ' Reordering from the context menu refills the grid so the new order shows.
             contextMenu.SetActionWhenItemFinish(ContextMenuDisciplinasCurso.Item.RectificarOrdenacao,
                                                AddressOf PreencheDGDisciplinas)
-
-            ' Enabled only after the grid is filled, so loading does not count as an edit.
-            dirtyWarning.SetWarningsToEnableTo(True)
-            inicio = False
-        Else
-            dirtyWarning.SetWarningsToEnableTo(True)
-            inicio = False
         End If
+        ' Enabled only after the grid is filled, so loading does not count as an edit; a repeated
+        ' message enables them again too.
+        dirtyWarning.SetWarningsToEnableTo(True)
+        inicio = False
 
     End Sub
 
