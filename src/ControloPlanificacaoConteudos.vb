@@ -77,7 +77,7 @@ Public Class ControloPlanificacaoConteudos
         ' A new view model is built only when one of these keys differs from the current one;
         ' repeated calls with the same keys keep the loaded plan and its unsaved edits, and only
         ' the access rules below are reapplied.
-        If IsNothing(vm) OrElse vm.FK_Curso <> FK_Curso OrElse vm.FK_Ano <> FK_Ano OrElse vm.FK_Disciplina <> FK_Disciplina OrElse vm.FK_GrupoOpcaoDisciplinar <> FK_GrupoOpcaoDisciplinar OrElse vm.FK_Modulo <> FK_Modulo OrElse vm.AnoLectivo <> AnoLectivo OrElse vm.AplicacaoOrigem <> AplicacaoOrigem Then
+        If IsNothing(vm) OrElse vm.FK_Curso <> FK_Curso OrElse vm.FK_Ano <> FK_Ano OrElse vm.FK_Disciplina <> FK_Disciplina OrElse vm.FK_GrupoOpcaoDisciplinar <> FK_GrupoOpcaoDisciplinar OrElse vm.FK_TipoDisciplina <> FK_TipoDisciplina OrElse vm.FK_Modulo <> FK_Modulo OrElse vm.AnoLectivo <> AnoLectivo OrElse vm.AplicacaoOrigem <> AplicacaoOrigem Then
             ' Warnings stay off while the grid and the checkbox are filled by code, so loading a
             ' plan does not count as an unsaved change; they are turned back on after the fill.
             dirtyWarning.SetWarningsToEnableTo(False)
@@ -299,10 +299,12 @@ Public Class ControloPlanificacaoConteudos
 
             _refreshingDG = False
         Else
+            _refreshingDG = True
             Me.dgPlanificacao.Rows(e.RowIndex).Cells(dgvNumOrdem.Index).Value = original.NumeroOrdem
             Me.dgPlanificacao.Rows(e.RowIndex).Cells(dgvConteudo.Index).Value = original.Conteudo
             Me.dgPlanificacao.Rows(e.RowIndex).Cells(dgvSubConteudo.Index).Value = original.SubConteudo
             Me.dgPlanificacao.Rows(e.RowIndex).Cells(dgvTotalSumarios.Index).Value = original.TotalSumarios
+            _refreshingDG = False
 
             lblErros.Text = MSG_NaoEditouConteudo
         End If
@@ -551,16 +553,16 @@ Public Class ControloPlanificacaoConteudos
     ''' <param name="row"></param>
     ''' <returns></returns>
     Private Function DaDTODaRow(row As DataGridViewRow) As InovarServices.DALDTOs.DTOPlanificacaoConteudos
-        ' This writes the cell values into the DTO held in the row's Tag and returns that same
-        ' instance, not a copy, so the caller's "original" from DaTagDaRow already holds the new
-        ' values.
-        Dim dto = DaTagDaRow(row)
+        ' The cell values go into a copy of the row's Tag, so the Tag keeps the values as they were
+        ' before the edit. The texts are trimmed as the view model stores them, so the copy still
+        ' matches its item when it becomes the Tag.
+        Dim dto = DaTagDaRow(row).DeepClone()
         If IsNothing(dto) Then Return Nothing
 
         With row
             dto.NumeroOrdem = .Cells(dgvNumOrdem.Index).Value
-            dto.Conteudo = .Cells(dgvConteudo.Index).Value.ToString
-            dto.SubConteudo = .Cells(dgvSubConteudo.Index).Value.ToString
+            dto.Conteudo = .Cells(dgvConteudo.Index).Value.ToString.Trim
+            dto.SubConteudo = .Cells(dgvSubConteudo.Index).Value.ToString.Trim
             dto.TotalSumarios = .Cells(dgvTotalSumarios.Index).Value
         End With
 
