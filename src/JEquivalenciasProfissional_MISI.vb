@@ -101,8 +101,7 @@ Public Class JEquivalenciasProfissional_MISI
 
         If DisciplinasDoProfissional = False Then
             If cmbTurma.SelectedItem Is Nothing Then Exit Sub
-            Dim idTurma As Integer = cmbTurma.SelectedValue
-            ListaDisciplinasEquiv = ServicoMISI.DaTabelaEquivalenciaDisciplinasMISI(idTurma, "JEquivaProfissional_MISI")
+            ListaDisciplinasEquiv = ServicoMISI.DaTabelaEquivalenciaDisciplinasMISI(cmbTurma.SelectedValue, "JEquivaProfissional_MISI")
         End If
         If MostraTodasAsDisciplinas Then
             For Each Reg As DTOEquivalenciaDisciplinasMISI In ListaDisciplinasEquiv
@@ -175,9 +174,8 @@ Public Class JEquivalenciasProfissional_MISI
             colPesquisaDisciplinaMISI.Visible = True
             DGEquivalenciasMISI.Width = 735
             chkNaoExportaTurma.Visible = True
-            ' Setting Checked here also fires chkNaoExportaTurma_CheckedChanged whenever Inicio is
-            ' False (a class change after loading). When the state flips, that handler rewrites
-            ' every row's export flag to one value.
+            ' Its callers set Inicio = True, so setting Checked here leaves each row's stored export
+            ' flag as it is.
             chkNaoExportaTurma.Checked = estaSeleccionadoAlgumaDisciplina = False
         Else
             Me.Width = 660
@@ -209,6 +207,34 @@ Public Class JEquivalenciasProfissional_MISI
             cmbCursoCEF.Visible = False
             ' In profissional mode the contract type and CEF course are hidden and not editable.
             _canEditCursoCEF = False
+        End If
+
+        ' The arts course and the vocational area are those of the class now shown. With no class
+        ' selected, which is always the case in profissional mode, the id falls back to 0.
+        Dim idTurma As Integer = cmbTurma.GetSelectedItem(Of Integer)("ID", 0)
+        Dim ServicoTurma As New Global.InovarServices.EnsinoBasico.TurmaService
+
+        Dim hasArticuladoIntegrado As Boolean = ServicoTurma.VerificaSeTurmaTemAlunosNoEnsinoArticuladoIntegrado(idTurma)
+        pnlCursosArtisticos.Visible = hasArticuladoIntegrado
+        cmbCursosArtisticos.SelectedItem = Nothing
+        If hasArticuladoIntegrado Then
+            PreencheCursosArtisticosMISI()
+            Dim cursoArtisticoTurma As MISI.CursoArtistico.CursoArtisticoDetalhes = New CursoArtistico().GetCursoDaTurma(idTurma)
+            If cursoArtisticoTurma IsNot Nothing Then cmbCursosArtisticos.SelectedValue = cursoArtisticoTurma.CodCurso
+        End If
+
+        Dim ServicoNovoLayout = New TurmaServiceNovoLayout
+        Dim AnosTurma As Dictionary(Of NivelEnsino, Boolean) = ServicoNovoLayout.VerificaAnoTurmaPelaTurma(idTurma)
+
+        ' Vocational classes show the area combo, preset with the class's stored area.
+        Dim TemVocacional As Boolean = AnosTurma(NivelEnsino.Vocacional)
+        _TurmaSecundarioRegular = AnosTurma(NivelEnsino.Regular)
+
+        If TemVocacional Then
+            PAVocSec.Visible = True
+            PreencheComboAreasVocSec()
+            Dim AreaFormacaoVocSec As Integer = New GLOBAL_.UtilService().GetAreaFormacaoVocSecundario(idTurma)
+            cmbVocSec.SelectedValue = AreaFormacaoVocSec
         End If
 
     End Sub
@@ -266,33 +292,6 @@ Public Class JEquivalenciasProfissional_MISI
             PreencheTabela()
         End If
         chkAplicarParametros.Enabled = SessionHelper.GetFromSession.User.E_Administrador OrElse SessionHelper.GetFromSession.User.E_Servicos
-
-        ' Falls back to 0 when no class is selected, which is always the case in profissional mode
-        ' since the combo stays empty.
-        Dim idTurma As Integer = cmbTurma.GetSelectedItem(Of Integer)("ID", 0)
-        Dim ServicoTurma As New Global.InovarServices.EnsinoBasico.TurmaService
-
-        Dim hasArticuladoIntegrado As Boolean = ServicoTurma.VerificaSeTurmaTemAlunosNoEnsinoArticuladoIntegrado(idTurma)
-        pnlCursosArtisticos.Visible = hasArticuladoIntegrado
-        If hasArticuladoIntegrado Then
-            PreencheCursosArtisticosMISI()
-            Dim cursoArtisticoTurma As MISI.CursoArtistico.CursoArtisticoDetalhes = New CursoArtistico().GetCursoDaTurma(idTurma)
-            If cursoArtisticoTurma IsNot Nothing Then cmbCursosArtisticos.SelectedValue = cursoArtisticoTurma.CodCurso
-        End If
-
-        Dim ServicoNovoLayout = New TurmaServiceNovoLayout
-        Dim AnosTurma As Dictionary(Of NivelEnsino, Boolean) = ServicoNovoLayout.VerificaAnoTurmaPelaTurma(idTurma)
-
-        ' Vocational classes show the area combo, preset with the class's stored area.
-        Dim TemVocacional As Boolean = AnosTurma(NivelEnsino.Vocacional)
-        _TurmaSecundarioRegular = AnosTurma(NivelEnsino.Regular)
-
-        If TemVocacional Then
-            PAVocSec.Visible = True
-            PreencheComboAreasVocSec()
-            Dim AreaFormacaoVocSec As Integer = New GLOBAL_.UtilService().GetAreaFormacaoVocSecundario(idTurma)
-            cmbVocSec.SelectedValue = AreaFormacaoVocSec
-        End If
 
         Inicio = False
         Me.Cursor = Cursors.Default
@@ -394,7 +393,6 @@ Public Class JEquivalenciasProfissional_MISI
             serv.SetAreaFormacaoVocSecundario(idTurma, AreaFormacaoVocSec, ss.User.Username)
 
         End If
-        RaiseEvent GravouDados()
 
     End Sub
 
@@ -425,6 +423,8 @@ Public Class JEquivalenciasProfissional_MISI
         GravaTipoContratoME()
 
         Me.Cursor = Cursors.Default
+        ' Raised before the window can close, because closing removes every handler.
+        RaiseEvent GravouDados()
         ' With only one class listed, the window closes after saving. Otherwise the class list is
         ' rebuilt from the service and the grid is left empty until a class is picked.
         If cmbTurma.Items.Count = 1 Then
@@ -444,6 +444,7 @@ Public Class JEquivalenciasProfissional_MISI
                                                      SessionHelper.GetFromSession.User.Username, Extensions.UI.General.GetCallerIP(Me))
         GravaTipoContratoME()
         Me.Cursor = Cursors.Default
+        RaiseEvent GravouDados()
         ' Also closes in profissional mode, where there is no class combo to refresh.
         If cmbTurma.Items.Count = 1 Or DisciplinasDoProfissional Then
             Dispose()
@@ -466,7 +467,10 @@ Public Class JEquivalenciasProfissional_MISI
     Private Sub cmbTurma_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbTurma.SelectedValueChanged
         If Inicio = False AndAlso cmbTurma.SelectedItem IsNot Nothing Then
             Me.Cursor = Cursors.WaitCursor
+            ' Inicio = True keeps the export box, set to the new class's flags, from rewriting them.
+            Inicio = True
             PreencheTabela()
+            Inicio = False
             Me.Cursor = Cursors.Default
         End If
 
@@ -493,7 +497,7 @@ Public Class JEquivalenciasProfissional_MISI
     End Sub
 
     Private Sub DGEquivalenciasMISI_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGEquivalenciasMISI.CellClick
-        If DGEquivalenciasMISI.CurrentRow Is Nothing Then Exit Sub
+        If DGEquivalenciasMISI.CurrentRow Is Nothing OrElse e.RowIndex < 0 Then Exit Sub
         If e.ColumnIndex = colPesquisaDisciplinaMISI.Index Then
             Dim JanPesq As New JPesquisar
             ' Captures e.RowIndex, so the code chosen in the search window goes to the clicked
@@ -506,7 +510,7 @@ Public Class JEquivalenciasProfissional_MISI
     End Sub
 
     Private Sub DGEquivalenciasMISI_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGEquivalenciasMISI.CellDoubleClick
-        If DGEquivalenciasMISI.CurrentRow Is Nothing Then Exit Sub
+        If DGEquivalenciasMISI.CurrentRow Is Nothing OrElse e.RowIndex < 0 Then Exit Sub
 
         If e.ColumnIndex <> colPesquisaDisciplinaMISI.Index Then
             If DGEquivalenciasMISI.Rows(e.RowIndex).Cells(dgcmbDisciplinasMISI.Name).Value Is Nothing Then

@@ -141,7 +141,7 @@ Public Class JEquivalenciasProfissional_MISIMesmoDoProfissional
     End Sub
 
     Private Sub DGEquivalenciasMISI_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DGEquivalenciasMISI.CellClick
-        If DGEquivalenciasMISI.CurrentRow IsNot Nothing AndAlso e.ColumnIndex = colPesquisaDisciplinaMISI.Index Then
+        If DGEquivalenciasMISI.CurrentRow IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex = colPesquisaDisciplinaMISI.Index Then
             Dim Pesquisar As New JPesquisar With {
                                          .OnSelectedValueChanged = Sub(x) DGEquivalenciasMISI.Item(dgcmbDisciplinasMISI.Index, e.RowIndex).Value = x
                 }
