@@ -179,6 +179,9 @@ Public Class MenuCursosVM
                 Dim dt_dt = ps.DaListaTurmasDirectorTurmaDT(sh.User.IDProfessor, anoLetivo, config.AnoCurricular123)
                 listIdTurmaResponsavel.AddRange(dt_dt.Distinct("IDTurma"))
             End If
+            If sh.User.E_Professor Then
+                listIdTurmaResponsavel.AddRange(ps.DaListaTurmasProfessor(sh.User.IDProfessor, anoLetivo).Distinct("IDTurma"))
+            End If
         End If
 
 
@@ -186,8 +189,8 @@ Public Class MenuCursosVM
 
             Dim usa As Boolean = False
 
-            ' The first true case wins. A teacher with no director role has an empty id list here,
-            ' so that teacher sees no professional course.
+            ' The first true case wins. A teacher with no director role sees the courses of the
+            ' classes he teaches modules in.
             Select Case True
                 Case sh.User.E_Administrador OrElse mostraTodosCursos
                     usa = True

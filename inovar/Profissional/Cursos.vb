@@ -104,6 +104,14 @@ Namespace InovarProfissionalDAL.DAL
                 "WHERE d.FK_Professor = @p0 AND t.AnoLectivo = @p1 AND t.FK_OfertaCurso IS NOT NULL",
                 idProfessor, anoLetivo, Configuracao.PrimeiroAno(anoCurricular123))
         End Function
+
+        ''' <summary>The professional classes (IDTurma) of the school year in which the teacher is given a module.</summary>
+        Public Function DaListaTurmasProfessor(idProfessor As Integer, anoLetivo As Integer) As DataTable
+            Return BaseDados.Consulta(
+                "SELECT DISTINCT o.FK_Turma AS IDTurma FROM ProfProfessorModulo p JOIN ProfDistribuicaoModulo d ON d.PK_DistribuicaoModulo = p.FK_DistribuicaoModulo " &
+                "JOIN ProfOfertaCurricular o ON o.PK_OfertaCurricular = d.FK_OfertaCurricular JOIN Turma t ON t.PK_Turma = o.FK_Turma WHERE p.FK_Professor = @p0 AND t.AnoLectivo = @p1",
+                idProfessor, anoLetivo)
+        End Function
     End Class
 
     Public Class TurmaWebService
