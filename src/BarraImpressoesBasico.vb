@@ -34,7 +34,7 @@ Public Class BarraImpressoesBasico
     End Sub
 
     Friend Sub MostraRelatorios(relatorios As IAmReportButton())
-        _botoes.Controls.Clear()
+        _botoes.DisposeChildren()
         For Each r In relatorios
             Dim relatorio = r
             Dim b As New Button With {.Text = relatorio.Nome, .AutoSize = True, .Height = 21, .Margin = New Padding(2, 1, 2, 1),

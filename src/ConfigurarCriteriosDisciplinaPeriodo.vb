@@ -231,7 +231,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodo
 
     End Sub
     Private Sub FillListaDominios(adh As AnosDisciplinaHelper)
-        pnlControls.Controls.Clear()
+        pnlControls.DisposeChildren()
 
         ' Matches on every id field of the helper. The Ano and Disciplina texts are not compared.
         Dim ccc = From x In criterios

@@ -193,7 +193,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
 
     Private Sub FillListaDominios(adh As AnosDisciplinaHelper, modulo As ModuloCurricular)
 
-        Me.pnlControls.Controls.Clear()
+        Me.pnlControls.DisposeChildren()
         Dim addControles = Sub(p As DominiosCriteriosAvaliacaoSemestres)
 
                                Dim cDomCriterio = CreateAnPopulateControl(p, adh.IDAno, modulo)
@@ -266,7 +266,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoPro
             SessionHelper.GetFromSession.Report.IDModulo_EB208 = Me.moduloSelecionado.Pk_ModuloCurricular
             Me.FillListaDominios(Me.anoDisciplinaSelecionada, Me.moduloSelecionado)
         Else
-            Me.pnlControls.Controls.Clear()
+            Me.pnlControls.DisposeChildren()
         End If
     End Sub
 

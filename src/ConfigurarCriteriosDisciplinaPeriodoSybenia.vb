@@ -148,7 +148,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
     Private moduloSelecionado As ModuloCurricular
 
     Private Sub FillListaDominios(adh As AnosDisciplinaHelper, modulo As ModuloCurricular)
-        pnlControls.Controls.Clear()
+        pnlControls.DisposeChildren()
         ' Domains from all criteria that match the subject, module and group are shown together in
         ' one panel.
         criterios.Where(Function(x) x.IDDisciplina = adh.IDDisciplina AndAlso x.IDModulo = modulo.Pk_ModuloCurricular AndAlso x.IDGrupoOpcaoDisciplinar = adh.IDGrupoOpcaoDisciplinar).SelectMany(Function(x) x.Dominios).ForEach(
@@ -214,7 +214,7 @@ Public Class ConfigurarCriteriosDisciplinaPeriodoSybenia
         Else
             ' Without modules, the panel is cleared so domains of the previous module do not stay
             ' visible.
-            pnlControls.Controls.Clear()
+            pnlControls.DisposeChildren()
         End If
 
 

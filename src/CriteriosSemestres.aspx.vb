@@ -309,7 +309,7 @@ Partial Public Class CriteriosSemestres
 
     Private Sub FillListaDominios(adh As AnosDisciplinaHelper)
 
-        pnlControls.Controls.Clear()
+        pnlControls.DisposeChildren()
 
         ' Matches on all identity fields plus the selected organization. The domains of every
         ' matching criterion are shown together.

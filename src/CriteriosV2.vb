@@ -264,7 +264,7 @@ Public Class CriteriosV2
     End Sub
 
     Private Sub FillListaDominios()
-        pnlControls.Controls.Clear()
+        pnlControls.DisposeChildren()
 
         With anoDisciplinaSelecionada
 

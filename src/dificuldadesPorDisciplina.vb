@@ -53,7 +53,7 @@ Public Class dificuldadesPorDisciplina
         _idDisciplina = idDisciplina
         _idCurso = idCurso
         _idMatrizCurricular = idMatrizCurricular
-        flpDificuldades.Controls.Clear()
+        flpDificuldades.DisposeChildren()
         ' Access must be read before the categories are added, because each category control
         ' receives confp; with the order reversed, the first load would hand them Nothing.
         DefineAcesso()
