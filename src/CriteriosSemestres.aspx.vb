@@ -224,12 +224,17 @@ Partial Public Class CriteriosSemestres
         ' previous year (anoLetivo - 1) has some.
         Me.btnMigrar.Visible = TemCriteriosAMigrar()
 
-        ' Shows the domains of the first grid row.
+        ' Selects the first grid row and shows its domains.
         If DGAnoDisciplina.Rows.Count > 0 Then
 
             DataGrids.SelectAndSetCurrentRow(DGAnoDisciplina, 0)
 
-            FillListaDominios(DGAnoDisciplina.Rows(0).Tag)
+            anoDisciplinaSelecionada = DGAnoDisciplina.Rows(0).Tag
+            SessionHelper.GetFromSession.Report.IDAno_EB208 = anoDisciplinaSelecionada.IDAno
+            SessionHelper.GetFromSession.Report.IDDisciplina_EB208 = anoDisciplinaSelecionada.IDDisciplina
+            SessionHelper.GetFromSession.Report.IDGrupoOpcaoDisciplinar_EB208 = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar
+
+            FillListaDominios(anoDisciplinaSelecionada)
         End If
 
     End Sub
