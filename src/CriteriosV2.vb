@@ -613,10 +613,9 @@ Public Class CriteriosV2
                 End If
             End If
 
-            ' Last year's qualitative levels are copied when this year has at least one level
-            ' without a start.
+            ' Likewise the qualitative levels, only when this year has none configured.
             If ccqA.Niveis.Any(Function(x) Not String.IsNullOrEmpty(x.Inicio)) Then
-                If ccq.Niveis.Any(Function(x) String.IsNullOrEmpty(x.Inicio)) Then
+                If ccq.Niveis.All(Function(x) String.IsNullOrEmpty(x.Inicio)) Then
                     ' é qd recupera configurações do ano passado
                     ccqA.AnoLectivo = sHelper.AnoLectivo.Inteiro
                     CorrespondenciaNiveisQualitBasico.Save(ccqA)
