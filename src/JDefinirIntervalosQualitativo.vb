@@ -102,26 +102,13 @@ Public Class JDefinirIntervalosQualitativo : Inherits InovarMais.Core.Web.FormBa
     Private Function GamasRepetidas() As List(Of String)
         Dim errorMsg As New List(Of String)
 
-        'get all repetidos
-        Dim niveisRepetidos As New List(Of Double)
-        ' Levels whose start equals their end are left out of the overlap check.
-        For Each nivel In (From c In Niveis.Niveis Where c.Inicio <> c.Fim AndAlso c.Inicio.Trim <> "" AndAlso c.Fim.Trim <> "")
-            Dim inicio As Double = CDbl(nivel.Inicio)
-            Dim fim As Double = CDbl(nivel.Fim)
+        ' Levels whose start equals their end, and ranges that end below their start, are left out
+        ' of the overlap check.
+        Dim gamas = (From c In Niveis.Niveis Where c.Inicio <> c.Fim AndAlso c.Inicio.Trim <> "" AndAlso c.Fim.Trim <> "" AndAlso CDbl(c.Inicio) <= CDbl(c.Fim)).ToList()
 
-            ' Only whole steps from the start are collected, so 10 to 12.5 adds 10, 11 and 12; an
-            ' end below the start adds nothing.
-            For i As Double = inicio To fim
-                niveisRepetidos.Add(i)
-            Next
-        Next
-
-        'repetidos
-        Dim repetidos = From c In niveisRepetidos
-                           Group By Descricao = c Into Ocurrencias = Count()
         ' Any value held by two levels counts as overlap, so 0–49 and 49–69 are rejected because
-        ' both contain 49.
-        If repetidos.Where(Function(x) x.Ocurrencias > 1).Count > 0 Then
+        ' both contain 49, and so are 10–12,5 and 12,2–20.
+        If gamas.Any(Function(a) gamas.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then
             errorMsg.Add("Os intervalos das menções não se podem intersetar.")
         End If
 

@@ -99,24 +99,13 @@ Public Class JDefinirIntervalosSemestres
 
     Private Function GamasRepetidas() As List(Of String)
         Dim wl As New List(Of String)
-        Dim gamas As New List(Of Double)
 
-        ' Levels whose start equals their end are skipped, so they never take part in the overlap
-        ' check.
-        For Each nivel In Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "")
-            Dim inicio As Double = CDbl(nivel.Inicio)
-            Dim fim As Double = CDbl(nivel.Fim)
-            ' Steps by 1 from the start, so 10 to 12.5 adds 10, 11 and 12; a clash is any value
-            ' added twice.
-            For counter = inicio To fim
-                gamas.Add(counter)
-            Next
+        ' Levels whose start equals their end, and ranges that end below their start, are skipped,
+        ' so they never take part in the overlap check.
+        Dim gamas = Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "" AndAlso CDbl(x.Inicio) <= CDbl(x.Fim)).ToList()
 
-        Next
-
-        If (From x In gamas _
-            Group By Descricao = x Into Ocurrencias = Count() _
-            Where Ocurrencias > 1).Count > 0 Then
+        ' A clash is a value held by two ranges, such as 12 in 10 to 12,5 and 12 to 20.
+        If gamas.Any(Function(a) gamas.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then
             wl.Add("Os intervalos das menções não se podem intersetar.")
         End If
 
