@@ -175,7 +175,7 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim newValor As String = tbx.Text
         If (newValor <> "") Then
             ' Input is matched against the scale values as text, so "05" or " 5" is rejected and
-            ' "5" is accepted. An empty box is ignored and the stored Inicio stays as it was.
+            ' "5" is accepted. A rejected value empties the box, and an empty box empties Inicio.
             If Not (GetGamasValidas().Contains(newValor) AndAlso IsNumeric(newValor)) Then
                 MyMsg.W("Use valores {0} ".FormatWith(DescricaoGamaValida()))
                 tbx.Text = ""
@@ -183,6 +183,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
             Else
                 m.Inicio = newValor
             End If
+        Else
+            m.Inicio = ""
         End If
 
     End Sub
@@ -193,8 +195,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
         Dim newValor As String = tbx.Text
 
         If (newValor <> "") Then
-            ' Same rule as UpdateIncio: the text must equal a scale value, and an empty box keeps
-            ' the stored Fim.
+            ' Same rule as UpdateIncio: the text must equal a scale value, and an empty box empties
+            ' Fim.
             If Not (GetGamasValidas().Contains(newValor) AndAlso IsNumeric(newValor)) Then
                 MyMsg.W("Use valores {0} ".FormatWith(DescricaoGamaValida()))
                 tbx.Text = ""
@@ -203,6 +205,8 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
                 m.Fim = newValor
             End If
+        Else
+            m.Fim = ""
         End If
 
     End Sub
@@ -384,10 +388,9 @@ Public Class JConfiguracoesAvaliacaoQualitativa
 
     Private Function GetGamasConfiguradas() As List(Of String)
         Dim gamas As New List(Of String)
-        ' Only entries with both bounds set and a start different from the end add coverage. A
-        ' single-value grade such as 20–20 leaves 20 uncovered, and GamasComBuracos then reports a
-        ' gap.
-        Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "" AndAlso x.Inicio <> x.Fim).ForEach(Sub(r) gamas.AddRange(servicoUtil.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
+        ' Only entries with both bounds set add coverage; a single-value grade such as 20–20 covers
+        ' 20.
+        Mencoes.Where(Function(x) x.Inicio <> "" AndAlso x.Fim <> "").ForEach(Sub(r) gamas.AddRange(servicoUtil.ForXtoY(r.Inicio, r.Fim).Select(Function(x) x.ToString())))
         Return gamas
     End Function
 
