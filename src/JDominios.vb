@@ -156,7 +156,9 @@ Public Class JDominios
       Dim dominiosRenomeados As New List(Of DTOAreasParametrosCurriculos)
 
       For Each dr As DataGridViewRow In dg.Rows
-         Dim cDominioAeditar As DTOAreasParametrosCurriculos = dr.Tag
+         ' A copy is edited, so a save that is refused or not confirmed leaves the row's stored
+         ' values as they were.
+         Dim cDominioAeditar As DTOAreasParametrosCurriculos = DirectCast(dr.Tag, DTOAreasParametrosCurriculos).DeepClone()
          cDominioAeditar.Codigo = Trim(dr.Cells(dgtCodigo.Index).Value)
          If cDominioAeditar.Codigo = "" Then
 
