@@ -429,4 +429,21 @@ Public Class InstrumentosTests
         FechaJanelas()
     End Sub
 
+    <Fact>
+    Public Sub UmaMencaoDeUmSoValorCobreEsseValorEUmInicioApagadoFicaVazio()
+        Ambiente.Novo()
+        Cursos()
+        Sessao()
+        Dim j = Novas(Mencoes(Separador(), 5), {"S", "Suficiente", "+", "0", "19"}, {"E", "Excelente", "+", "20", "20"})
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Empty(Mensagens().Select(Function(m) m.Message))
+        Assert.Equal({"1 S Suficiente 1 0-19", "2 E Excelente 1 20-20"}, GuardadasDoNivel(5))
+
+        Controlo(Of SWF.TextBox)(j.LVNotas.Items.Cast(Of GListViewItem).Last(), 5).Text = ""
+        Botao(j, "btnGravar").PerformClick()
+        Assert.Contains("-Intervalos vazios", Responde())
+        Assert.Equal({"1 S Suficiente 1 0-19", "2 E Excelente 1 20-20"}, GuardadasDoNivel(5))
+        FechaJanelas()
+    End Sub
+
 End Class

@@ -69,6 +69,20 @@ Public Class MenuCursosTests
         Assert.Equal(0, Mostra(New MenuCursos()).dgCursos.Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub UmProfessorVeAOfertaProfissionalDaTurmaEmQueTemUmModulo()
+        Ambiente.Novo()
+        Cursos()
+        Sql("INSERT INTO Professor (PK_Professor, Nome, Username) VALUES (3, 'Eva', 'prof')")
+        Sql("INSERT INTO ProfMatrizCurricular (PK_MatrizCurricular, FK_Curso, FK_Disciplina) VALUES (1, 4, 578)")
+        Sql("INSERT INTO ProfModulo (PK_Modulo, FK_Disciplina, Codigo, Designacao) VALUES (1, 578, 'P1', 'Português 1')")
+        Sql("INSERT INTO ProfOfertaCurricular (PK_OfertaCurricular, FK_Turma, FK_MatrizCurricular) VALUES (1, 12, 1)")
+        Sql("INSERT INTO ProfDistribuicaoModulo (PK_DistribuicaoModulo, FK_OfertaCurricular, FK_Modulo) VALUES (1, 1, 1)")
+        Sql("INSERT INTO ProfProfessorModulo (FK_DistribuicaoModulo, FK_Professor) VALUES (1, 3)")
+        Sessao("Professor", "prof")
+        Assert.Equal({"Técnico de Informática (2024/2027) » TI3|1|4"}, Linhas(Mostra(New MenuCursos())))
+    End Sub
+
     Private Class Ouvinte
         Implements InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoCEF.ClicouNoCurso), InovarMais.Core.Bus.IHandle(Of Msg.MenuCursoProfissional.ClicouNoCurso)
         Public Recebidas As New List(Of String)

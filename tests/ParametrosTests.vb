@@ -254,7 +254,13 @@ Public Class ParametrosTests
         Assert.Equal("Existem códigos repetidos.", Responde())
         Escreve(dg, "dgtCodigo", 2, "ORA")
         Escreve(dg, "dgtDescricao", 2, "Oralidade")
+        ' A rename not confirmed saves nothing, and is asked about again.
+        Escreve(dg, "dgtDescricao", 0, "Saberes")
         Clica(j, "BtGravar")
+        Mensagem("efeitos retroativos", Gizmox.WebGUI.Forms.DialogResult.No)
+        Assert.Equal("Conhecimentos", Valor("SELECT GROUP_CONCAT(Descricao, '|') FROM AreaParametroCurriculoDisciplina"))
+        Clica(j, "BtGravar")
+        Mensagem("efeitos retroativos", Gizmox.WebGUI.Forms.DialogResult.Yes)
         Assert.False(Aberta(Of JDominios)())
         Assert.Equal({"CON", "ATI", "ORA"}, BaseDados.Consulta("SELECT Codigo FROM AreaParametroCurriculoDisciplina WHERE FK_NivelEnsino = 4 AND AnoLectivo = 2026 ORDER BY PK_AreaParametroCurriculoDisciplina").
             Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
