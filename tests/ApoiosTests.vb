@@ -74,6 +74,11 @@ Public Class ApoiosTests
         Assert.False(Aberta(Of JInserirCategoriaDificuldade)())
         Assert.Equal({"Escrita", "Leitura", "Oralidade"}, Categorias(a).Select(Function(c) c.lblNomeCategoriaDificuldade.Text))
         Assert.Equal("1|901|2026|Oralidade|", Guardadas().Last())
+        ' Another subject's panels take the place of these, which are disposed.
+        Dim antes = Categorias(a)
+        ClicaCelula(Ctl(Of SWF.DataGridView)(a.DisciplinasDoCurso_Apoios, "DG"), "dgtDisciplina", 2)
+        Assert.Empty(Categorias(a))
+        Assert.All(antes, Sub(c) Assert.True(c.IsDisposed))
     End Sub
 
     <Fact>

@@ -134,6 +134,33 @@ Public Class PlanificacaoConteudosTests
     End Sub
 
     <Fact>
+    Public Sub UmItemPorGravarEditadoNoDialogoAceitaDepoisUmaCelulaEditadaNaGrelha()
+        Ambiente.Novo() : Curso() : Sessao()
+        Dim e = Ecra()
+        Adiciona(e, "Leitura", "", 3)
+        ClicaCelula(Grelha(e), "dgvEditar", 0)
+        Dim j = Janela(Of JEditarPlanificacaoConteudo)()
+        Ctl(Of SWF.TextBox)(j, "cmbSubConteudo").Text = "Conto"
+        Clica(j, "btnGravar")
+        Escreve(Grelha(e), "dgvTotalSumarios", 0, 5)
+        Clica(e, "btnGravar")
+        Assert.Equal({"1|Leitura|Conto|5"}, Guardado())
+    End Sub
+
+    <Fact>
+    Public Sub MudarSoOTipoDeDisciplinaMostraOPlanoDesseTipo()
+        Ambiente.Novo() : Curso() : Item(2026, 1, "Leitura") : Sessao()
+        Sql("INSERT INTO PlanificacaoConteudos (FK_Curso, FK_Ano, FK_Disciplina, FK_TipoDisciplina, AnoLectivo, AplicacaoOrigem, NumeroOrdem, Conteudo, TotalSumarios) " &
+            "VALUES (1, 11, 168, 5, 2026, 'Alunos', 1, 'Escrita', 4)")
+        Dim c = Mostra(New ControloPlanificacaoConteudos())
+        Dim conf As New InovarServices.AcessoMenusAlunos.ConfiguracaoDeAcesso With {.PCriar = True, .PEditar = True, .PApagar = True}
+        c.Populate(conf, 1, 11, 168, 0, 0, 0, 2026, AppItem.Alunos)
+        Assert.Equal({"1|Leitura||2"}, Itens(c))
+        c.Populate(conf, 1, 11, 168, 0, 5, 0, 2026, AppItem.Alunos)
+        Assert.Equal({"1|Escrita||4"}, Itens(c))
+    End Sub
+
+    <Fact>
     Public Sub UmItemComSumariosNaoSeApaga()
         Ambiente.Novo() : Curso()
         Dim id = Item(2026, 1, "Leitura")
