@@ -364,6 +364,19 @@ Public Class CriteriosPeriodoTests
         Assert.Contains("Os intervalos das menções não se podem intersetar.", m)
         Assert.Contains("-Intervalos vazios", m)
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
+        ' Decimal ranges that share only a fraction (0 to 20,5 and 20,2 to 49) intersect too.
+        For Each col In {"dgtInicio", "dgtFim"}
+            ClicaCelula(dg, col, 0)
+            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
+            For Each v In If(col = "dgtInicio", {"0", "20,2", "50", "70", "90"}, {"20,5", "49", "69", "89", "100"})
+                p.txtPeso.Text = v
+                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+            Next
+            p.Close()
+        Next
+        Clica(j, "btnGravar")
+        Mensagem("Os intervalos das menções não se podem intersetar.")
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
     End Sub
 
 End Class

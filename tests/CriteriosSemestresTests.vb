@@ -205,6 +205,28 @@ Public Class CriteriosSemestresTests
         Assert.Contains("-Intervalos vazios", m)
         Assert.True(j.Visible)
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
+        ' Decimal ranges that share only a fraction (0 to 20,5 and 20,2 to 49) intersect too.
+        Intervalos(j, "dgtInicio", "0", "20,2", "50", "70", "90")
+        Intervalos(j, "dgtFim", "20,5", "49", "69", "89", "100")
+        Clica(j, "btnGravar")
+        Mensagem("Os intervalos das menções não se podem intersetar.")
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
+    End Sub
+
+    <Fact>
+    Public Sub UmaMudancaDeOrganizacaoGravaADisciplinaDaPrimeiraLinhaCujosDominiosMostra()
+        Ambiente.Novo() : Curso()
+        Dim org = BaseDados.Insere("INSERT INTO Organizacao (AnoLectivo, Designacao, Tipo, Disponivel) VALUES (2026, 'Semestres B', 2, 1)")
+        Sql("INSERT INTO PeriodoOrganizacao (FK_Organizacao, Designacao, DesignacaoCurta, Inicio, Fim) VALUES (@p0, '1.º Semestre', '1.º S', '2026-09-01', '2027-01-31'), " &
+            "(@p0, '2.º Semestre', '2.º S', '2027-02-01', '2027-06-30')", org)
+        Sessao()
+        Dim ecra = Abre(Of CriteriosSemestres)()
+        Escolhe(ecra, "Matemática")
+        Ctl(Of SWF.ComboBox)(ecra, "cmbOrganizacao").SelectedValue = org
+        Dominio(Of CriteriosDominioSemestre)(ecra, "Conhecimentos").txtPesoDminio.Text = "60"
+        Clica(ecra, "btnGuardar")
+        Assert.Equal("101", Valor("SELECT group_concat(c.IDDisciplina) FROM CriteriosSemestre c JOIN DominiosCriteriosSemestre d ON d.FK_Criterio = c.PK_Criterio " &
+                                  "WHERE c.IDOrganizacao = @p0 AND d.Peso = 60", org))
     End Sub
 
     <Fact>
@@ -439,6 +461,9 @@ Public Class CriteriosSemestresTests
             .IDAno = 7, .IDDisciplina = 101, .IDDominio = dominio2025, .IDSubDominio = 3, .DataInico = New Date(2025, 9, 15), .DataFim = New Date(2025, 12, 19),
             .Pesos = {New InovarDal.IdentOrmModel.CriteriosAvalV2.PesoPorPerido With {.Periodo = 1, .Peso = 30}}.ToList()}}, "admin")
         Sql("INSERT INTO CorrespondenciaNiveis (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (1, 2025, 1, '0', '19')")
+        ' This year's qualitative levels, configured but for one, are kept.
+        Sql("INSERT INTO NotaQualitativa (FK_Escola, FK_NivelEnsino, Valor, Descricao, Ordem) VALUES (1, 4, 'I', 'Insuficiente', 1), (1, 4, 'S', 'Suficiente', 2)")
+        Sql("INSERT INTO CorrespondenciaNiveisQualit (IDCurriculo, AnoLetivo, Nivel, Inicio, Fim) VALUES (1, 2025, 'Insuficiente', '0', '49'), (1, 2025, 'Suficiente', '50', '100'), (1, 2026, 'Insuficiente', '0', '59')")
         Sessao()
         Dim ecra = Abre(Of CriteriosV2)()
         Assert.True(ecra.btnMigrar.Visible)
@@ -446,6 +471,7 @@ Public Class CriteriosSemestresTests
         Assert.False(ecra.btnMigrar.Visible)
         Assert.Equal({"Oralidade|15-09-2026 - 19-12-2026|30"}, Grelha(Dominio(Of CriteriosDominioV2)(ecra, "Atitudes"), "DG", 0, 1, 2))
         Assert.Equal("0-19", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveis WHERE AnoLetivo = 2026 AND Nivel = 1"))
+        Assert.Equal("0-59", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveisQualit WHERE AnoLetivo = 2026 AND Nivel = 'Insuficiente'"))
     End Sub
 
     <Fact>
