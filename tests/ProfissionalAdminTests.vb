@@ -307,6 +307,8 @@ Public Class ProfissionalAdminTests
         Sql("INSERT INTO MISIDisciplinaTurma (FK_Turma, FK_Disciplina, NomeExtenso, FK_GrupoOpcaoDisciplinar) VALUES (20, 1, 'Português', 0), (20, 2, 'Inglês', 22), (21, 1, 'Português', 0), (21, 2, 'Inglês', 22)")
         Matricula(20, 2)
         Dim j As New JEquivalenciasProfissional_MISI With {.ListaTurmas = New Dictionary(Of Integer, String) From {{20, "10.º A"}, {21, "10.º B"}}, .VeioDasTurmas = True, .MostraTodasAsDisciplinas = True}
+        Dim gravou = 0
+        AddHandler j.GravouDados, Sub() gravou += 1
         j.PopulateForm() : j.ShowDialog()
         Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEquivalenciasMISI")
         Assert.Equal({"Português|0", "Inglês (LE1)|0"}, Grelha(j, "DGEquivalenciasMISI", 0, 1))
@@ -319,7 +321,9 @@ Public Class ProfissionalAdminTests
         Invoca(Ctl(Of SWF.DataGridView)(p, "DG"), "OnCellDoubleClick", New SWF.DataGridViewCellEventArgs(1, visivel.Index))
         Assert.Equal("Português (22101)", dg.Rows(0).Cells("dgcmbDisciplinasMISI").FormattedValue)
         Clica(j, "btGravar")
+        Assert.Equal(0, gravou)
         Mensagem("Pretente aplicar a mesma correspondência destas disciplinas às restantes turmas" & vbNewLine & vbNewLine & " » Português", MB.Yes)
+        Assert.Equal(1, gravou)
         Assert.Equal("22101|22101|0|0", Valor("SELECT group_concat(Cod_Misi, '|') FROM (SELECT Cod_Misi FROM MISIDisciplinaTurma ORDER BY FK_Disciplina, FK_Turma)"))
 
         Ctl(Of SWF.ComboBox)(j, "cmbTurma").SelectedValue = 20
@@ -329,6 +333,39 @@ Public Class ProfissionalAdminTests
         Clica(a, "BtGravar")
         Assert.Equal("Geral", dg.Rows(0).Cells("dgtParametro").Value)
         Assert.Equal("Geral|Geral", Valor("SELECT group_concat(Parametro, '|') FROM MISIDisciplinaTurmaAluno"))
+    End Sub
+
+    <Fact>
+    Public Sub AoMudarDeTurmaOCursoArtisticoAAreaVocacionalEAExportacaoSaoOsDaTurmaEscolhidaEGravarAvisaQuemAbriu()
+        Ambiente.Novo() : Sessao()
+        Sql("INSERT INTO Curso (PK_Curso, FK_Escola, FK_NivelEnsino, Nome, Codigo_Interno) VALUES (7, 1, 5, 'Ciências e Tecnologias', 0), (8, 1, 31, 'Artes do Espetáculo', 900)")
+        Sql("INSERT INTO CursoArtistico VALUES (900)")
+        Sql("INSERT INTO MISICursoArtistico (CodCurso, Curso) VALUES (1, 'Dança')")
+        Sql("INSERT INTO AreaFormacaoVocSec VALUES (3, 'Artes')")
+        Sql("INSERT INTO Turma (PK_Turma, FK_Escola, FK_Curso, AnoLectivo, Ano, Nome) VALUES (20, 1, 7, 2026, 10, 'A'), (21, 1, 8, 2026, 10, 'B')")
+        Sql("INSERT INTO MISIDisciplina (CodDisc, Disciplina) VALUES ('22101', 'Português')")
+        Sql("INSERT INTO MISIDisciplinaTurma (FK_Turma, FK_Disciplina, NomeExtenso, Cod_Misi, Exportar) VALUES (20, 1, 'Português', 22101, 0), (21, 1, 'Português', 0, 1), (21, 2, 'Inglês', 0, 0)")
+        Sql("INSERT INTO MISICursoArtisticoTurma (FK_Turma, CodCurso) VALUES (21, 1)")
+        Sql("INSERT INTO TurmaAreaFormacaoVocSec (FK_Turma, FK_Area) VALUES (21, 3)")
+        Matricula(21, 1)
+        Dim j As New JEquivalenciasProfissional_MISI With {.ListaTurmas = New Dictionary(Of Integer, String) From {{20, "10.º A"}, {21, "10.º B"}}, .VeioDasTurmas = True, .MostraTodasAsDisciplinas = True}
+        Dim gravou = 0
+        AddHandler j.GravouDados, Sub() gravou += 1
+        j.PopulateForm() : j.ShowDialog()
+        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGEquivalenciasMISI")
+        Ctl(Of SWF.ComboBox)(j, "cmbTurma").SelectedValue = 21
+        Assert.Equal({"Português|True", "Inglês|False"}, Grelha(j, "DGEquivalenciasMISI", 0, 4))
+        ' A double-click on a header does nothing (handed to the window's handler: Mono's grid takes none on a header).
+        dg.CurrentCell = dg.Rows(0).Cells(0)
+        Invoca(j, "DGEquivalenciasMISI_CellDoubleClick", dg, New Gizmox.WebGUI.Forms.DataGridViewCellEventArgs(dg.Columns("dgtParametro").Index, -1))
+        Assert.Equal({"JEquivalenciasProfissional_MISI"}, SWF.Application.OpenForms.Cast(Of SWF.Form)().Where(Function(f) f.Visible).Select(Function(f) f.GetType().Name))
+        Clica(j, "btGravar")
+        Assert.Equal("1|0|3", Valor("SELECT CodCurso || '|' || Apagado || '|' || (SELECT FK_Area FROM TurmaAreaFormacaoVocSec) FROM MISICursoArtisticoTurma"))
+        ' Only class B is left without codes: saving it again closes the window, and the opener is told.
+        Ctl(Of SWF.ComboBox)(j, "cmbTurma").SelectedValue = 21
+        Clica(j, "btGravar")
+        Assert.Equal(2, gravou)
+        Assert.False(Aberta(Of JEquivalenciasProfissional_MISI)())
     End Sub
 
     <Fact>
