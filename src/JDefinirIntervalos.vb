@@ -116,12 +116,7 @@ Public Class JDefinirIntervalos
     Private Function GamasRepetidas() As List(Of String)
 
         Dim w As New List(Of String)
-        ' Levels with Inicio equal to Fim, and ranges that end below their start, are left out of
-        ' this check.
-        Dim l = Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "" AndAlso CDbl(x.Inicio) <= CDbl(x.Fim)).ToList()
-        ' Two ranges overlap when each starts no later than the other ends, so 0–49 and 49–100
-        ' share 49, and 10–20,5 and 20,2–30 share 20,2 to 20,5.
-        If l.Any(Function(a) l.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then w.Add("Os intervalos das menções não se podem intersetar.")
+        If GamasDeNiveis.Intersetam(Niveis.Niveis.Select(Function(x) Tuple.Create(x.Inicio, x.Fim))) Then w.Add("Os intervalos das menções não se podem intersetar.")
 
         Return w
 

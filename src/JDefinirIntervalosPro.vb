@@ -82,11 +82,7 @@ Public Class JDefinirIntervalosPro
     Private Function GamasRepetidas() As List(Of String)
         Dim mensagens As List(Of String) = New List(Of String)
 
-        ' Ranges are compared whole, so 0 To 49 and 49 To 100 share 49 and count as intersecting,
-        ' as do 10 To 20,5 and 20,2 To 30. Levels with Inicio = Fim, and ranges that end below
-        ' their start, are left out of this check.
-        Dim gamas = (From x As CorrespondenciaNiveisBasico.Nivel In Niveis.Niveis Where x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "" AndAlso CDbl(x.Inicio) <= CDbl(x.Fim)).ToList()
-        If gamas.Any(Function(a) gamas.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then
+        If CriteriosDeAvaliacao.Models.GamasDeNiveis.Intersetam(Niveis.Niveis.Select(Function(x) Tuple.Create(x.Inicio, x.Fim))) Then
             mensagens.Add("Os intervalos das menções não se podem intersetar.")
         End If
         Return mensagens

@@ -102,13 +102,9 @@ Public Class JDefinirIntervalosQualitativo : Inherits InovarMais.Core.Web.FormBa
     Private Function GamasRepetidas() As List(Of String)
         Dim errorMsg As New List(Of String)
 
-        ' Levels whose start equals their end, and ranges that end below their start, are left out
-        ' of the overlap check.
-        Dim gamas = (From c In Niveis.Niveis Where c.Inicio <> c.Fim AndAlso c.Inicio.Trim <> "" AndAlso c.Fim.Trim <> "" AndAlso CDbl(c.Inicio) <= CDbl(c.Fim)).ToList()
-
         ' Any value held by two levels counts as overlap, so 0–49 and 49–69 are rejected because
-        ' both contain 49, and so are 10–12,5 and 12,2–20.
-        If gamas.Any(Function(a) gamas.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then
+        ' both contain 49.
+        If CriteriosDeAvaliacao.Models.GamasDeNiveis.Intersetam(Niveis.Niveis.Select(Function(x) Tuple.Create(x.Inicio, x.Fim))) Then
             errorMsg.Add("Os intervalos das menções não se podem intersetar.")
         End If
 

@@ -100,12 +100,7 @@ Public Class JDefinirIntervalosSemestres
     Private Function GamasRepetidas() As List(Of String)
         Dim wl As New List(Of String)
 
-        ' Levels whose start equals their end, and ranges that end below their start, are skipped,
-        ' so they never take part in the overlap check.
-        Dim gamas = Niveis.Niveis.Where(Function(x) x.Inicio <> x.Fim AndAlso x.Inicio.Trim <> "" AndAlso x.Fim.Trim <> "" AndAlso CDbl(x.Inicio) <= CDbl(x.Fim)).ToList()
-
-        ' A clash is a value held by two ranges, such as 12 in 10 to 12,5 and 12 to 20.
-        If gamas.Any(Function(a) gamas.Any(Function(b) b IsNot a AndAlso CDbl(a.Inicio) <= CDbl(b.Fim) AndAlso CDbl(b.Inicio) <= CDbl(a.Fim))) Then
+        If CriteriosDeAvaliacao.Models.GamasDeNiveis.Intersetam(Niveis.Niveis.Select(Function(x) Tuple.Create(x.Inicio, x.Fim))) Then
             wl.Add("Os intervalos das menções não se podem intersetar.")
         End If
 

@@ -50,6 +50,19 @@ Namespace InovarServices.CriteriosDeAvaliacao.Models
         End Sub
     End Class
 
+    ''' <summary>The check the interval dialogs share on the levels' ranges (Inicio to Fim, as typed).</summary>
+    Public Module GamasDeNiveis
+        ''' <summary>
+        ''' True when two ranges hold a common value, that is, when each starts no later than the other ends: 0–49 and
+        ''' 49–100 share 49, and 10–20,5 and 20,2–30 share 20,2 to 20,5. Ranges with Inicio equal to Fim, with an empty
+        ''' bound, or that end below their start take no part.
+        ''' </summary>
+        Public Function Intersetam(gamas As IEnumerable(Of Tuple(Of String, String))) As Boolean
+            Dim l = gamas.Where(Function(x) x.Item1 <> x.Item2 AndAlso x.Item1.Trim <> "" AndAlso x.Item2.Trim <> "" AndAlso CDbl(x.Item1) <= CDbl(x.Item2)).ToList()
+            Return l.Any(Function(a) l.Any(Function(b) b IsNot a AndAlso CDbl(a.Item1) <= CDbl(b.Item2) AndAlso CDbl(b.Item1) <= CDbl(a.Item2)))
+        End Function
+    End Module
+
 End Namespace
 
 Namespace InovarProfissionalDAL
