@@ -229,12 +229,7 @@ Partial Public Class CriteriosSemestres
 
             DataGrids.SelectAndSetCurrentRow(DGAnoDisciplina, 0)
 
-            anoDisciplinaSelecionada = DGAnoDisciplina.Rows(0).Tag
-            SessionHelper.GetFromSession.Report.IDAno_EB208 = anoDisciplinaSelecionada.IDAno
-            SessionHelper.GetFromSession.Report.IDDisciplina_EB208 = anoDisciplinaSelecionada.IDDisciplina
-            SessionHelper.GetFromSession.Report.IDGrupoOpcaoDisciplinar_EB208 = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar
-
-            FillListaDominios(anoDisciplinaSelecionada)
+            MostraDisciplina(DGAnoDisciplina.Rows(0).Tag)
         End If
 
     End Sub
@@ -298,15 +293,7 @@ Partial Public Class CriteriosSemestres
             DataGrids.SelectAndSetCurrentRow(DGAnoDisciplina, 0)
 
             ' The current selection is reset to the first row each time the grid is rebuilt.
-            anoDisciplinaSelecionada = DGAnoDisciplina.Rows(0).Tag
-
-            ' The print report (EB208) reads these session IDs, so they must follow the selected
-            ' row.
-            SessionHelper.GetFromSession.Report.IDAno_EB208 = anoDisciplinaSelecionada.IDAno
-            SessionHelper.GetFromSession.Report.IDDisciplina_EB208 = anoDisciplinaSelecionada.IDDisciplina
-            SessionHelper.GetFromSession.Report.IDGrupoOpcaoDisciplinar_EB208 = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar
-
-            FillListaDominios(anoDisciplinaSelecionada)
+            MostraDisciplina(DGAnoDisciplina.Rows(0).Tag)
 
         End If
 
@@ -353,15 +340,20 @@ Partial Public Class CriteriosSemestres
 
         If UiExtensions.SkipCellClick(DGAnoDisciplina, e) Then Exit Sub
 
-        anoDisciplinaSelecionada = DGAnoDisciplina.Rows(e.RowIndex).Tag
+        MostraDisciplina(DGAnoDisciplina.Rows(e.RowIndex).Tag)
 
+    End Sub
+
+    ''' <summary>Makes the subject the selected one, for saving and for the print report, and shows its domains.</summary>
+    Private Sub MostraDisciplina(adh As AnosDisciplinaHelper)
+        anoDisciplinaSelecionada = adh
+
+        ' The print report (EB208) reads these session IDs, so they must follow the selected row.
         SessionHelper.GetFromSession.Report.IDAno_EB208 = anoDisciplinaSelecionada.IDAno
         SessionHelper.GetFromSession.Report.IDDisciplina_EB208 = anoDisciplinaSelecionada.IDDisciplina
         SessionHelper.GetFromSession.Report.IDGrupoOpcaoDisciplinar_EB208 = anoDisciplinaSelecionada.IDGrupoOpcaoDisciplinar
 
         FillListaDominios(anoDisciplinaSelecionada)
-
-
     End Sub
 
 #End Region
