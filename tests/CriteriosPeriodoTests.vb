@@ -217,6 +217,17 @@ Public Class CriteriosPeriodoTests
         Assert.Equal("20-49", Valor("SELECT Inicio || '-' || Fim FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 AND Nivel = 2"))
     End Sub
 
+    ''' <summary>Types the values, one per level from the first, into a column of the intervals dialog.</summary>
+    Private Shared Sub Intervalos(j As SWF.Form, coluna As String, ParamArray valores As String())
+        ClicaCelula(Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis"), coluna, 0)
+        Dim caixa = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
+        For Each v In valores
+            caixa.txtPeso.Text = v
+            Invoca(caixa.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
+        Next
+        caixa.Close()
+    End Sub
+
     <Fact>
     Public Sub OsIntervalosDePercentagemDosNiveisSaoGravados()
         Ambiente.Novo() : Curso() : Sessao()
@@ -224,16 +235,8 @@ Public Class CriteriosPeriodoTests
         Assert.True(Ctl(Of SWF.Button)(ecra, "btnDefinirIntevalos").Visible)
         Clica(ecra, "btnDefinirIntevalos")
         Dim j = Janela(Of JDefinirIntervalos)()
-        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
-        For Each col In {"dgtInicio", "dgtFim"}
-            ClicaCelula(dg, col, 0)
-            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
-            For Each v In If(col = "dgtInicio", {"0", "20", "50", "70", "90"}, {"19", "49", "69", "89", "100"})
-                p.txtPeso.Text = v
-                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-            Next
-            p.Close()
-        Next
+        Intervalos(j, "dgtInicio", "0", "20", "50", "70", "90")
+        Intervalos(j, "dgtFim", "19", "49", "69", "89", "100")
         Clica(j, "btnGravar")
         Assert.Equal("0-19,20-49,50-69,70-89,90-100", Valor("SELECT group_concat(Inicio || '-' || Fim) FROM (SELECT * FROM CorrespondenciaNiveis WHERE IDCurriculo = 5 AND AnoLetivo = 2026 ORDER BY Nivel)"))
     End Sub
@@ -349,31 +352,16 @@ Public Class CriteriosPeriodoTests
         Ambiente.Novo() : Curso() : Sessao()
         Clica(Abre(), "btnDefinirIntevalos")
         Dim j = Janela(Of JDefinirIntervalos)()
-        Dim dg = Ctl(Of SWF.DataGridView)(j, "DGIntevalosNiveis")
-        For Each col In {"dgtInicio", "dgtFim"}
-            ClicaCelula(dg, col, 0)
-            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
-            For Each v In If(col = "dgtInicio", {"0", "15"}, {"20", "49"})
-                p.txtPeso.Text = v
-                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-            Next
-            p.Close()
-        Next
+        Intervalos(j, "dgtInicio", "0", "15")
+        Intervalos(j, "dgtFim", "20", "49")
         Clica(j, "btnGravar")
         Dim m = Mensagem("Para poder aplicar a configuração")
         Assert.Contains("Os intervalos das menções não se podem intersetar.", m)
         Assert.Contains("-Intervalos vazios", m)
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
         ' Decimal ranges that share only a fraction (0 to 20,5 and 20,2 to 49) intersect too.
-        For Each col In {"dgtInicio", "dgtFim"}
-            ClicaCelula(dg, col, 0)
-            Dim p = Janela(Of JInserirPesosDecimaisComCasasDecimais)()
-            For Each v In If(col = "dgtInicio", {"0", "20,2", "50", "70", "90"}, {"20,5", "49", "69", "89", "100"})
-                p.txtPeso.Text = v
-                Invoca(p.txtPeso, "OnKeyDown", New SWF.KeyEventArgs(SWF.Keys.Enter))
-            Next
-            p.Close()
-        Next
+        Intervalos(j, "dgtInicio", "0", "20,2", "50", "70", "90")
+        Intervalos(j, "dgtFim", "20,5", "49", "69", "89", "100")
         Clica(j, "btnGravar")
         Mensagem("Os intervalos das menções não se podem intersetar.")
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM CorrespondenciaNiveis"))
